@@ -530,7 +530,7 @@ Public Class SBCBeam
                 Utility.GenerateMultipleValues(sa(i))
             End If
             If sa(i).Contains("x") Then
-                sa(i).Replace("x", "*")
+                sa(i) = sa(i).Replace("x", "*")
                 Utility.GenerateMultipleValues(sa(i))
             End If
         Next

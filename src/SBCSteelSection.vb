@@ -732,4 +732,6 @@ Partial Public Class SBCSteelSection
 			DecreaseSection = -1
 		End If
 	End Function
+    Private Sub SetSectionParameters()
+    End Sub
 End Class
