@@ -192,6 +192,7 @@ Public Class SBCBeam
 
         For i = 0 To nElements
             Me.ElementArray(i).SetMaterial(sg)
+            Me.ElementArray(i).StartCalculationProcess() ' The section class depends on the grade
             Me.BeamMaterial = ElementArray(i).GetMaterial ' Used for making Diagrams
         Next
     End Sub

@@ -4,7 +4,8 @@ Partial Public Class SBCSteelSection
     'Instance Variables with dependency on Load_Parrallel_to_Height
     ''' <summary>
     ''' Computes the class only once. CalcXSection is set before any work, so later calls return the
-    ''' stored XSectionClass even with another fy or orientation. Types that fall through the Select
+    ''' stored XSectionClass, even with another fy or orientation, until StartCalculationProcess
+    ''' clears it, as a new size or grade does. Types that fall through the Select
     ''' (empty, UPE, UNE, unknown) return 0 and leave XSectionClass unchanged.
     ''' </summary>
     Function CalcXSectionClass(ByVal fy As Double) As Integer

@@ -91,7 +91,7 @@ Partial Public Class SBCSteelSection
         A = h * tl * 2 + bo * t_o + bu * tu
 
         'viktning g per m
-        g = CDbl(A * 10 > -46800)
+        g = A * 0.00785
 
         ' Height above the underside of the bottom flange where the area above equals the area
         ' below, with the axis taken to lie in the webs. Zx below measures the web lengths as
@@ -143,7 +143,7 @@ Partial Public Class SBCSteelSection
 
         h_u = h - t_o 'Den inre höjden mellan fötterna
         A = h * tl + bo * t_o + bu * tu
-        g = CDbl(A * 10 > -46800)  'viktning g per m
+        g = A * 0.00785  'viktning g per m
         ' Equal-area axis from the underside of the bottom flange, counting the web only over h_u:
         ' bu*tu + tl*(a - tu) = tl*(h_u + tu - a) + bo*t_o. Example: h = 200, t_o = tu = 20, tl =
         ' 10, bu = bo = 100 gives a = 2200 / 20 = 110. That is the mid-depth of the 220 deep
@@ -732,6 +732,81 @@ Partial Public Class SBCSteelSection
 			DecreaseSection = -1
 		End If
 	End Function
+    'Namn h b d t R [mm]: höjd, flänsbredd, livtjocklek, flänstjocklek och radie för varje storlek i SetSectionType (UNE med flänsens medeltjocklek)
+    Private Shared ReadOnly Profilmått() As String = {
+        "IPE80 80 46 3.8 5.2 5", "IPE100 100 55 4.1 5.7 7", "IPE120 120 64 4.4 6.3 7", "IPE140 140 73 4.7 6.9 7", "IPE160 160 82 5 7.4 9", "IPE180 180 91 5.3 8 9",
+        "IPE200 200 100 5.6 8.5 12", "IPE220 220 110 5.9 9.2 12", "IPE240 240 120 6.2 9.8 15", "IPE270 270 135 6.6 10.2 15", "IPE300 300 150 7.1 10.7 15", "IPE330 330 160 7.5 11.5 18",
+        "IPE360 360 170 8 12.7 18", "IPE400 400 180 8.6 13.5 21", "IPE450 450 190 9.4 14.6 21", "IPE500 500 200 10.2 16 21", "IPE550 550 210 11.1 17.2 24", "IPE600 600 220 12 19 24",
+        "HEA100 96 100 5 8 12", "HEA120 114 120 5 8 12", "HEA140 133 140 5.5 8.5 12", "HEA160 152 160 6 9 15", "HEA180 171 180 6 9.5 15", "HEA200 190 200 6.5 10 18",
+        "HEA220 210 220 7 11 18", "HEA240 230 240 7.5 12 21", "HEA260 250 260 7.5 12.5 24", "HEA280 270 280 8 13 24", "HEA300 290 300 8.5 14 27", "HEA320 310 300 9 15.5 27",
+        "HEA340 330 300 9.5 16.5 27", "HEA360 350 300 10 17.5 27", "HEA400 390 300 11 19 27", "HEA450 440 300 11.5 21 27", "HEA500 490 300 12 23 27", "HEA550 540 300 12.5 24 27",
+        "HEA600 590 300 13 25 27", "HEA650 640 300 13.5 26 27", "HEA700 690 300 14.5 27 27", "HEA800 790 300 15 28 30", "HEA900 890 300 16 30 30", "HEA1000 990 300 16.5 31 30",
+        "HEB100 100 100 6 10 12", "HEB120 120 120 6.5 11 12", "HEB140 140 140 7 12 12", "HEB160 160 160 8 13 15", "HEB180 180 180 8.5 14 15", "HEB200 200 200 9 15 18",
+        "HEB220 220 220 9.5 16 18", "HEB240 240 240 10 17 21", "HEB260 260 260 10 17.5 24", "HEB280 280 280 10.5 18 24", "HEB300 300 300 11 19 27", "HEB320 320 300 11.5 20.5 27",
+        "HEB340 340 300 12 21.5 27", "HEB360 360 300 12.5 22.5 27", "HEB400 400 300 13.5 24 27", "HEB450 450 300 14 26 27", "HEB500 500 300 14.5 28 27", "HEB550 550 300 15 29 27",
+        "HEB600 600 300 15.5 30 27", "HEB650 650 300 16 31 27", "HEB700 700 300 17 32 27", "HEB800 800 300 17.5 33 30", "HEB900 900 300 18.5 35 30", "HEB1000 1000 300 19 36 30",
+        "HEM100 120 106 12 20 12", "HEM120 140 126 12.5 21 12", "HEM140 160 146 13 22 12", "HEM160 180 166 14 23 15", "HEM180 200 186 14.5 24 15", "HEM200 220 206 15 25 18",
+        "HEM220 240 226 15.5 26 18", "HEM240 270 248 18 32 21", "HEM260 290 268 18 32.5 24", "HEM280 310 288 18.5 33 24", "HEM300 340 310 21 39 27", "HEM320 359 309 21 40 27",
+        "HEM340 377 309 21 40 27", "HEM360 395 308 21 40 27", "HEM400 432 307 21 40 27", "HEM450 478 307 21 40 27", "HEM500 524 306 21 40 27", "HEM550 572 306 21 40 27",
+        "HEM600 620 305 21 40 27", "HEM650 668 305 21 40 27", "HEM700 716 304 21 40 27", "HEM800 814 303 21 40 30", "HEM900 910 302 21 40 30", "HEM1000 1008 302 21 40 30",
+        "UPE80 80 50 4 7 10", "UPE100 100 55 4.5 7.5 10", "UPE120 120 60 5 8 12", "UPE140 140 65 5 9 12", "UPE160 160 70 5.5 9.5 12", "UPE180 180 75 5.5 10.5 12", "UPE200 200 80 6 11 13",
+        "UPE220 220 85 6.5 12 13", "UPE240 240 90 7 12.5 15", "UPE270 270 95 7.5 13.5 15", "UPE300 300 100 9.5 15 15", "UPE330 330 105 11 16 18", "UPE360 360 110 12 17 18", "UPE400 400 115 13.5 18 18",
+        "UNE80 80 45 6 8 8", "UNE100 100 50 6 8.5 8.5", "UNE120 120 55 7 9 9", "UNE140 140 60 7 10 10", "UNE160 160 65 7.5 10.5 10.5", "UNE180 180 70 8 11 11", "UNE200 200 75 8.5 11.5 11.5",
+        "UNE220 220 80 9 12.5 12.5", "UNE240 240 85 9.5 13 13", "UNE260 260 90 10 14 14", "UNE280 280 95 10 15 15", "UNE300 300 100 10 16 16", "UNE320 320 100 14 17.5 17.5",
+        "UNE350 350 100 14 16 16", "UNE380 380 102 13.5 16 16", "UNE400 400 110 14 18 18"}
+    ''' <summary>
+    ''' Sets the section fields for SectionType and SectionDim: lengths in mm, A and Aliv in mm2, Ix
+    ''' and Iy in 1e6 mm4 (cm4 for tubes), Wx, Wy and Zx in cm3, m_rx and m_ry in mm, g in kg/m.
+    ''' I and U profiles are read from Profilmått, tubes from the "HxBxt" of their name with the
+    ''' corner radii of hot-finished (VKR) and cold-formed (KKR) tubes. A rounded corner counts as
+    ''' the square corner less a quarter circle. HSQ and Rälsprofil keep what HSQInput and RInput
+    ''' set. A new size also clears the stored section class.
+    ''' </summary>
     Private Sub SetSectionParameters()
+        Dim f As Double = 1 - Math.PI / 4 'hörnets area / radien^2
+        'hörnets tröghet kring en axel på avståndet y från hörnets tyngdpunkt
+        Dim hörn = Function(r As Double, y As Double) 0.0075 * r ^ 4 + f * r ^ 2 * y ^ 2
+        Dim skala As Double = 1000000.0#
+        StartCalculationProcess()
+        If SectionType Like "[VK]KR *" Then
+            Dim s() As String = Split(SectionDim.Trim, "x")
+            h = Val(s(0)) : b = Val(s(1)) : t = Val(s(2)) : d = t
+            Dim ro As Double = 1.5 * t : R = t 'yttre och inre radie
+            If SectionType.StartsWith("K") Then ro = If(t <= 6, 2, If(t <= 10, 2.5, 3)) * t : R = ro - t
+            A = 2 * t * (h + b - 2 * t) - 4 * f * (ro ^ 2 - R ^ 2)
+            Aliv = A * h / (b + h)
+            Dim rör = Function(p As Double, q As Double) (q * p ^ 3 - (q - 2 * t) * (p - 2 * t) ^ 3) / 12 - 4 * hörn(ro, p / 2 - 0.2234 * ro) + 4 * hörn(R, p / 2 - t - 0.2234 * R)
+            Ix = rör(h, b) : Iy = rör(b, h)
+            Wy = Iy / (b / 2)
+            Zx = (b * h ^ 2 - (b - 2 * t) * (h - 2 * t) ^ 2) / 4 - 4 * f * ro ^ 2 * (h / 2 - 0.2234 * ro) + 4 * f * R ^ 2 * (h / 2 - t - 0.2234 * R)
+            skala = 10000.0#
+        Else
+            Dim rad As String = Array.Find(Profilmått, Function(p) p.StartsWith(SectionType & SectionDim & " "))
+            If rad Is Nothing Then Exit Sub
+            Dim s() As String = Split(rad)
+            h = Val(s(1)) : b = Val(s(2)) : d = Val(s(3)) : t = Val(s(4)) : R = Val(s(5))
+            Dim k As Integer = If(SectionType.StartsWith("U"), 1, 2) 'hörn per fläns
+            Dim yf As Double = h / 2 - t - 0.2234 * R 'hörnens avstånd till x-axeln
+            A = 2 * b * t + (h - 2 * t) * d + 2 * k * f * R ^ 2
+            Aliv = A - 2 * b * t + (d + k * R) * t
+            Ix = (b * h ^ 3 - (b - d) * (h - 2 * t) ^ 3) / 12 + 2 * k * hörn(R, yf)
+            Zx = d * h ^ 2 / 4 + (b - d) * (h - t) * t + 2 * k * f * R ^ 2 * yf
+            If k = 2 Then
+                Iy = (2 * t * b ^ 3 + (h - 2 * t) * d ^ 3) / 12 + 4 * hörn(R, d / 2 + 0.2234 * R)
+                Wy = Iy / (b / 2)
+            Else
+                'U-profil: statiskt moment och tröghet kring livets baksida, UNE med flänsens lutning kring medeltjockleken
+                Dim lutning As Double = If(SectionType = "UNE", If(h > 300, 0.05, 0.08), 0)
+                e = h * d ^ 2 / 2 + t * (b ^ 2 - d ^ 2) + 2 * f * R ^ 2 * (d + 0.2234 * R) + 2 * lutning * ((b + d) / 2 * (b ^ 2 - d ^ 2) / 2 - (b ^ 3 - d ^ 3) / 3)
+                Iy = h * d ^ 3 / 3 + 2 * t * (b ^ 3 - d ^ 3) / 3 + 2 * hörn(R, d + 0.2234 * R) + 2 * lutning * ((b + d) / 2 * (b ^ 3 - d ^ 3) / 3 - (b ^ 4 - d ^ 4) / 4)
+                e = e / A 'tyngdpunktens avstånd från livets baksida
+                Iy = Iy - A * e ^ 2
+                Wy = Iy / (b - e)
+            End If
+        End If
+        m_rx = Math.Sqrt(Ix / A) : m_ry = Math.Sqrt(Iy / A)
+        Wx = Ix / (h / 2) / 1000 : Wy = Wy / 1000 : Zx = Zx / 1000
+        Ix = Ix / skala : Iy = Iy / skala
+        g = A * 0.00785 'viktning g per m vid 7850 kg/m3
     End Sub
 End Class

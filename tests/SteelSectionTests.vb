@@ -1,5 +1,6 @@
 ''' <summary>
-''' Steel sections: the section dialog opens with its art.
+''' Steel sections: the section dialog opens with its art; sizes from the lists, stepping,
+''' grade changes and weights.
 ''' </summary>
 <TestFixture>
 Public Class SteelSectionTests
@@ -9,6 +10,98 @@ Public Class SteelSectionTests
         Using dlg As New SteelSection_dlg
             Assert.IsNotNull(dlg.HSQ_PictureBox.Image)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' A section chosen by type and size as the dialog does, set on a 6 m span as the Profil menu does.
+    ''' </summary>
+    Private Shared Function SteelBeam(ByVal type As String, ByVal size As String, ByVal grade As String) As SBCBeam
+        Dim section As New SBCSteelSection
+        section.SetSectionType(type)
+        section.SetSectionDim(size)
+        Dim material As New SBCSteelMaterial
+        material.setGrade(grade)
+        Dim element As New SBCSteelElement
+        element.SetSteelMaterial(material)
+        element.SetSteelSection(section)
+        Dim beam As SBCBeam = BeamTests.SpanBeam("6")
+        beam.SetSteelElement(element, -1, -1)
+        Return beam
+    End Function
+
+    <Test>
+    Public Sub SizeGivesSectionValuesAndResistance()
+        Dim beam As SBCBeam = SteelBeam("IPE", "200", "S 355")
+        Dim element As SBCSteelElement = beam.ElementArray(beam.startElementIndex)
+        Dim section As SBCSteelSection = element.GetSteelSection
+        Assert.AreEqual(0.002848, section.GetA, 0.000002)
+        Assert.AreEqual(0.00001943, section.GetI(True), 0.00000001)
+        Assert.AreEqual(0.0001943, section.Wel, 0.0000002)
+        Assert.AreEqual(0.0002206, section.Wpl, 0.0000002)
+        Assert.AreEqual(22.4, element.GetWeight, 0.05)
+        beam.AddDistributedLoad("10", False)
+        beam.Calculate(False)
+        Assert.AreEqual(45000, BeamTests.MaxMoment(beam), 45)
+        Assert.AreEqual(78300, element.MRd, 300)
+    End Sub
+
+    ''' <summary>
+    ''' HEA 240 is class 2 in S355 and HEA 260 class 3, so the class must follow the new size.
+    ''' </summary>
+    <Test>
+    Public Sub IncreaseSectionStepsToNextSize()
+        Dim beam As SBCBeam = SteelBeam("HEA", "240", "S 355")
+        Assert.AreEqual(744.6 * 355, beam.ElementArray(0).MRd, 1000)
+        Assert.AreEqual(1, beam.IncreaseSection())
+        Assert.AreEqual("HEA260", beam.BeamSection)
+        Assert.AreEqual(836.4 * 355, beam.ElementArray(0).MRd, 1000)
+    End Sub
+
+    <Test>
+    Public Sub GradeChangeRecomputesSectionClass()
+        Dim beam As SBCBeam = SteelBeam("HEA", "260", "S 235")
+        Assert.AreEqual(919.8 * 235, beam.ElementArray(0).MRd, 1000)
+        Dim s460 As New SBCSteelMaterial
+        s460.setGrade("S 460 N/NL")
+        beam.ChangeSteelmaterial(s460)
+        Assert.AreEqual(385000, beam.ElementArray(0).MRd, 1000)
+    End Sub
+
+    ''' <summary>
+    ''' HSQ and rail sections read from a file weigh A times 7850 kg/m3.
+    ''' </summary>
+    <TestCase("HSQ")>
+    <TestCase("Rälsprofil")>
+    Public Sub PlateSectionWeighsItsArea(ByVal type As String)
+        Dim section As New SBCSteelSection
+        Using sr As New System.IO.StreamReader(New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(type & vbLf & "300 200 150 10 12 8" & vbLf & "True" & vbLf)))
+            section.ReadData(sr, 0)
+        End Using
+        Assert.Greater(section.GetA, 0)
+        Assert.AreEqual(section.GetA * 7850, section.GetWeight, 0.000001)
+    End Sub
+
+    <TestCase("IPE")>
+    <TestCase("HEA")>
+    <TestCase("HEB")>
+    <TestCase("HEM")>
+    <TestCase("UPE")>
+    <TestCase("UNE")>
+    <TestCase("VKR BxB")>
+    <TestCase("VKR HxB")>
+    <TestCase("KKR BxB")>
+    <TestCase("KKR HxB")>
+    Public Sub EveryListedSizeHasSectionValues(ByVal type As String)
+        Dim section As New SBCSteelSection
+        section.SetSectionType(type)
+        For i As Integer = 0 To section.DimNr
+            section.SetSectionDim(section.DimArray(i))
+            Assert.AreEqual(type & section.DimArray(i), section.GetXSection)
+            Assert.Greater(section.GetA, 0, section.GetXSection)
+            Assert.Greater(section.GetI(True), 0, section.GetXSection)
+            Assert.Greater(section.Wel, 0, section.GetXSection)
+            Assert.Greater(section.Wpl, section.Wel, section.GetXSection)
+        Next
     End Sub
 
 End Class
