@@ -100,7 +100,7 @@ Partial Public Class SBCTimberSection
         If rectangular Then
             Return "b=" & ((b * 1000).ToString) & " h=" & ((h * 1000).ToString)
         ElseIf circular Then
-            Return "d= " & d.ToString
+            Return "d= " & ((d * 1000).ToString)
         Else
             Return "Okänd sektion"
         End If
