@@ -100,6 +100,14 @@ Public Class SteelSection_dlg
                 Me.HSQInputLabel.Visible = True
                 Me.HSQInputTextBox.Visible = True
             Else
+                'Show the size choice again and hide the input of HSQ and Rälsprofil
+                Me.Dim_Label.Visible = True
+                Me.Dim_ComboBox.Visible = True
+                Me.Load_Y.Visible = True
+                Me.HSQ_PictureBox.Visible = False
+                Me.R_PictureBox.Visible = False
+                Me.HSQInputLabel.Visible = False
+                Me.HSQInputTextBox.Visible = False
                 'Empty the Dim_ComboBox before adding dimensions
                 Me.Dim_ComboBox.Items.Clear()
 

@@ -64,4 +64,114 @@ Public Class DialogTests
         Assert.AreEqual(beam.ElementArray(0).MRd, opened.ElementArray(0).MRd, 1)
     End Sub
 
+    <Test>
+    Public Sub SteelGradeIsAcceptedByTheMaterial()
+        Dim dlg As New Steelmaterial_dlg
+        dlg.Show()
+        For Each grade As String In dlg.Grade_ComboBox.Items
+            Call New SBCSteelMaterial().setGrade(grade)
+        Next
+        dlg.Grade_ComboBox.SelectedItem = "S 355"
+        dlg.OK_Button.PerformClick()
+        Assert.AreEqual(DialogResult.OK, dlg.DialogResult)
+        Dim SteelMaterial As New SBCSteelMaterial
+        SteelMaterial.setGrade(dlg.GetSteelGrade)
+        Assert.AreEqual(355000000.0, SteelMaterial.fy)
+    End Sub
+
+    <Test>
+    Public Sub SteelSectionSizeAfterHSQ()
+        Dim dlg As New SteelSection_dlg
+        dlg.Show()
+        dlg.Profiltyp_ComboBox.SelectedItem = "HSQ"
+        dlg.Profiltyp_ComboBox.SelectedItem = "IPE"
+        Assert.IsTrue(dlg.Dim_ComboBox.Visible And dlg.Dim_Label.Visible And dlg.Load_Y.Visible)
+        Assert.IsFalse(dlg.HSQ_PictureBox.Visible Or dlg.HSQInputTextBox.Visible)
+        dlg.Dim_ComboBox.Text = "200"
+        dlg.OK_Button.PerformClick()
+        Assert.AreEqual("IPE200", dlg.SteelSection.GetXSection)
+    End Sub
+
+    ''' <summary>
+    ''' Betong on a beam without material, then Profil: the concrete dialogs as the main window
+    ''' shows them, and the beam it builds.
+    ''' </summary>
+    <Test>
+    Public Sub ConcreteSlabDeflects()
+        Dim materialDlg As New ConcreteMaterial_dlg
+        materialDlg.TopReinforcementMaterial.setGrade(materialDlg.TopReinforcementMaterial.GradeArray(1))
+        materialDlg.TopReinforcementMaterial.Diameter = 0.016
+        materialDlg.BottomReinforcementMaterial.setGrade(materialDlg.BottomReinforcementMaterial.GradeArray(1))
+        materialDlg.BottomReinforcementMaterial.Diameter = 0.016
+        materialDlg.Show()
+        materialDlg.ConcreteGrade_ComboBox.SelectedItem = "C30/37"
+        materialDlg.ExposureClass_ComboBox.SelectedItem = "XC3"
+        materialDlg.teta_TextBox.Text = "30"
+        materialDlg.StirrupGrade_ComboBox.SelectedItem = "B500B"
+        materialDlg.OK_Button.PerformClick()
+        Assert.AreEqual(DialogResult.OK, materialDlg.DialogResult)
+
+        Dim ConcreteMaterial As SBCConcreteMaterial = materialDlg.ConcreteMaterial
+        ConcreteMaterial.teta_ShearCracks = materialDlg.ConcreteMaterial.teta_ShearCracks * 180 / Math.PI
+        Assert.AreEqual(Math.PI / 6, ConcreteMaterial.teta_ShearCracks, 0.000001)
+        Assert.AreEqual("C30/37", ConcreteMaterial.MaterialType)
+        Assert.LessOrEqual(ConcreteMaterial.vct, ConcreteMaterial.ExposureClass.GetvctMax("XC3"))
+        Dim reinforcement(2) As SBCReinforcementMaterial
+        Dim i As Integer = 0
+        For Each r As SBCReinforcementMaterial In {materialDlg.TopReinforcementMaterial, materialDlg.BottomReinforcementMaterial, materialDlg.StirrupReinforcementMaterial}
+            reinforcement(i) = New SBCReinforcementMaterial
+            reinforcement(i).setGrade(r.MaterialType)
+            reinforcement(i).Diameter = r.Diameter
+            i += 1
+        Next
+        reinforcement(2).alfa_Stirrup = materialDlg.StirrupReinforcementMaterial.alfa_Stirrup * 180 / Math.PI
+        Assert.AreEqual(500000000.0, reinforcement(2).fyk)
+
+        Dim ConcreteSection As New SBCConcreteSection
+        Dim sectionDlg As New ConcreteSection_dlg
+        sectionDlg.ConcreteSection = ConcreteSection
+        sectionDlg.Show()
+        sectionDlg.SectionType_ComboBox.SelectedItem = "Platta"
+        sectionDlg.h_TextBox.Text = "200"
+        sectionDlg.OK_Button.PerformClick()
+        Assert.AreSame(ConcreteSection, sectionDlg.ConcreteSection)
+
+        Dim element As New SBCConcreteElement
+        element.SetConcreteMaterial(ConcreteMaterial)
+        element.SetTopReinforcementMaterial(reinforcement(0))
+        element.SetBottomReinforcementMaterial(reinforcement(1))
+        element.SetStirrupReinforcementMaterial(reinforcement(2))
+        element.userDefinedMinReinforcementArea_top = materialDlg.UserDefinedMinReinforcementTop
+        element.userDefinedMinReinforcementArea_bottom = materialDlg.UserDefinedMinReinforcementBottom
+        element.SetConcreteSection(sectionDlg.ConcreteSection)
+        Dim beam As SBCBeam = BeamTests.SpanBeam("5")
+        beam.SetConcreteElement(element, -1, -1)
+        beam.Material = "Concrete"
+        beam.AddDistributedLoad("10", False)
+        beam.Calculate(False)
+        ' Cracked over most of the span; with the slab's B left at 0.3 m it was about 1 mm.
+        Assert.AreEqual(0.04, BeamTests.MaxDeflection(beam), 0.01)
+    End Sub
+
+    ''' <summary>
+    ''' Betong again on a concrete beam: the caller shows the user's minimum reinforcement as a bar
+    ''' count for a beam and as a spacing for a slab, and OK gives back the same area.
+    ''' </summary>
+    <TestCase("Rektangulär balk", 5)>
+    <TestCase("Platta", 4)>
+    Public Sub MinReinforcementComesBack(ByVal sectionType As String, ByVal bars As Integer)
+        Dim dlg As New ConcreteMaterial_dlg
+        dlg.TopReinforcementMaterial.MaterialType = "B500B"
+        dlg.TopReinforcementMaterial.Diameter = 0.016
+        dlg.ConcreteSectionType = sectionType
+        dlg.UserDefMinReinf_Top_CheckBox.Checked = True
+        ' Five bars in a beam, 1000 / 250 = 4 bars on a metre of slab
+        dlg.noOfMinReinfBars_Top_ComboBox.SelectedIndex = 4
+        dlg.Spacing_top_txtbox.Text = "250"
+        dlg.Show()
+        dlg.OK_Button.PerformClick()
+        Assert.AreEqual(bars * Math.PI * 0.016 ^ 2 / 4, dlg.UserDefinedMinReinforcementTop, 0.000000001)
+        Assert.AreEqual(0, dlg.UserDefinedMinReinforcementBottom)
+    End Sub
+
 End Class
