@@ -33,9 +33,4 @@ Public Class ConcreteSection_dlg
         Close()
     End Sub
 
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        DialogResult = Windows.Forms.DialogResult.Cancel
-        Close()
-    End Sub
-
 End Class

@@ -24,9 +24,4 @@ Public Class Steelmaterial_dlg
         Close()
     End Sub
 
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        DialogResult = Windows.Forms.DialogResult.Cancel
-        Close()
-    End Sub
-
 End Class
