@@ -123,7 +123,8 @@ Public Class SBCBeam
         End If
     End Function
     Public Function Lcr() As Double
-        Dim DeflectionL As Double = supportArray(1).position - supportArray(0).position 'Längden som ger nedböjning.
+        Dim k As Short = If(hasFixedSupportLeft Or hasConsoleLeft, 1, 0) ' First real support; a stub or console tip is index 0
+        Dim DeflectionL As Double = supportArray(k + 1).position - supportArray(k).position 'Längden som ger nedböjning.
 
         'Description: Returns the buckling length
         '2004-12-04, v. 1.0, Rev.: , Checked by:
@@ -386,13 +387,8 @@ Public Class SBCBeam
     Public Sub ResetForLoadCombinationCalculations()
         Dim i As Integer
         For i = 0 To Me.nSupports - 1
-            If (i = 0) Or (i = Me.nSupports - 1) Then
-                Me.supportArray(i).maxSupportReactionVertikalForPlotting = -1.0E+9
-                Me.supportArray(i).minSupportReactionVertikalForPlotting = 1.0E+9
-            Else
-                Me.supportArray(i).maxSupportReactionVertikalForPlotting = 0
-                Me.supportArray(i).minSupportReactionVertikalForPlotting = 0
-            End If
+            Me.supportArray(i).maxSupportReactionVertikalForPlotting = -1.0E+9
+            Me.supportArray(i).minSupportReactionVertikalForPlotting = 1.0E+9
         Next
 
         For i = 0 To Me.nElements
@@ -483,6 +479,8 @@ Public Class SBCBeam
         Dim i As Integer 'N/A
 
         For i = 0 To Me.nElements - 1
+            ' An EI-only element keeps its joint in EI, which is given back from the next element.
+            If Me.ElementArray(i).isJoint Then Me.ElementArray(i).SetEI(Me.ElementArray(i + 1).GetEI())
             Me.ElementArray(i).isJoint = False
         Next
     End Sub
@@ -613,6 +611,7 @@ Public Class SBCBeam
             For i = (nSupports - 1) To 1 Step -1
                 supportArray(i).position = supportArray(i - 1).position - pos
                 supportArray(i).forcedDeflection = supportArray(i - 1).forcedDeflection
+                supportArray(i).SetSupportType(supportArray(i - 1).GetSupportType)
             Next
             supportArray(0).position = 0
             For i = 0 To nLoads - 1
@@ -654,7 +653,7 @@ Public Class SBCBeam
                 Me.loadArray(i).EndPosition = Math.Max(0.0, Me.loadArray(i).EndPosition - supportArray(1).position)
                 Me.loadArray(i).StartPosition = Math.Max(0.0, Me.loadArray(i).StartPosition - supportArray(1).position)
             Next
-            For i = 0 To Me.nJoints - 1
+            For i = Me.nJoints - 1 To 0 Step -1
                 If Me.JointPositionsArray(i) < supportArray(1).position Then
                     Me.RemoveJointAtPosition(Me.JointPositionsArray(i))
                 Else
@@ -674,10 +673,10 @@ Public Class SBCBeam
             dx = Me.theoreticalLength / nElements
         ElseIf (k = Me.nSupports - 1) Then 'Last Span
             For i = 0 To Me.nLoads - 1
-                Me.loadArray(i).EndPosition = Math.Min(Me.totalLength + Me.ConsoleLeft, Me.loadArray(i).EndPosition)
+                Me.loadArray(i).EndPosition = Math.Min(Me.supportArray(k - 1).position, Me.loadArray(i).EndPosition)
             Next
             For i = 0 To Me.nJoints - 1
-                If Me.JointPositionsArray(i) > Me.totalLength Then
+                If Me.JointPositionsArray(i) > Me.supportArray(k - 1).position Then
                     Me.RemoveJointAtPosition(Me.JointPositionsArray(i))
                 End If
             Next
@@ -689,6 +688,7 @@ Public Class SBCBeam
         Else
             For i = k To (Me.nSupports - 2)
                 Me.supportArray(i).position = Me.supportArray(i + 1).position
+                Me.supportArray(i).forcedDeflection = Me.supportArray(i + 1).forcedDeflection
                 Me.supportArray(i).SetSupportType(Me.supportArray(i + 1).GetSupportType)
             Next
             Me.nSegments -= 1
@@ -725,7 +725,7 @@ Public Class SBCBeam
         ' an element index and dx changes here.
         Dim arrJointPosition(nJoints) As Double
         'Remove joints
-        For i = 0 To Me.nJoints - 1
+        For i = Me.nJoints - 1 To 0 Step -1
             arrJointPosition(i) = Me.JointPositionsArray(i)
             Me.RemoveJointAtPosition(Me.JointPositionsArray(i))
         Next
@@ -981,8 +981,7 @@ Public Class SBCBeam
                 loadArray(nLoads) = New SBCLoad()
                 loadArray(nLoads).LoadType = 3
                 ' Moment loads are always bounded, and bFreeLoad is not read. SetupLoadCase
-                ' changes only Qd_Load, so concentrated moments stay on the elements in every load
-                ' case.
+                ' clears the concentrated moments in the free-load cases.
                 loadArray(nLoads).isaFreeLoad = False
                 Dim tl As Double = Utility.strToDouble(sa(0))
                 Dim tl2 As Double = Utility.strToDouble(sa(i + 1)) + Me.ConsoleLeft
@@ -1111,10 +1110,10 @@ Public Class SBCBeam
                 ' ap(s) is how far support s settles relative to the straight line between the
                 ' settled end supports; the end supports get 0. Example: end settlements 0 and
                 ' 0.010 m on a 10 m beam, with a support at 5 m settling 0.002 m, give ap = 0.002
-                ' - 0.005 = -0.003 m.
+                ' - 0.005 = -0.003 m. Only case 0 takes the settlement, so the envelope counts it once.
                 qt = supportArray(0).forcedDeflection - supportArray(nSupports - 1).forcedDeflection
                 For s = 1 To nSupports - 2
-                    ap(s) = -supportArray(0).forcedDeflection + (qt / totalLength) * supportArray(s).position + supportArray(s).forcedDeflection
+                    If (temp = 0) Then ap(s) = -supportArray(0).forcedDeflection + (qt / totalLength) * supportArray(s).position + supportArray(s).forcedDeflection
                 Next
                 For s = 0 To nSupports - 1
                     ' The interior reactions must cancel this: the simply supported deflection at
@@ -1129,6 +1128,7 @@ Public Class SBCBeam
                 For ett = 1 To nSegments - 1
                     For s = 0 To nElements
                         Me.ElementArray(s).Qd_Load = 0
+                        Me.ElementArray(s).ConcentratedMoment = 0
                     Next
                     Me.ElementArray(q(ett)).Qd_Load = 1
                     CalculateBeamMomentAndShear(False)
@@ -1175,6 +1175,7 @@ Public Class SBCBeam
 
                 'We are now ready to calculate the moment, shearforce and deflection due to the loads
 
+                SetupFiniteElementLoads() ' Puts back the concentrated moments the unit-load pass took off
                 SetupLoadCase(temp)
                 ' The solved reactions act upward, so they are subtracted from the load on the
                 ' support elements before the final moment pass of this load case.
@@ -1211,7 +1212,7 @@ Public Class SBCBeam
                 For s = 0 To nElements
                     reactions_in_the_beam(temp, s) = Me.ElementArray(s).Moment
                     shear_forces_in_the_beam(temp, s) = Me.ElementArray(s).ShearForce
-                    temp2 = Me.supportArray(0).forcedDeflection + (qt / totalLength) * s * totalLength / nSegments
+                    temp2 = If(temp = 0, Me.supportArray(0).forcedDeflection - (qt / totalLength) * s * dx, 0)
                     basic_deflections(temp, s) = Me.ElementArray(s).Deflection + temp2
                 Next
 
@@ -1527,7 +1528,7 @@ Public Class SBCBeam
         Rp = 0
 
         For i = 0 To nElements
-            If (firstItteration) Then Rp += Me.ElementArray(i).ConcentratedMoment
+            Rp += Me.ElementArray(i).ConcentratedMoment
             ' Right reaction of a simply supported beam between the end elements: the sum of load
             ' times element index, over nElements. That is the moment about the left end over the
             ' length. Example: 10 at element 600 of 2400 gives Rb = 2.5 and Ra = 7.5.
@@ -1544,7 +1545,7 @@ Public Class SBCBeam
             P(0) = -Ra
             Pf = Rb
         Else
-            Rb = Rb / nElements + (Ma + Mb) / theoreticalLength
+            Rb = Rb / nElements + (Ma + Mb + Rp) / theoreticalLength
             Ra -= Rb
         End If
 
@@ -1714,10 +1715,6 @@ Public Class SBCBeam
         'LIMITATIONS:
         '=================================================================
 
-        If nLoads <= 0 And Me.eurocodeLoad.nLoadCategories <= 0 Then
-            Return (False)
-        End If
-
         If (iLoadedSegment > nSegments + 1) Then
             MsgBox("Error in SetupFiniteElementLoads()")
             Return (False)
@@ -1726,8 +1723,7 @@ Public Class SBCBeam
             Return True
         End If
         ' Case 0 is all bounded loads on the whole beam. Case k > 0 is the free load of span k
-        ' only, between supports k - 1 and k. The result is False when there are no loads at all,
-        ' and Calculate does not use it.
+        ' only, between supports k - 1 and k. Calculate does not use the result.
         If (iLoadedSegment = 0) Then
             For i = 0 To nElements
                 ElementArray(i).Qd_Load = ElementArray(i).BoundedLoad
@@ -1749,6 +1745,7 @@ Public Class SBCBeam
                 ElementArray(i).Qd_Load = ElementArray(i).FreeLoad
                 If (ElementArray(i).Qd_Load <> 0) Then foundplasticity = True
             End If
+            ElementArray(i).ConcentratedMoment = 0
         Next
         Return foundplasticity
 
@@ -1792,8 +1789,6 @@ Public Class SBCBeam
         istart = 0
         maxt = nElements - 1
         ' The Eurocode design load is spread evenly over elements 0 to nElements - 1.
-        Me.eurocodeLoad.SetQd_UltimatLimitState(Me.SafetyClass)
-
         Dim tempQdBoundedLoad As Double = Me.eurocodeLoad.Qd_boundedLoad ' Separating each load class
         Dim tempQdfreeLoad As Double = Me.eurocodeLoad.Qd_FreeLoad
         For j1 = istart To maxt
@@ -2328,7 +2323,7 @@ L0:     Resume Next
 
     Public Sub RemoveJointAtPosition(ByVal position As Double)
         Dim i As Short
-        For i = 0 To nJoints
+        For i = 0 To nJoints - 1
             ' The comparison is exact, so position must be the stored value, not one computed
             ' again.
             If JointPositionsArray(i) = position Then
@@ -2336,8 +2331,10 @@ L0:     Resume Next
                 Dim temp_moi As Double = ElementArray(Int(JointPositionsArray(i) / dx)).GetEI()
                 ElementArray(Int(JointPositionsArray(i) / dx)).SetEI(temp_moi * 800000)
                 ElementArray(Int(JointPositionsArray(i) / dx)).isJoint = False
-                Me.SortArray(JointPositionsArray, nJoints)
+                JointPositionsArray(i) = JointPositionsArray(nJoints - 1) ' The last takes its place
                 nJoints -= 1
+                Me.SortArray(JointPositionsArray, nJoints)
+                Exit For
             End If
         Next
     End Sub
@@ -2407,7 +2404,7 @@ L0:     Resume Next
         Else 'Removing right support
             extraSegmentLengthRight = 0
             removeSupport(nSupports - 1)
-            supportArray(nSupports - 2).SetSupportType(2)
+            supportArray(nSupports - 1).SetSupportType(1)
             Me.endElementIndex = Me.nElements
             Me.extraElemntsOnRightSide = 0
         End If
@@ -2473,6 +2470,7 @@ L0:     Resume Next
                     tempElement.SetSection(ElementArray(0).GetSection())
                 Else
                     tempSGArray(i) = New SBCElement()
+                    tempSGArray(i).SetEI(ElementArray(0).GetEI())
                 End If
             Next
             'Copy the values in elementArray
@@ -2544,7 +2542,7 @@ L0:     Resume Next
 
     Public Sub SetConsoleRight(ByVal console As Boolean)
         ' Toggles. The console length is the last span, and the last support moves out by that
-        ' length. Only EI is carried over; the added elements get the EI of a new SBCElement.
+        ' length. Only EI is carried over; the added elements take the EI of the last beam element.
         hasConsoleRight = Not hasConsoleRight
         Dim i As Short 'N/A
         If (hasConsoleRight) Then
@@ -2570,6 +2568,7 @@ L0:     Resume Next
             ' New added elements
             For i = 0 To Me.extraElemntsOnRightSide - 1
                 tempSGArray(Me.endElementIndex + i) = New SBCElement()
+                tempSGArray(Me.endElementIndex + i).SetEI(ElementArray(Me.endElementIndex - 1).GetEI())
             Next
             For i = 0 To Me.nElements - 1
                 ElementArray(i).SetEI(tempSGArray(i).GetEI())

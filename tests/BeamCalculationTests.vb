@@ -1,0 +1,167 @@
+''' <summary>
+''' Results of the calculation for moment loads, settlements, consoles, fixed ends, joints and
+''' Eurocode loads. EI is 1.755e7 Nm²; deflection is positive downward.
+''' </summary>
+<TestFixture>
+Public Class BeamCalculationTests
+
+    <TestCase("6", -1666.7, -5000, 5000)>
+    <TestCase("6 6", -1770.8, -5312.5, 4687.5)>
+    Public Sub MomentLoadGivesReactionsAndMoments(ByVal spans As String, ByVal rLeft As Double, ByVal mLeft As Double, ByVal mRight As Double)
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        beam.AddConcentratedMomentLoad("10 3", False)
+        beam.Calculate(False)
+        Assert.AreEqual(rLeft, beam.supportArray(0).maxSupportReactionVertikal, 10)
+        Dim atLoad As Integer = Int(3 / beam.dx)
+        Assert.AreEqual(mLeft, beam.ElementArray(atLoad - 1).minMoment, 20)
+        Assert.AreEqual(mRight, beam.ElementArray(atLoad + 1).maxMoment, 20)
+    End Sub
+
+    <TestCase("6 6", "10", "1 10", 31100, 0.0112)>
+    <TestCase("6 6", "", "1 10", 14625, 0.01)>
+    <TestCase("6", "", "1 10", 0, 0.01)>
+    Public Sub SettlementIsCountedOnce(ByVal spans As String, ByVal load As String, ByVal settlement As String, ByVal moment As Double, ByVal deflection As Double)
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        If load <> "" Then beam.AddDistributedLoad(load, False)
+        beam.setSupportDeflections(settlement)
+        beam.Calculate(False)
+        Assert.AreEqual(moment, BeamTests.MaxMoment(beam), 100)
+        Assert.AreEqual(deflection, BeamTests.MaxDeflection(beam), 0.0001)
+    End Sub
+
+    ''' <summary>
+    ''' A load of 10 kN/m on span L = 6 and console a = 2 lifts the tip by wa(L³ - 4a²L - 3a³)/24EI;
+    ''' a point load P at the tip lowers it by Pa²(L + a)/3EI.
+    ''' </summary>
+    <TestCase("6 2", False, "10", -0.004558)>
+    <TestCase("6 2", False, "10 8", 0.006078)>
+    <TestCase("2 6", True, "10", -0.004558)>
+    Public Sub ConsoleTipDeflection(ByVal spans As String, ByVal left As Boolean, ByVal load As String, ByVal deflection As Double)
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        If left Then beam.SetConsoleLeft(True) Else beam.SetConsoleRight(True)
+        If load.Contains(" ") Then beam.AddPointLoad(load, False) Else beam.AddDistributedLoad(load, False)
+        beam.Calculate(False)
+        Dim tip As SBCElement = beam.ElementArray(If(left, beam.startElementIndex, beam.endElementIndex - 1))
+        ' One of the two is the start value 0.
+        Assert.AreEqual(deflection, tip.minDeflection + tip.maxDeflection, 0.00005)
+    End Sub
+
+    <TestCase("6", False, 4.2)>
+    <TestCase("2 6", True, 6.0)>
+    Public Sub BucklingLengthIsTakenOverTheRealSpan(ByVal spans As String, ByVal consoleLeft As Boolean, ByVal lcr As Double)
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        If consoleLeft Then beam.SetConsoleLeft(True) Else beam.SetFixedSupportLeft(True)
+        Assert.AreEqual(lcr, beam.Lcr(), 0.001)
+    End Sub
+
+    Private Shared Function SupportTypes(ByVal beam As SBCBeam) As String
+        Return String.Join(",", Enumerable.Range(0, beam.nSupports).Select(Function(i) beam.supportArray(i).GetSupportType()))
+    End Function
+
+    <Test>
+    Public Sub FixedEndsKeepTheirSupportTypes()
+        Dim beam As SBCBeam = BeamTests.EIBeam("6")
+        beam.SetFixedSupportRight(True)
+        beam.SetFixedSupportLeft(True)
+        Assert.AreEqual("1,2,2,1", SupportTypes(beam))
+        beam.SetFixedSupportLeft(False)
+        beam.SetFixedSupportRight(False)
+        Assert.AreEqual("1,1", SupportTypes(beam))
+    End Sub
+
+    <Test>
+    Public Sub RemovedSupportTakesItsSettlementLoadsAndJoints()
+        Dim beam As SBCBeam = BeamTests.EIBeam("6 6 6")
+        beam.setSupportDeflections("2 10")
+        beam.removeSupport(1)
+        Assert.AreEqual(0.01, beam.supportArray(1).forcedDeflection)
+        beam = BeamTests.EIBeam("6 6 6")
+        beam.AddDistributedLoad("10", False)
+        beam.addJoint("15")
+        beam.removeSupport(3)
+        Assert.AreEqual(12, beam.loadArray(0).EndPosition, 0.000001)
+        Assert.AreEqual(0, beam.nJoints)
+    End Sub
+
+    <TestCase(True, New Double() {3, 9})>
+    <TestCase(False, New Double() {3, 10, 16})>
+    Public Sub JointsFollowSupportAndSpanEdits(ByVal removeFirstSupport As Boolean, ByVal joints() As Double)
+        Dim beam As SBCBeam = BeamTests.EIBeam("6 6 6 6 6 6")
+        beam.addJoint("3 9 15")
+        If removeFirstSupport Then beam.removeSupport(0) Else beam.changeSpanLength(1, 1)
+        Assert.AreEqual(joints, beam.JointPositionsArray.Take(beam.nJoints).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' An EI-only beam keeps its joint in the element's EI; "Ta bort alla" after a fixed end has
+    ''' moved the joint must leave a beam that calculates as one without joints.
+    ''' </summary>
+    <Test>
+    Public Sub RemovingAllJointsLeavesNoHinge()
+        Dim beam As SBCBeam = BeamTests.EIBeam("6 6")
+        Dim plain As SBCBeam = BeamTests.EIBeam("6 6")
+        beam.addJoint("3")
+        For Each b As SBCBeam In {beam, plain}
+            b.AddDistributedLoad("10", False)
+            b.SetFixedSupportLeft(True)
+        Next
+        For i As Integer = 0 To beam.nJoints
+            beam.RemoveJointAtPosition(beam.JointPositionsArray(i))
+        Next
+        beam.nJoints = 0
+        beam.Calculate(False)
+        Assert.AreEqual(BeamTests.MaxMoment(plain), BeamTests.MaxMoment(beam), 1)
+    End Sub
+
+    Private Shared Sub AddCategory(ByVal beam As SBCBeam, ByVal category As String, ByVal subCategory As String)
+        Dim cat As New SBCEuroCodeLoadCategory
+        If category = "Egentyngd" Then cat.SetSelfWeight(1.0) Else cat.SetCategory(category, subCategory)
+        cat.LoadStartCoordinate = 0
+        cat.LoadEndCoordinate = beam.totalLength
+        cat.LoadWidthAtStart = 1
+        cat.LoadWidthAtEnd = 1
+        cat.LoadWidth = 1
+        beam.eurocodeLoad.addCategory(cat)
+    End Sub
+
+    ''' <summary>
+    ''' What the main window's CalculateBeam does with Eurocode loads.
+    ''' </summary>
+    Private Shared Sub CalculateEurocode(ByVal beam As SBCBeam)
+        Dim nLoadCategories As Integer = beam.eurocodeLoad.nLoadCategories
+        beam.eurocodeLoad.nLoadCombinations = 0
+        beam.eurocodeLoad.SetQd_Kvasipermanent()
+        beam.eurocodeLoad.SetQd_UltimatLimitState(beam.SafetyClass)
+        beam.eurocodeLoad.SetQd_ServiceLimitState()
+        beam.ResetForLoadCombinationCalculations()
+        beam.eurocodeLoad.nLoadCategories = 0
+        For iComb As Integer = 0 To beam.eurocodeLoad.nLoadCombinations - 1
+            Dim comb As SBCEurocodeLoadArray = beam.eurocodeLoad.EuroLoadCombinationsArray(iComb)
+            Dim kvasi As Boolean = comb.LoadCaseDecription = "Kvasipermanent"
+            beam.CreateLoadFromLoadCombination(comb)
+            beam.ServiceLimitstate = comb.ServiceLimitState And Not kvasi
+            beam.Calculate(False)
+            If kvasi Then beam.UpdateDimValForKvasiPermanentLoadCompination() Else beam.UpdateDimValInLoadCombinationCalculations()
+        Next
+        beam.nLoads = 0
+        beam.PutDimValFromLoadCombinationCalculationsToBeamForPlotting()
+        beam.eurocodeLoad.nLoadCategories = nLoadCategories
+    End Sub
+
+    ''' <summary>
+    ''' Self-weight 1 kN/m and six imposed loads on 6 + 6 m: the smallest combination at the middle
+    ''' support is self-weight alone in service, 1.25 · 1 · 6 = 7.5 kN.
+    ''' </summary>
+    <Test>
+    Public Sub ManyEurocodeCategoriesCalculate()
+        Dim beam As SBCBeam = BeamTests.EIBeam("6 6")
+        AddCategory(beam, "Egentyngd", "")
+        For Each subCategory As String In {"A1", "B", "C1", "C2", "C3", "C4"}
+            AddCategory(beam, "Nyttig last", subCategory)
+        Next
+        CalculateEurocode(beam)
+        Assert.AreEqual(7, beam.eurocodeLoad.nLoadCategories)
+        Assert.AreEqual(7500, beam.supportArray(1).minSupportReactionVertikal, 20)
+    End Sub
+
+End Class
