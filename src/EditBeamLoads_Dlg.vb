@@ -69,7 +69,7 @@ Public Class EditBeamLoads_Dlg
         ' they have no meaning for these loads.
         If Beam.nLoads > 0 Then
             BeamHasECLoad = False
-            Beam.hasEuroCodeLoad = True
+            Beam.hasEuroCodeLoad = False
             ListboxHeader_Lable.Text = "Lasttyp       Fri/Bunden            Startläge    Slutläge    Startlast     Slutlast"
             GroupBox2.Visible = False
             GroupBox1.Visible = False

@@ -164,10 +164,8 @@ Public Class EurocodeLoad_Dlg
             psi_1_TextBox.Text = EuroCodeLoadCat.psi_1
             psi_2_TextBox.Text = EuroCodeLoadCat.psi_2
         End If
-        ' CDbl throws on empty or non-numeric text. It parses with the current culture's decimal
-        ' separator. This product has no shape coefficient; the TextChanged handlers below include
-        ' it.
-        Q_tot_TextBox.Text = CDbl(q_kar_TextBox.Text) * CDbl(LoadWidth_TextBox.Text)
+        ' This product has no shape coefficient; the TextChanged handlers below include it.
+        Q_tot_TextBox.Text = Utility.strToDouble(q_kar_TextBox.Text) * Utility.strToDouble(LoadWidth_TextBox.Text)
     End Sub
 
     Public Sub SetBeamlength(ByVal bl As Double)
@@ -205,17 +203,16 @@ Public Class EurocodeLoad_Dlg
             shapeCoefficient_TextBox.Text = 1.0
 
             ' This must come after the boxes above are filled. The selection runs the category
-            ' handler, which calls CDbl on q_kar and LoadWidth and would throw on empty text.
+            ' handler, which reads q_kar and LoadWidth.
             LoadCategory_Combo.SelectedItem = "Egentyngd"
         End If
     End Sub
 
     Private Sub LoadWidth_TextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadWidth_TextBox.TextChanged
 
-        ' Q_tot = q_kar × LoadWidth × shapeCoefficient. Example: 2.0 × 1.0 × 0.8 = 1.6 kN/m. Only
-        ' empty text falls back to 0; non-numeric text reaches CDbl and throws.
+        ' Q_tot = q_kar × LoadWidth × shapeCoefficient. Example: 2.0 × 1.0 × 0.8 = 1.6 kN/m.
         If q_kar_TextBox.Text <> "" And LoadWidth_TextBox.Text <> "" And shapeCoefficient_TextBox.Text <> "" Then
-            Q_tot_TextBox.Text = CDbl(q_kar_TextBox.Text) * CDbl(LoadWidth_TextBox.Text) * CDbl(shapeCoefficient_TextBox.Text)
+            Q_tot_TextBox.Text = Utility.strToDouble(q_kar_TextBox.Text) * Utility.strToDouble(LoadWidth_TextBox.Text) * Utility.strToDouble(shapeCoefficient_TextBox.Text)
         Else
             Q_tot_TextBox.Text = 0.0
         End If
@@ -223,7 +220,7 @@ Public Class EurocodeLoad_Dlg
 
     Private Sub q_kar_TextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles q_kar_TextBox.TextChanged
         If q_kar_TextBox.Text <> "" And LoadWidth_TextBox.Text <> "" And shapeCoefficient_TextBox.Text <> "" Then
-            Q_tot_TextBox.Text = CDbl(q_kar_TextBox.Text) * CDbl(LoadWidth_TextBox.Text) * CDbl(shapeCoefficient_TextBox.Text)
+            Q_tot_TextBox.Text = Utility.strToDouble(q_kar_TextBox.Text) * Utility.strToDouble(LoadWidth_TextBox.Text) * Utility.strToDouble(shapeCoefficient_TextBox.Text)
         Else
             Q_tot_TextBox.Text = 0.0
         End If
@@ -289,7 +286,7 @@ Public Class EurocodeLoad_Dlg
 
     Private Sub shapeCoefficient_TextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles shapeCoefficient_TextBox.TextChanged
         If q_kar_TextBox.Text <> "" And LoadWidth_TextBox.Text <> "" And shapeCoefficient_TextBox.Text <> "" Then
-            Q_tot_TextBox.Text = CDbl(q_kar_TextBox.Text) * CDbl(LoadWidth_TextBox.Text) * CDbl(shapeCoefficient_TextBox.Text)
+            Q_tot_TextBox.Text = Utility.strToDouble(q_kar_TextBox.Text) * Utility.strToDouble(LoadWidth_TextBox.Text) * Utility.strToDouble(shapeCoefficient_TextBox.Text)
         Else
             Q_tot_TextBox.Text = 0.0
         End If
@@ -396,8 +393,9 @@ Public Class EurocodeLoad_Dlg
     End Sub
 
     ''' <summary>
-    ''' The argument must equal one item text exactly, or no subcategory is selected and SetCategory
-    ''' is not called. Clearing first keeps the list from growing when the category is picked again.
+    ''' The argument is an item text or its start, such as the code "B" that a saved load holds;
+    ''' otherwise no subcategory is selected and SetCategory is not called. Clearing first keeps the
+    ''' list from growing when the category is picked again.
     ''' </summary>
     Public Sub LoadForm_NyttigLast(ByVal SubCategoryval As String)
         SubCategory_ComboBox.Items.Clear()
@@ -420,7 +418,7 @@ Public Class EurocodeLoad_Dlg
         SubCat_Label.Text = "Typ av nyttig last"
         SubCat_Label.Visible = True
         SubCategory_ComboBox.Visible = True
-        SubCategory_ComboBox.SelectedItem = SubCategoryval
+        SubCategory_ComboBox.SelectedIndex = SubCategory_ComboBox.FindString(SubCategoryval)
         ' This runs after the handler fired by the line above. SelectedSubCategory therefore ends
         ' up holding the full item text, not the short code the handler stored.
         SelectedSubCategory = SubCategory_ComboBox.SelectedItem

@@ -1912,35 +1912,35 @@ L0:     Resume Next
                             count = a_sting_line.IndexOf("//")
                             a_sting_line = a_sting_line.Remove(count)
                         End If
-                        Me.ProjectName = a_sting_line
+                        Me.ProjectName = a_sting_line.Trim
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
                         If a_sting_line.Contains("//") Then
                             count = a_sting_line.IndexOf("//")
                             a_sting_line = a_sting_line.Remove(count)
                         End If
-                        Me.Description = a_sting_line
+                        Me.Description = a_sting_line.Trim
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
                         If a_sting_line.Contains("//") Then
                             count = a_sting_line.IndexOf("//")
                             a_sting_line = a_sting_line.Remove(count)
                         End If
-                        Me.Littera = a_sting_line
+                        Me.Littera = a_sting_line.Trim
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
                         If a_sting_line.Contains("//") Then
                             count = a_sting_line.IndexOf("//")
                             a_sting_line = a_sting_line.Remove(count)
                         End If
-                        Me.performedBy = a_sting_line
+                        Me.performedBy = a_sting_line.Trim
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
                         If a_sting_line.Contains("//") Then
                             count = a_sting_line.IndexOf("//")
                             a_sting_line = a_sting_line.Remove(count)
                         End If
-                        Me.checkedBy = a_sting_line
+                        Me.checkedBy = a_sting_line.Trim
 
                     End If
                     ' Reads the Supports
@@ -1997,6 +1997,7 @@ L0:     Resume Next
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
                         Me.eurocodeLoad.ReversibleLimitState = a_sting_line
+                        Me.hasEuroCodeLoad = True
                         For i = 0 To nLoadCategories - 1
                             masterloadCategory = New SBCEuroCodeLoadCategory
                             iResult = masterloadCategory.ReadData(objReader, data_row_number)
@@ -2041,6 +2042,12 @@ L0:     Resume Next
                         element.ReadData(objReader, data_row_number)
                         Me.SetTimberElement(element, -1, -1)
                         Material = "Timber"
+                    End If
+                    If (a_sting_line.Contains("-EI")) Then
+                        Dim element As New SBCElement()
+                        element.SetEI(objReader.ReadLine())
+                        data_row_number += 1
+                        Me.SetElement(element, -1, -1)
                     End If
 
                     ' read the next line of data
@@ -2262,6 +2269,9 @@ L0:     Resume Next
                     Dim xsection As String = Me.ElementArray(0).GetSection.GetXSection
                     objwriter.WriteLine(xsection)
                     objwriter.Write(Me.ElementArray(0).GetSection.Load_Parrallel_to_Height)
+                Else
+                    objwriter.WriteLine("-EI")
+                    objwriter.Write(Me.ElementArray(0).GetEI)
                 End If
                 objwriter.Close()
 

@@ -315,21 +315,22 @@ Public Class SBCEuroCodeLoadCategory
     End Sub
 
     ''' <summary>
-    ''' Writes two or three lines depending on the category, and ReadData must read them back in the
+    ''' Writes two to four lines depending on the category, and ReadData must read them back in the
     ''' same order. A category not listed writes only the name line and the coordinate line. Numbers
     ''' are written with the current culture's decimal separator and read back the same way, so the
     ''' file only reads back under the same separator.
     ''' </summary>
     Public Sub WriteData(ByVal sw As System.IO.StreamWriter)
         sw.WriteLine(CategoryName)
-        ' This space starts the following line. The reader skips empty tokens and strips spaces
-        ' from the sub category, so the space does no harm there.
+        ' This space starts the following line. The reader skips empty tokens, strips spaces from
+        ' the sub category and drops it from an own load's name, so the space does no harm there.
         sw.Write(" ")
         If CategoryName = "Egentyngd" Then
             sw.Write(q_kar)
             sw.Write(" ")
             sw.WriteLine(" // q_kar")
         ElseIf CategoryName = "Egen last" Then
+            sw.WriteLine(SubCategoryName)
             sw.WriteLine(CategoryDescription)
             sw.Write(q_kar)
             sw.Write(" ")
@@ -339,7 +340,9 @@ Public Class SBCEuroCodeLoadCategory
             sw.Write(" ")
             sw.Write(psi_2)
             sw.Write(" ")
-            sw.WriteLine(" // q_kar, psi0, psi1, psi2")
+            sw.Write(If(FreeLoad, "1", "0"))
+            sw.Write(" ")
+            sw.WriteLine(" // q_kar, psi0, psi1, psi2, 0=bounded, 1= free load")
 
         ElseIf CategoryName = "Nyttig last" Then
             sw.WriteLine(SubCategoryName)
@@ -404,6 +407,9 @@ Skip1:      If iCount <> 1 Then
 
         ElseIf CategoryName = "Egen last" Then
             'Egen last!
+            tmpStr = sr.ReadLine 'Name, after the leading space
+            Row = Row + 1
+            SubCategoryName = tmpStr.Substring(1)
             tmpStr = sr.ReadLine 'Description
             Row = Row + 1
             CategoryDescription = tmpStr
@@ -425,10 +431,12 @@ Skip1:      If iCount <> 1 Then
                     psi_1 = StrArr(i)
                 ElseIf iCount = 4 Then
                     psi_2 = StrArr(i)
+                ElseIf iCount = 5 Then
+                    FreeLoad = CBool(StrArr(i))
                 End If
 Skip4:
             Next i
-Skip3:      If iCount <> 4 Then
+Skip3:      If iCount <> 5 Then
                 Return Row
             End If
 
