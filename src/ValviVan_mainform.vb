@@ -1960,4 +1960,246 @@ Public Class ValviVan_mainform
     Private Sub AvkortningToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AvkortningToolStripMenuItem.Click
 
     End Sub
+
+    ''' <summary>
+    ''' reDraw paints the beam, its loads and diagrams into a bitmap shown by PictureBox, which is made
+    ''' to cover the whole client area under the other controls, so the clicks it forwards arrive in
+    ''' the form's coordinates. Under Mono, Paint is not raised again while the picture covers the
+    ''' form, so the menus are brought up to date here as well.
+    ''' </summary>
+    Public Sub reDraw()
+        If ClientSize.Width < 1 Or ClientSize.Height < 1 Then Exit Sub
+        PictureBox.SetBounds(0, 0, ClientSize.Width, ClientSize.Height)
+        myBitmap = New Bitmap(ClientSize.Width, ClientSize.Height)
+        myGrahpic = Graphics.FromImage(myBitmap)
+        If bkgndColor.IsEmpty Then myGrahpic.Clear(BackColor) Else myGrahpic.Clear(bkgndColor)
+        Dim f As Font = If(userFont, Font)
+        DrawBeam(myGrahpic, f)
+        If Beam IsNot Nothing Then
+            If Beam.nSupports > 1 Then myGrahpic.DrawString(ResultText(), f, Brushes.Black, sideMargin, ClientSize.Height - 2 * f.GetHeight(myGrahpic) - 2)
+            Me.EnableDisableToolstripMenus()
+        End If
+        myGrahpic.Dispose()
+        If PictureBox.Image IsNot Nothing Then PictureBox.Image.Dispose()
+        PictureBox.Image = myBitmap
+    End Sub
+
+    ''' <summary>
+    ''' DrawBeam draws the picture in client coordinates for both the screen and the printer. The
+    ''' beam runs from sideMargin to Width - sideMargin; x on screen is sideMargin + (position -
+    ''' extraElemntsOnLeftSide * dx) * xScale, the same mapping the right click uses. It sets the
+    ''' support and span-label positions that ValviVan_mainform_MouseClick tests.
+    ''' </summary>
+    Private Sub DrawBeam(ByVal g As Graphics, ByVal f As Font)
+        Dim lineH As Single = f.GetHeight(g)
+        Dim pen As New Pen(Color.Black)
+        g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        If Beam Is Nothing Then Exit Sub
+        Dim x0 As Double = Beam.extraElemntsOnLeftSide * Beam.dx
+        Dim L As Double = (Beam.endElementIndex - Beam.startElementIndex) * Beam.dx
+        If Beam.nSupports < 2 Or L <= 0 Then Exit Sub
+        xScale = (Width - 2 * sideMargin) / L
+        Dim sx As Func(Of Double, Single) = Function(pos) CSng(sideMargin + (pos - x0) * xScale)
+        Dim xEnd As Single = sx(x0 + L)
+        Dim bottom As Single = ClientSize.Height - 2 * lineH - 6
+        SpanLengthTextPosition_Y = topPosBeam + 25
+        Dim calculated As Boolean = Beam.maxShearForce > 0
+
+        If PlotGrid_CheckBox.Checked Then
+            For m As Integer = 0 To Int(L)
+                g.DrawLine(Pens.LightGray, sx(x0 + m), topPosBeam, sx(x0 + m), bottom)
+            Next
+            For y As Integer = topPosDiagrams Mod 25 To bottom Step 25
+                If y > SpanLengthTextPosition_Y + 2 * lineH Then g.DrawLine(Pens.LightGray, sideMargin, y, xEnd, y)
+            Next
+        End If
+
+        ' The beam, its joints and the supports: a triangle for a simple support, a hatched wall for a
+        ' fixed end, nothing at a console's free end. A fixed end's stub support is not drawn.
+        g.DrawLine(New Pen(Color.Black, 3), sideMargin, topPosBeam, xEnd, topPosBeam)
+        For i = 0 To Beam.nJoints - 1
+            g.FillEllipse(Brushes.White, sx(Beam.JointPositionsArray(i)) - 4, topPosBeam - 4, 8, 8)
+            g.DrawEllipse(pen, sx(Beam.JointPositionsArray(i)) - 4, topPosBeam - 4, 8, 8)
+        Next
+        For i = 0 To Beam.nSupports - 1
+            Dim x As Single = sx(Beam.supportArray(i).position)
+            If (i = 0 And Beam.hasFixedSupportLeft) Or (i = Beam.nSupports - 1 And Beam.hasFixedSupportRight) Then Continue For
+            Dim consoleEnd As Boolean = (i = 0 And Beam.hasConsoleLeft) Or (i = Beam.nSupports - 1 And Beam.hasConsoleRight)
+            If consoleEnd Then
+                x = If(i = 0, sideMargin, xEnd)
+            ElseIf (i = 1 And Beam.hasFixedSupportLeft) Or (i = Beam.nSupports - 2 And Beam.hasFixedSupportRight) Then
+                Dim side As Integer = If(i = 1 And Beam.hasFixedSupportLeft, -1, 1)
+                g.DrawLine(pen, x, topPosBeam - 15, x, topPosBeam + 15)
+                For k As Integer = -15 To 10 Step 5
+                    g.DrawLine(pen, x, topPosBeam + k, x + 6 * side, topPosBeam + k + 5)
+                Next
+            Else
+                g.DrawPolygon(pen, New PointF() {New PointF(x, topPosBeam), New PointF(x - 7, topPosBeam + 12), New PointF(x + 7, topPosBeam + 12)})
+            End If
+            SupportScreenPosition_X(i) = x
+            If calculated And Not consoleEnd Then
+                ' A fixed end carries its stub support's reaction as well.
+                Dim j As Integer = If(i = 1 And Beam.hasFixedSupportLeft, 0, If(i = Beam.nSupports - 2 And Beam.hasFixedSupportRight, Beam.nSupports - 1, i))
+                Dim Rmax As Double = Beam.supportArray(i).maxSupportReactionVertikal + If(j <> i, Beam.supportArray(j).maxSupportReactionVertikal, 0)
+                Dim Rmin As Double = Beam.supportArray(i).minSupportReactionVertikal + If(j <> i, Beam.supportArray(j).minSupportReactionVertikal, 0)
+                Dim R As String = "R" & (i + CInt(Beam.hasFixedSupportLeft)) & " = " & Math.Round(Rmax / 1000, 1) & If(Math.Abs(Rmax - Rmin) > 50, "/" & Math.Round(Rmin / 1000, 1), "") & " kN"
+                g.DrawString(R, f, Brushes.Black, x - g.MeasureString(R, f).Width / 2, SpanLengthTextPosition_Y + lineH + 2)
+            End If
+        Next
+
+        ' Span labels under the dimension line, showing a span as the edit box does: a console is half
+        ' the stored distance. A fixed end's stub span gets none and cannot be clicked.
+        g.DrawLine(pen, sideMargin, SpanLengthTextPosition_Y - 3, xEnd, SpanLengthTextPosition_Y - 3)
+        For i = 0 To Beam.nSupports - 2
+            If (i = 0 And Beam.hasFixedSupportLeft) Or (i = Beam.nSupports - 2 And Beam.hasFixedSupportRight) Then
+                SpanLengthTextPosition_X(i) = -1000
+                Continue For
+            End If
+            Dim span As Double = Beam.supportArray(i + 1).position - Beam.supportArray(i).position
+            If (i = 0 And Beam.hasConsoleLeft) Or (i = Beam.nSupports - 2 And Beam.hasConsoleRight) Then span = span / 2
+            SpanLengthTextPosition_X(i) = (SupportScreenPosition_X(i) + SupportScreenPosition_X(i + 1)) / 2 - 20
+            g.DrawLine(pen, SupportScreenPosition_X(i + 1), SpanLengthTextPosition_Y - 7, SupportScreenPosition_X(i + 1), SpanLengthTextPosition_Y + 1)
+            g.DrawString(Math.Round(span, 3).ToString & " m", f, Brushes.Black, SpanLengthTextPosition_X(i), SpanLengthTextPosition_Y)
+        Next
+
+        ' Loads above the beam: distributed loads (bound blue, free orange) up to the menu, point loads
+        ' and moments as arrows, Eurocode load categories as labelled bands.
+        Dim room As Single = topPosBeam - MenuStrip1.Bottom - lineH - 8
+        Dim maxQ As Double = 0
+        For i = 0 To Beam.nLoads - 1
+            If Beam.loadArray(i).LoadType = 1 Then maxQ = Math.Max(maxQ, Math.Max(Math.Abs(Beam.loadArray(i).StartLoad), Math.Abs(Beam.loadArray(i).EndLoad)))
+        Next
+        loadScale = room / Math.Max(maxQ, 1)
+        Dim arrow As New Pen(Color.Black, 2) With {.CustomEndCap = New Drawing2D.AdjustableArrowCap(4, 4)}
+        For i = 0 To Beam.nLoads - 1
+            Dim ld As SBCLoad = Beam.loadArray(i)
+            Dim x1 As Single = sx(ld.StartPosition), x2 As Single = sx(ld.EndPosition)
+            Dim y1 As Single = topPosBeam - 2 - ld.StartLoad * loadScale, y2 As Single = topPosBeam - 2 - ld.EndLoad * loadScale
+            Select Case ld.LoadType
+                Case 1
+                    Dim c As Color = If(ld.isaFreeLoad, Color.Orange, Color.SteelBlue)
+                    g.FillPolygon(New SolidBrush(Color.FromArgb(90, c)), New PointF() {New PointF(x1, topPosBeam - 2), New PointF(x1, y1), New PointF(x2, y2), New PointF(x2, topPosBeam - 2)})
+                    g.DrawLine(New Pen(c), x1, y1, x2, y2)
+                    g.DrawString(LoadText(ld), f, Brushes.Black, x1, Math.Min(y1, y2) - lineH)
+                Case 2
+                    g.DrawLine(arrow, x1, topPosBeam - 40, x1, topPosBeam - 3)
+                    g.DrawString(LoadText(ld), f, Brushes.Black, x1 + 2, topPosBeam - 40)
+                Case 3
+                    g.DrawArc(arrow, x1 - 12, topPosBeam - 12, 24, 24, 200, 280)
+                    g.DrawString(LoadText(ld), f, Brushes.Black, x1 + 12, topPosBeam - 12 - lineH)
+            End Select
+        Next
+        For i = 0 To Beam.eurocodeLoad.nLoadCategories - 1
+            Dim cat As SBCEuroCodeLoadCategory = Beam.eurocodeLoad.loadCategoriesArray(i)
+            Dim rowH As Single = Math.Min(lineH + 2, room / Beam.eurocodeLoad.nLoadCategories)
+            Dim band As New RectangleF(sx(cat.LoadStartCoordinate), topPosBeam - 2 - (i + 1) * rowH, sx(cat.LoadEndCoordinate) - sx(cat.LoadStartCoordinate), rowH - 1)
+            g.FillRectangle(New SolidBrush(Color.FromArgb(90, If(cat.FreeLoad, Color.Orange, Color.SteelBlue))), band)
+            g.DrawString(cat.CategoryName & " " & cat.SubCategoryName & "  " & cat.q_kar & " kN/m2", f, Brushes.Black, band.Location)
+        Next
+
+        ' The diagrams below: the envelopes of moment (positive down), shear and deflection (down) as
+        ' the M, V and y boxes select, and for concrete the number of bars and I.
+        Dim a As Single = Math.Max(10, Math.Min(topPosDiagrams - SpanLengthTextPosition_Y - 3 * lineH, bottom - topPosDiagrams - lineH))
+        Dim el() As SBCElement = Beam.ElementArray
+        Dim maxAbs As Func(Of Func(Of SBCElement, Double), Double) = Function(v) Math.Max(1.0E-9, Enumerable.Range(Beam.startElementIndex, Beam.endElementIndex - Beam.startElementIndex + 1).Max(Function(i) Math.Abs(v(el(i)))))
+        g.DrawLine(pen, sideMargin, topPosDiagrams, xEnd, topPosDiagrams)
+        If PlotMoment_CheckBox.Checked Then
+            momentScale = a / Math.Max(maxAbs(Function(e) e.maxMoment), maxAbs(Function(e) e.minMoment))
+            DrawEnvelope(g, f, Color.Blue, momentScale, 0.001, " kNm", Function(e) e.maxMoment)
+            DrawEnvelope(g, f, Color.Blue, momentScale, 0.001, " kNm", Function(e) e.minMoment)
+        End If
+        If PlotShearforce_CheckBox.Checked Then
+            shearScale = a / Math.Max(maxAbs(Function(e) e.maxShearForce), maxAbs(Function(e) e.minShearForce))
+            DrawEnvelope(g, f, Color.Red, -shearScale, 0.001, " kN", Function(e) e.maxShearForce)
+            DrawEnvelope(g, f, Color.Red, -shearScale, 0.001, " kN", Function(e) e.minShearForce)
+        End If
+        If PlotDeflection_CheckBox.Checked Then
+            deflectionScale = a / Math.Max(maxAbs(Function(e) e.maxDeflection), maxAbs(Function(e) e.minDeflection))
+            DrawEnvelope(g, f, Color.Green, deflectionScale, 1000, " mm", Function(e) e.maxDeflection)
+            DrawEnvelope(g, f, Color.Green, deflectionScale, 1000, " mm", Function(e) e.minDeflection)
+        End If
+        If Beam.Material = "Concrete" AndAlso el(Beam.startElementIndex).GetConcreteElement() IsNot Nothing Then
+            If PlotnBars_CheckBox.Checked Then
+                dimScale = a / Math.Max(maxAbs(Function(e) e.GetConcreteElement().nBottomReinforcementBars), maxAbs(Function(e) e.GetConcreteElement().nTopReinforcementBars))
+                DrawEnvelope(g, f, Color.DarkOrange, dimScale, 1, " st UK", Function(e) e.GetConcreteElement().nBottomReinforcementBars)
+                DrawEnvelope(g, f, Color.DarkOrange, -dimScale, 1, " st ÖK", Function(e) e.GetConcreteElement().nTopReinforcementBars)
+            End If
+            If PlotI_CheckBox.Checked Then DrawEnvelope(g, f, Color.Brown, -a / maxAbs(Function(e) e.GetConcreteElement().GetI()), 1000000.0, " e-6 m^4", Function(e) e.GetConcreteElement().GetI())
+        End If
+
+        ' The lead texts of a right click, the curtailment leader and the key results.
+        If plotLeadText Then
+            g.DrawLine(Pens.Gray, textPosX, topPosBeam, textPosX, bottom)
+            Dim lead As String = String.Join(vbCrLf, New String() {leadTextXpos, leadTextMax, leadTextMin, leadTextBTG}.Where(Function(t) t <> ""))
+            g.DrawString(lead, f, Brushes.Black, Math.Min(textPosX + 4, Width - sideMargin - g.MeasureString(lead, f).Width), textPosY)
+        End If
+        If CurtailmentLeader >= 0 Then
+            g.DrawLine(New Pen(Color.DarkViolet) With {.DashStyle = Drawing2D.DashStyle.Dash}, sx(x0 + CurtailmentLeader), topPosBeam, sx(x0 + CurtailmentLeader), bottom)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' DrawEnvelope draws one envelope v over the beam's elements at topPosDiagrams + v * scale and
+    ''' writes its largest value, times factor, in unit.
+    ''' </summary>
+    Private Sub DrawEnvelope(ByVal g As Graphics, ByVal f As Font, ByVal c As Color, ByVal scale As Double, ByVal factor As Double, ByVal unit As String, ByVal v As Func(Of SBCElement, Double))
+        Dim pts As New List(Of PointF)
+        Dim iMax As Integer = Beam.startElementIndex
+        For i = Beam.startElementIndex To Beam.endElementIndex
+            pts.Add(New PointF(sideMargin + (i - Beam.extraElemntsOnLeftSide) * Beam.dx * xScale, topPosDiagrams + v(Beam.ElementArray(i)) * scale))
+            If Math.Abs(v(Beam.ElementArray(i))) > Math.Abs(v(Beam.ElementArray(iMax))) Then iMax = i
+        Next
+        g.DrawLines(New Pen(c), pts.ToArray())
+        Dim p As PointF = pts(iMax - Beam.startElementIndex)
+        Dim text As String = Math.Round(v(Beam.ElementArray(iMax)) * factor, 1) & unit
+        ' Diagrams drawn upwards (negative scale) are labelled left of their extreme, the others right.
+        If scale < 0 Then p.X -= g.MeasureString(text, f).Width
+        If p.Y < topPosDiagrams Then p.Y -= f.GetHeight(g)
+        If v(Beam.ElementArray(iMax)) <> 0 Then g.DrawString(text, f, New SolidBrush(c), p)
+    End Sub
+
+    ''' <summary>
+    ''' A load's value in kN/m, kN or kNm as typed, both ends of a varying distributed load.
+    ''' </summary>
+    Private Function LoadText(ByVal ld As SBCLoad) As String
+        Return ld.StartLoad / 1000 & If(ld.EndLoad = ld.StartLoad, "", " - " & ld.EndLoad / 1000) & Choose(ld.LoadType, " kN/m", " kN", " kNm")
+    End Function
+
+    ''' <summary>
+    ''' The beam's material and section and its key results, for the picture and the print.
+    ''' </summary>
+    Private Function ResultText() As String
+        Dim s As String = Beam.BeamMaterial & "  " & Beam.BeamSection & vbCrLf
+        s &= "Mmax = " & Math.Round(Beam.maxMoment / 1000, 1) & " kNm   Vmax = " & Math.Round(Beam.maxShearForce / 1000, 1) & " kN   ymax = " & Math.Round(Beam.maxDeflection * 1000, 1) & " mm"
+        If Beam.MaxMomentResistance > 0 Then s &= "   MRd = " & Math.Round(Beam.MaxMomentResistance / 1000, 1) & " kNm   VRd = " & Math.Round(Beam.MaxShearResistance / 1000, 1) & " kN   U = " & Math.Round(Beam.MaxUtilizationRatio, 2)
+        Return s
+    End Function
+
+    ''' <summary>
+    ''' document_PrintPage prints the picture of reDraw fitted to the upper half of the page, then the
+    ''' project data, the loads and the results.
+    ''' </summary>
+    Friend Sub document_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        ' Mono prints text drawn in the default unit (1/100 inch) at 100/72 of its place; in points
+        ' text and lines agree, so the page is drawn in points.
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim r As New RectangleF(e.MarginBounds.X * 0.72F, e.MarginBounds.Y * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
+        Dim s As Single = Math.Min(r.Width / Width, r.Height / 2 / ClientSize.Height)
+        e.Graphics.TranslateTransform(r.Left, r.Top)
+        e.Graphics.ScaleTransform(s, s)
+        ' The picture's text is enlarged so that it prints at about the size of the text below.
+        DrawBeam(e.Graphics, New Font(If(userFont, Font).FontFamily, If(userFont, Font).SizeInPoints * 0.9F / s))
+        e.Graphics.ResetTransform()
+        If Beam Is Nothing Then Exit Sub
+
+        Dim text As String = "Projekt: " & Beam.ProjectName & vbCrLf & "Ärende: " & Beam.Description & vbCrLf & "Littera: " & Beam.Littera & vbCrLf & "Utfärdad av: " & Beam.performedBy & vbCrLf & "Kontrollerad av: " & Beam.checkedBy & vbCrLf & vbCrLf
+        If Beam.eurocodeLoad.nLoadCategories > 0 Then text &= Beam.PrintECLoads() & vbCrLf
+        For i = 0 To Beam.nLoads - 1
+            Dim ld As SBCLoad = Beam.loadArray(i)
+            text &= Choose(ld.LoadType, "Linjelast", "Punktlast", "Punktmoment") & If(ld.isaFreeLoad, " (fri)", " (bunden)") & vbTab & LoadText(ld) & vbTab & "x = " & ld.StartPosition - Beam.ConsoleLeft & If(ld.LoadType = 1, " - " & ld.EndPosition - Beam.ConsoleLeft, "") & " m" & vbCrLf
+        Next
+        Dim sf As New StringFormat
+        sf.SetTabStops(0, New Single() {120})
+        e.Graphics.DrawString(text & vbCrLf & ResultText(), If(userFont, Font), Brushes.Black, New RectangleF(r.Left, r.Top + ClientSize.Height * s + 20, r.Width, r.Height / 2 - 20), sf)
+    End Sub
 End Class
