@@ -34,7 +34,7 @@ Public Class Curtailment_dlg
         ShowPosition()
     End Sub
 
-    Private Sub Position_TrackBar_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Position_TrackBar.Scroll
+    Private Sub Position_TrackBar_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Position_TrackBar.ValueChanged
         ShowPosition()
     End Sub
 

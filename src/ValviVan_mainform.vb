@@ -238,7 +238,7 @@ Public Class ValviVan_mainform
             ' invalid
         End If
         If licenseValid = False Then
-            MessageBox.Show("Licensen för pogrammet gäller inte längre/nKontakta xxxxxxxxx")
+            MessageBox.Show("Licensen för pogrammet gäller inte längre" & vbCrLf & "Kontakta xxxxxxxxx")
             ' Closing here ends the form during Load, so nothing after the licence check runs on
             ' an expired licence.
             Me.Close()
@@ -554,7 +554,7 @@ Public Class ValviVan_mainform
                         End If
                     End If
                 ElseIf e.Y > SpanLengthTextPosition_Y And e.Y < SpanLengthTextPosition_Y + 20 Then
-                    For i = 0 To Beam.nSupports - 1
+                    For i = 0 To Beam.nSupports - 2
                         If e.X > SpanLengthTextPosition_X(i) And e.X < SpanLengthTextPosition_X(i) + 40 Then
                             SupportBeingEdited = i + 1
 
@@ -665,7 +665,16 @@ Public Class ValviVan_mainform
         dlg.Input_Textbox.Focus()
 
         If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
+            ' As in the span edit, the checked ends are switched off for the new spans and on again.
+            If KonsolHögerToolStripMenuItem.Checked Then Beam.SetConsoleRight(False)
+            If KonsolVänsterToolStripMenuItem.Checked Then Beam.SetConsoleLeft(False)
+            If FastInspHögerToolStripMenuItem.Checked Then Beam.SetFixedSupportRight(False)
+            If FastInspVänsterToolStripMenuItem.Checked Then Beam.SetFixedSupportLeft(False)
             Beam.setNewSupports(dlg.Input_Textbox.Text, False)
+            If KonsolHögerToolStripMenuItem.Checked Then Beam.SetConsoleRight(True)
+            If KonsolVänsterToolStripMenuItem.Checked Then Beam.SetConsoleLeft(True)
+            If FastInspHögerToolStripMenuItem.Checked Then Beam.SetFixedSupportRight(True)
+            If FastInspVänsterToolStripMenuItem.Checked Then Beam.SetFixedSupportLeft(True)
             Beam.isSaved = False
             Me.CalculateBeam()
         End If
@@ -791,6 +800,10 @@ Public Class ValviVan_mainform
                 SteelMaterial = Beam.ElementArray(0).GetSteelMaterial
             ElseIf Material = "Concrete" Then
                 ConcreteMaterial = Beam.ElementArray(0).GetConcreteElement().GetConcreteMaterial()
+                ConcreteSection = Beam.ElementArray(0).GetConcreteElement().GetConcreteSection()
+                TopReinforcementMaterial = Beam.ElementArray(0).GetConcreteElement().GetTopReinforcementMaterial()
+                BottomReinforcementMaterial = Beam.ElementArray(0).GetConcreteElement().GetBottomReinforcementMaterial()
+                StirrupReinforcementMaterial = Beam.ElementArray(0).GetConcreteElement().GetStirrupReinforcementMaterial()
             End If
 
             reDraw()
@@ -822,10 +835,8 @@ Public Class ValviVan_mainform
                 textPosX = sideMargin + Beam.totalLength * xScale
             End If
 
-            ' The element under the lead text is recomputed from the clamped x position.
-            Dim i As Short = CShort(((textPosX - sideMargin) / xScale) / Beam.dx)
-            leadTextMax = "M= " & Math.Round(Beam.ElementArray(i).minMoment, 2).ToString & "  V= " & Math.Round(Beam.ElementArray(i).maxShearForce, 2).ToString & "  y= " & Math.Round(Beam.ElementArray(i).minDeflection * 1000, 1).ToString
-            leadTextMin = "M= " & Math.Round(Beam.ElementArray(i).maxMoment, 2).ToString & "  V= " & Math.Round(Beam.ElementArray(i).minShearForce, 2).ToString & "  y= " & Math.Round(Beam.ElementArray(i).maxDeflection * 1000, 1).ToString
+            ' The lead text at the clamped x position is the one a right click there shows.
+            ValviVan_mainform_MouseClick(sender, New MouseEventArgs(MouseButtons.Right, 1, textPosX, textPosY - 10, 0))
 
         End If
     End Sub
@@ -907,6 +918,11 @@ Public Class ValviVan_mainform
 
             KonsolHögerToolStripMenuItem.Checked = Beam.hasConsoleRight
             KonsolVänsterToolStripMenuItem.Checked = Beam.hasConsoleLeft
+            FastInspHögerToolStripMenuItem.Checked = Beam.hasFixedSupportRight
+            FastInspVänsterToolStripMenuItem.Checked = Beam.hasFixedSupportLeft
+            SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
+            SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
+            SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
 
             If Beam.Material = "Concrete" Then
                 Material = "Concrete"

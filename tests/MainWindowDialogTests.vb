@@ -62,3 +62,169 @@ Public Class MainWindowDialogTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The main window behind the licence check: constructed, not shown, given its beam as Load does.
+''' </summary>
+<TestFixture>
+Public Class MainWindowTests
+
+    Public Shared Function MainWindow(ByVal beam As SBCBeam) As ValviVan_mainform
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-us")
+        Dim f As New ValviVan_mainform
+        f.Beam = beam
+        f.sideMargin = 100
+        f.topPosBeam = f.Height * 0.2
+        f.topPosDiagrams = f.Height * 0.65
+        f.CurtailmentLeader = -1.0
+        f.SK3ToolStripMenuItem.Checked = True
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Runs one of the window's private handlers as its event would.
+    ''' </summary>
+    Public Shared Sub Handle(ByVal f As ValviVan_mainform, ByVal handler As String, ByVal e As EventArgs)
+        Try
+            GetType(ValviVan_mainform).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f, e})
+        Catch ex As Reflection.TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Sub
+
+    Public Shared Function Field(ByVal f As ValviVan_mainform, ByVal name As String) As Object
+        Return GetType(ValviVan_mainform).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    Public Shared Function ConcreteBeam(ByVal spans As String) As SBCBeam
+        Dim beam As SBCBeam = BeamTests.SpanBeam(spans)
+        Dim el As New SBCConcreteElement
+        Dim c As New SBCConcreteMaterial
+        c.setGrade("C30/37")
+        el.SetConcreteMaterial(c)
+        Dim bars() As SBCReinforcementMaterial = {New SBCReinforcementMaterial, New SBCReinforcementMaterial, New SBCReinforcementMaterial}
+        For Each r As SBCReinforcementMaterial In bars
+            r.setGrade("B500B")
+            r.Diameter = 0.016
+        Next
+        el.SetTopReinforcementMaterial(bars(0))
+        el.SetBottomReinforcementMaterial(bars(1))
+        el.SetStirrupReinforcementMaterial(bars(2))
+        Dim sec As New SBCConcreteSection
+        sec.Height = 0.5
+        el.SetConcreteSection(sec)
+        beam.Material = "Concrete"
+        beam.SetConcreteElement(el, -1, -1)
+        Return beam
+    End Function
+
+    Private Shared Function LoadedBeam(ByVal spans As String) As SBCBeam
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        beam.AddDistributedLoad("10", False)
+        beam.Calculate(False)
+        Return beam
+    End Function
+
+    <Test>
+    Public Sub CurtailmentMarksThePositionLookedAt()
+        Dim f As ValviVan_mainform = MainWindow(LoadedBeam("6"))
+        Dim leader As Double
+        Dim shown As String = ""
+        MainWindowDialogTests.WhenShown(Of Curtailment_dlg)(Sub(d)
+                                                                d.d_TextBox.Text = "450"
+                                                                d.Calculate_Button.PerformClick()
+                                                                d.Position_TrackBar.Value = d.Position_TrackBar.Maximum \ 2
+                                                                leader = f.CurtailmentLeader
+                                                                shown = d.Bottom_Label.Text
+                                                                d.OK_Button.PerformClick()
+                                                            End Sub)
+        f.DragkraftsbehovToolStripMenuItem.PerformClick()
+        Assert.AreEqual(3.0, leader, 0.01)
+        ' M / 0.9d at mid span with no shear: 45 kNm / (0.9 · 0.45 m)
+        StringAssert.Contains("111.1 kN", shown)
+        Assert.AreEqual(-1.0, f.CurtailmentLeader)
+    End Sub
+
+    <Test>
+    Public Sub ClickLeftOfTheSpanLabelsOpensNoEdit()
+        Dim f As ValviVan_mainform = MainWindow(LoadedBeam("6 6"))
+        Dim labels() As Integer = Field(f, "SpanLengthTextPosition_X")
+        labels(0) = 300
+        labels(1) = 600
+        Dim y As Integer = f.topPosBeam + 40
+        GetType(ValviVan_mainform).GetField("SpanLengthTextPosition_Y", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, y)
+        Handle(f, "ValviVan_mainform_MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 20, y + 5, 0))
+        Assert.IsFalse(Field(f, "ScreenInputTextBoxIsOpen"))
+    End Sub
+
+    <Test>
+    Public Sub ArrowKeysShowWhatARightClickShows()
+        Dim f As ValviVan_mainform = MainWindow(LoadedBeam("2 6"))
+        Handle(f, "KonsolVänsterToolStripMenuItem_Click", EventArgs.Empty)
+        f.Beam.Calculate(False)
+        f.xScale = (f.Width - 2 * f.sideMargin) / f.Beam.totalLength
+        Handle(f, "ValviVan_mainform_MouseClick", New MouseEventArgs(MouseButtons.Right, 1, 400, f.topPosBeam, 0))
+        Dim clicked() As String = {f.leadTextMax, f.leadTextMin}
+        Handle(f, "ValviVan_mainform_KeyDown", New KeyEventArgs(Keys.H))
+        Handle(f, "ValviVan_mainform_KeyDown", New KeyEventArgs(Keys.V))
+        Assert.AreEqual(clicked, {f.leadTextMax, f.leadTextMin})
+    End Sub
+
+    ''' <summary>
+    ''' A concrete beam with a fixed left end, saved as a file (with its default safety class 3).
+    ''' </summary>
+    Private Shared Function SavedBeam(ByVal path As String) As String
+        Dim beam As SBCBeam = ConcreteBeam("6")
+        beam.SetFixedSupportLeft(True)
+        beam.WriteData(path, 0)
+        Return path
+    End Function
+
+    <Test>
+    Public Sub OpenSyncsTheFixedEndAndSafetyClassTicks()
+        Dim f As ValviVan_mainform = MainWindow(New SBCBeam)
+        f.SK1ToolStripMenuItem.Checked = True
+        f.SK3ToolStripMenuItem.Checked = False
+        Dim path As String = SavedBeam(IO.Path.GetTempFileName())
+        MainWindowDialogTests.WhenShown(Of Form)(Sub(d)
+                                                     d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                                     d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                                 End Sub)
+        f.ÖppnaToolStripMenuItem.PerformClick()
+        Assert.IsTrue(f.FastInspVänsterToolStripMenuItem.Checked)
+        Assert.AreEqual({False, False, True}, {f.SK1ToolStripMenuItem.Checked, f.SK2ToolStripMenuItem.Checked, f.SK3ToolStripMenuItem.Checked})
+    End Sub
+
+    <Test>
+    Public Sub EnterRestoresTheConcreteSectionAndBars()
+        Dim f As ValviVan_mainform = MainWindow(New SBCBeam)
+        Dim dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Dim cwd As String = Environment.CurrentDirectory
+        SavedBeam(IO.Path.Combine(dir, "Autosaved0.sbb"))
+        IO.File.WriteAllText(IO.Path.Combine(dir, "AutoSavedCounter"), "0")
+        Environment.CurrentDirectory = dir
+        Try
+            Handle(f, "ValviVan_mainform_KeyDown", New KeyEventArgs(Keys.Enter))
+        Finally
+            Environment.CurrentDirectory = cwd
+        End Try
+        Assert.AreEqual(0.5, Field(f, "ConcreteSection").Height)
+        Assert.AreEqual(0.016, CDbl(Field(f, "TopReinforcementMaterial").Diameter), 0.0001)
+    End Sub
+
+    <Test>
+    Public Sub NewSpansKeepTheConsole()
+        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam("2 6"))
+        Handle(f, "KonsolVänsterToolStripMenuItem_Click", EventArgs.Empty)
+        f.Beam.AddDistributedLoad("10", False)
+        MainWindowDialogTests.WhenShown(Of GenericInput_dlg)(Sub(d)
+                                                                 d.Input_Textbox.Text = "6 6"
+                                                                 d.OK_Button.PerformClick()
+                                                             End Sub)
+        f.NyaSpännvidderToolStripMenuItem.PerformClick()
+        ' The 6 m console carries 10 kN/m: -10 · 6² / 2 kNm over its support.
+        Dim b As SBCBeam = f.Beam
+        Assert.AreEqual(-180000, Enumerable.Range(b.startElementIndex, b.endElementIndex - b.startElementIndex).Min(Function(i) b.ElementArray(i).minMoment), 200)
+    End Sub
+
+End Class
