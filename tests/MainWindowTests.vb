@@ -2,45 +2,34 @@
 ''' The main window's picture: reDraw and document_PrintPage, behind the licence check.
 ''' </summary>
 <TestFixture>
-Public Class MainWindowTests
+Public Class MainWindowPictureTests
 
-    ''' <summary>
-    ''' The main window, not shown, given a calculated beam as Load gives it its beam, and clicked
-    ''' as the user clicks it.
-    ''' </summary>
-    Private Class MainWindow
-        Inherits ValviVan_mainform
+    Private Shared Function CalculatedWindow(ByVal spans As String) As ValviVan_mainform
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        beam.AddDistributedLoad("10", False)
+        beam.Calculate(False)
+        Return MainWindowTests.MainWindow(beam)
+    End Function
 
-        Public Sub New(ByVal spans As String)
-            Beam = BeamTests.EIBeam(spans)
-            Beam.AddDistributedLoad("10", False)
-            Beam.Calculate(False)
-            sideMargin = 100
-            topPosBeam = Height * 0.2
-            topPosDiagrams = Height * 0.65
-            CurtailmentLeader = -1.0
-        End Sub
-
-        Public Sub ClickAt(ByVal x As Double, ByVal y As Integer)
-            OnMouseClick(New MouseEventArgs(MouseButtons.Left, 1, CInt(x), y, 0))
-        End Sub
-    End Class
+    Private Shared Sub ClickAt(ByVal form As ValviVan_mainform, ByVal x As Double, ByVal y As Integer)
+        MainWindowTests.Handle(form, "ValviVan_mainform_MouseClick", New MouseEventArgs(MouseButtons.Left, 1, CInt(x), y, 0))
+    End Sub
 
     <Test>
     Public Sub ClicksFindTheSupportsAndSpanLabelsThatReDrawPlaced()
-        Using form As New MainWindow("6 6")
+        Using form As ValviVan_mainform = CalculatedWindow("6 6")
             form.reDraw()
             Assert.AreEqual(New Rectangle(Point.Empty, form.ClientSize), form.PictureBox.Bounds)
             Assert.AreEqual(form.Width - 2 * form.sideMargin, 12 * form.xScale, 0.001)
 
             ' The middle support opens the box over the first span's label.
-            form.ClickAt(form.sideMargin + 6 * form.xScale, form.topPosBeam)
+            ClickAt(form, form.sideMargin + 6 * form.xScale, form.topPosBeam)
             Assert.AreEqual("6", form.ScreenInputTextBox.Text)
             Assert.AreEqual(form.sideMargin + 3 * form.xScale - 20, form.ScreenInputTextBox.Left, 1)
             Dim labelRow As Integer = form.ScreenInputTextBox.Top
-            form.ClickAt(0, 0)
+            ClickAt(form, 0, 0)
 
-            form.ClickAt(form.sideMargin + 9 * form.xScale, labelRow + 5)
+            ClickAt(form, form.sideMargin + 9 * form.xScale, labelRow + 5)
             Assert.AreEqual("6", form.ScreenInputTextBox.Text)
             Assert.AreEqual(form.sideMargin + 9 * form.xScale - 20, form.ScreenInputTextBox.Left, 1)
         End Using
@@ -62,7 +51,7 @@ Public Class MainWindowTests
     <Test>
     Public Sub PrintsThePictureAndThenTheProjectData()
         ' A page of 8.5 x 11 inches at 72 dpi, so that a pixel is a point.
-        Using form As New MainWindow("6 6"), page As New Bitmap(612, 792)
+        Using form As ValviVan_mainform = CalculatedWindow("6 6"), page As New Bitmap(612, 792)
             page.SetResolution(72, 72)
             Using g As Graphics = Graphics.FromImage(page)
                 g.Clear(Color.White)
