@@ -124,29 +124,6 @@ Public Class BeamCalculationTests
         beam.eurocodeLoad.addCategory(cat)
     End Sub
 
-    ''' <summary>
-    ''' What the main window's CalculateBeam does with Eurocode loads.
-    ''' </summary>
-    Private Shared Sub CalculateEurocode(ByVal beam As SBCBeam)
-        Dim nLoadCategories As Integer = beam.eurocodeLoad.nLoadCategories
-        beam.eurocodeLoad.nLoadCombinations = 0
-        beam.eurocodeLoad.SetQd_Kvasipermanent()
-        beam.eurocodeLoad.SetQd_UltimatLimitState(beam.SafetyClass)
-        beam.eurocodeLoad.SetQd_ServiceLimitState()
-        beam.ResetForLoadCombinationCalculations()
-        beam.eurocodeLoad.nLoadCategories = 0
-        For iComb As Integer = 0 To beam.eurocodeLoad.nLoadCombinations - 1
-            Dim comb As SBCEurocodeLoadArray = beam.eurocodeLoad.EuroLoadCombinationsArray(iComb)
-            Dim kvasi As Boolean = comb.LoadCaseDecription = "Kvasipermanent"
-            beam.CreateLoadFromLoadCombination(comb)
-            beam.ServiceLimitstate = comb.ServiceLimitState And Not kvasi
-            beam.Calculate(False)
-            If kvasi Then beam.UpdateDimValForKvasiPermanentLoadCompination() Else beam.UpdateDimValInLoadCombinationCalculations()
-        Next
-        beam.nLoads = 0
-        beam.PutDimValFromLoadCombinationCalculationsToBeamForPlotting()
-        beam.eurocodeLoad.nLoadCategories = nLoadCategories
-    End Sub
 
     ''' <summary>
     ''' Self-weight 1 kN/m and six imposed loads on 6 + 6 m: the smallest combination at the middle
@@ -159,7 +136,7 @@ Public Class BeamCalculationTests
         For Each subCategory As String In {"A1", "B", "C1", "C2", "C3", "C4"}
             AddCategory(beam, "Nyttig last", subCategory)
         Next
-        CalculateEurocode(beam)
+        MainWindowTests.CalculateBeam(beam)
         Assert.AreEqual(7, beam.eurocodeLoad.nLoadCategories)
         Assert.AreEqual(7500, beam.supportArray(1).minSupportReactionVertikal, 20)
     End Sub

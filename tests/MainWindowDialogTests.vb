@@ -92,6 +92,15 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Calculates the beam as Beräkna does, through the window's CalculateBeam.
+    ''' </summary>
+    Public Shared Sub CalculateBeam(ByVal beam As SBCBeam)
+        Using f As ValviVan_mainform = MainWindow(beam)
+            GetType(ValviVan_mainform).GetMethod("CalculateBeam", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+        End Using
+    End Sub
+
     Public Shared Function Field(ByVal f As ValviVan_mainform, ByVal name As String) As Object
         Return GetType(ValviVan_mainform).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
     End Function
