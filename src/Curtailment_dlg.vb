@@ -5,14 +5,14 @@
 ''' </summary>
 Public Class Curtailment_dlg
     Private Beam As SBCBeam
-    Private OwnerForm As Object
+    Private OwnerForm As ValviVan_mainform
     Dim Utility As New SBCUtilities
 
     Public Sub setBeam(ByVal b As SBCBeam)
         Beam = b
     End Sub
 
-    Public Sub setOwnerForm(ByVal f As Object)
+    Public Sub setOwnerForm(ByVal f As ValviVan_mainform)
         OwnerForm = f
     End Sub
 

@@ -1264,14 +1264,14 @@ Public Class SBCBeam
                 qs(temp) = shear_forces_in_the_beam(0, temp) 'No Load case
                 Me.ElementArray(temp).maxShearForce = Math.Max(qs(temp), Me.ElementArray(temp).maxShearForce)
                 Me.ElementArray(temp).minShearForce = Math.Min(qs(temp), Me.ElementArray(temp).minShearForce)
-                ' OFs and UFs are the moment over the lever arm 0.9·d (d in mm, hence /1000) plus
+                ' OFs and UFs are the moment over the lever arm 0.9·d (d in m, as the concrete element keeps it) plus
                 ' half the shear over tan(CrackIncl), with CrackIncl in degrees. OFs uses the
-                ' negated moment. Example: moment 100000, d 450 mm, shear 200000 and 45 degrees
+                ' negated moment. Example: moment 100000, d 0.45 m, shear 200000 and 45 degrees
                 ' give UFs = 100000 / 0.405 + 200000 / 2 ≈ 346914.
-                OFs = -1.0 * mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                OFs = -1.0 * mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                 Me.ElementArray(temp).maxOFs = Math.Max(OFs, Me.ElementArray(temp).maxOFs)
 
-                UFs = mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                UFs = mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                 Me.ElementArray(temp).maxUFs = Math.Max(UFs, Me.ElementArray(temp).maxUFs)
 
                 nd(temp) = basic_deflections(0, temp)
@@ -1286,10 +1286,10 @@ Public Class SBCBeam
                     qs(temp) = (shear_forces_in_the_beam(0, temp) + shear_forces_in_the_beam(j1, temp))
                     Me.ElementArray(temp).maxShearForce = Math.Max(qs(temp), Me.ElementArray(temp).maxShearForce)
                     Me.ElementArray(temp).minShearForce = Math.Min(qs(temp), Me.ElementArray(temp).minShearForce)
-                    OFs = -1.0 * mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                    OFs = -1.0 * mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                     Me.ElementArray(temp).maxOFs = Math.Max(OFs, Me.ElementArray(temp).maxOFs)
 
-                    UFs = mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                    UFs = mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                     Me.ElementArray(temp).maxUFs = Math.Max(UFs, Me.ElementArray(temp).maxUFs)
                     nd(temp) = basic_deflections(0, temp) + basic_deflections(j1, temp)
                     Me.ElementArray(temp).maxDeflection = Math.Max(nd(temp), Me.ElementArray(temp).maxDeflection)
@@ -1304,10 +1304,10 @@ Public Class SBCBeam
                         qs(temp) += shear_forces_in_the_beam(j2, temp)
                         Me.ElementArray(temp).maxShearForce = Math.Max(qs(temp), Me.ElementArray(temp).maxShearForce)
                         Me.ElementArray(temp).minShearForce = Math.Min(qs(temp), Me.ElementArray(temp).minShearForce)
-                        OFs = -1.0 * mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        OFs = -1.0 * mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxOFs = Math.Max(OFs, Me.ElementArray(temp).maxOFs)
 
-                        UFs = mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        UFs = mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxUFs = Math.Max(UFs, Me.ElementArray(temp).maxUFs)
                         nd(temp) += basic_deflections(j2, temp)
                         Me.ElementArray(temp).maxDeflection = Math.Max(nd(temp), Me.ElementArray(temp).maxDeflection)
@@ -1322,10 +1322,10 @@ Public Class SBCBeam
                         qs(temp) = (shear_forces_in_the_beam(0, temp) + shear_forces_in_the_beam(j1, temp) + shear_forces_in_the_beam(j2, temp))
                         Me.ElementArray(temp).maxShearForce = Math.Max(qs(temp), Me.ElementArray(temp).maxShearForce)
                         Me.ElementArray(temp).minShearForce = Math.Min(qs(temp), Me.ElementArray(temp).minShearForce)
-                        OFs = -1.0 * mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        OFs = -1.0 * mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxOFs = Math.Max(OFs, Me.ElementArray(temp).maxOFs)
 
-                        UFs = mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        UFs = mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxUFs = Math.Max(UFs, Me.ElementArray(temp).maxUFs)
                         nd(temp) = (basic_deflections(0, temp) + basic_deflections(j1, temp) + basic_deflections(j2, temp))
                         Me.ElementArray(temp).maxDeflection = Math.Max(nd(temp), Me.ElementArray(temp).maxDeflection)
@@ -1344,10 +1344,10 @@ Public Class SBCBeam
                         qs(temp) += shear_forces_in_the_beam(j2, temp)
                         Me.ElementArray(temp).maxShearForce = Math.Max(qs(temp), Me.ElementArray(temp).maxShearForce)
                         Me.ElementArray(temp).minShearForce = Math.Min(qs(temp), Me.ElementArray(temp).minShearForce)
-                        OFs = -1.0 * mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        OFs = -1.0 * mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxOFs = Math.Max(OFs, Me.ElementArray(temp).maxOFs)
 
-                        UFs = mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        UFs = mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxUFs = Math.Max(UFs, Me.ElementArray(temp).maxUFs)
                         nd(temp) += basic_deflections(j2, temp)
                         Me.ElementArray(temp).maxDeflection = Math.Max(nd(temp), Me.ElementArray(temp).maxDeflection)
@@ -1364,10 +1364,10 @@ Public Class SBCBeam
                         qs(temp) = shear_forces_in_the_beam(0, temp) + shear_forces_in_the_beam(j1, temp) + shear_forces_in_the_beam(j2, temp)
                         Me.ElementArray(temp).maxShearForce = Math.Max(qs(temp), Me.ElementArray(temp).maxShearForce)
                         Me.ElementArray(temp).minShearForce = Math.Min(qs(temp), Me.ElementArray(temp).minShearForce)
-                        OFs = -1.0 * mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        OFs = -1.0 * mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxOFs = Math.Max(OFs, Me.ElementArray(temp).maxOFs)
 
-                        UFs = mt(temp) / (0.9 * (Me.ElementArray(temp).d / 1000)) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
+                        UFs = mt(temp) / (0.9 * Me.ElementArray(temp).d) + Math.Abs(qs(temp)) / (2.0 * Math.Tan(Me.ElementArray(temp).CrackIncl / 180 * Math.PI))
                         Me.ElementArray(temp).maxUFs = Math.Max(UFs, Me.ElementArray(temp).maxUFs)
                         nd(temp) = basic_deflections(0, temp) + basic_deflections(j1, temp) + basic_deflections(j2, temp)
                         Me.ElementArray(temp).maxDeflection = Math.Max(nd(temp), Me.ElementArray(temp).maxDeflection)
@@ -2672,7 +2672,7 @@ L0:     Resume Next
         Dim i As Integer
         For i = 0 To Me.nElements
             ' Overrides d and CrackIncl on every element, then recalculates.
-            Me.ElementArray(i).d = dind
+            Me.ElementArray(i).d = dind / 1000 ' mm to m
             Me.ElementArray(i).CrackIncl = ci
         Next
         Calculate()

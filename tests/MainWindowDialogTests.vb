@@ -134,9 +134,19 @@ Public Class MainWindowTests
         Return beam
     End Function
 
-    <Test>
-    Public Sub CurtailmentMarksThePositionLookedAt()
-        Dim f As ValviVan_mainform = MainWindow(LoadedBeam("6"))
+    ''' <summary>
+    ''' M / 0.9d at mid span with no shear: 45 kNm over 0.9 · 0.45 m, and on concrete over the
+    ''' concrete element's own d, 0.5 m less cover and half a bar, 0.447 m.
+    ''' </summary>
+    <TestCase(False, "111.1 kN")>
+    <TestCase(True, "111.9 kN")>
+    Public Sub CurtailmentMarksThePositionLookedAt(ByVal concrete As Boolean, ByVal force As String)
+        Dim beam As SBCBeam = If(concrete, ConcreteBeam("6"), LoadedBeam("6"))
+        If concrete Then
+            beam.AddDistributedLoad("10", False)
+            MainWindowTests.CalculateBeam(beam)
+        End If
+        Dim f As ValviVan_mainform = MainWindow(beam)
         Dim leader As Double
         Dim shown As String = ""
         MainWindowDialogTests.WhenShown(Of Curtailment_dlg)(Sub(d)
@@ -149,8 +159,7 @@ Public Class MainWindowTests
                                                             End Sub)
         f.DragkraftsbehovToolStripMenuItem.PerformClick()
         Assert.AreEqual(3.0, leader, 0.01)
-        ' M / 0.9d at mid span with no shear: 45 kNm / (0.9 · 0.45 m)
-        StringAssert.Contains("111.1 kN", shown)
+        StringAssert.Contains("behov " & force, shown)
         Assert.AreEqual(-1.0, f.CurtailmentLeader)
     End Sub
 
