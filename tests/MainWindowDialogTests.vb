@@ -204,6 +204,8 @@ Public Class MainWindowTests
         f.SK1ToolStripMenuItem.Checked = True
         f.SK3ToolStripMenuItem.Checked = False
         Dim path As String = SavedBeam(IO.Path.GetTempFileName())
+        ' Mono's file dialog falls back to the desktop folder, which a new machine does not have.
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", IO.Path.GetTempPath())
         MainWindowDialogTests.WhenShown(Of Form)(Sub(d)
                                                      d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
                                                      d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
