@@ -584,7 +584,7 @@ Public Class SBCBeam
         sa = Split(s, " ")
 
         sa = Split(s, " ")
-        ns = sa.Length / 2   'number of settlements
+        ns = sa.Length \ 2   'number of settlements
         If (sa.Length - 2 * ns) > 0 Then
             MsgBox("Support settlement must be given in pairs, support and setting. Last value is skipped")
         End If
@@ -895,6 +895,8 @@ Public Class SBCBeam
             ' Justera här för utvändiga medelbjälklängder  
             loadArray(nLoads).StartPosition = Math.Min(Utility.strToDouble(sa(2)), Utility.strToDouble(sa(3))) + Me.ConsoleLeft + extraSegmentLengthLeft
             loadArray(nLoads).EndPosition = Math.Max(Utility.strToDouble(sa(2)), Utility.strToDouble(sa(3))) + Me.ConsoleLeft
+            ' The intensities follow their positions when those are typed right to left.
+            If (Utility.strToDouble(sa(2)) > Utility.strToDouble(sa(3))) Then sa = New String() {sa(1), sa(0)}
             loadArray(nLoads).StartLoad = Utility.strToDouble(sa(0)) * 1000
             loadArray(nLoads).EndLoad = Utility.strToDouble(sa(1)) * 1000
         End If
@@ -941,7 +943,7 @@ Public Class SBCBeam
         End If
 
         sa = Split(s, " ")
-        StringLength = sa.Length / 2
+        StringLength = sa.Length \ 2
 
         If ((sa.Length - 2 * StringLength) > 0) Then
             MsgBox("Loads must be given in pairs, load and distance. Last value is skipped")
@@ -1218,6 +1220,21 @@ Public Class SBCBeam
                 Next
 
             Next temp
+            ' At a fixed end the support and its stub carry a couple between them, so the end
+            ' reaction is the beam's end shear, enveloped over the free-load spans as at an inner support.
+            For s = 0 To 1
+                If ((s = 0 And hasFixedSupportLeft) Or (s = 1 And hasFixedSupportRight)) Then
+                    i = If(s = 0, 1, nSupports - 2)
+                    l = If(s = 0, startElementIndex, endElementIndex - 1)
+                    Dim sign As Double = If(s = 0, 1.0, -1.0)
+                    Me.supportArray(i).maxSupportReactionVertikal = sign * shear_forces_in_the_beam(0, l)
+                    Me.supportArray(i).minSupportReactionVertikal = sign * shear_forces_in_the_beam(0, l)
+                    For j = 1 To nSegments
+                        Me.supportArray(i).maxSupportReactionVertikal += Math.Max(0, sign * shear_forces_in_the_beam(j, l))
+                        Me.supportArray(i).minSupportReactionVertikal += Math.Min(0, sign * shear_forces_in_the_beam(j, l))
+                    Next
+                End If
+            Next
 
 
             Dim mt(nElements) As Double 'Momentets utan last
@@ -1724,7 +1741,8 @@ Public Class SBCBeam
             Return True
         End If
         ' Case 0 is all bounded loads on the whole beam. Case k > 0 is the free load of span k
-        ' only, between supports k - 1 and k. Calculate does not use the result.
+        ' only, between supports k - 1 and k; the element over an inner support belongs to the
+        ' span on its right. Calculate does not use the result.
         If (iLoadedSegment = 0) Then
             For i = 0 To nElements
                 ElementArray(i).Qd_Load = ElementArray(i).BoundedLoad
@@ -1740,7 +1758,7 @@ Public Class SBCBeam
         For i = 0 To nElements
             If (i < j1) Then
                 ElementArray(i).Qd_Load = 0
-            ElseIf (i > j2) Then
+            ElseIf (i > j2 Or (i = j2 And iLoadedSegment < nSegments)) Then
                 ElementArray(i).Qd_Load = 0
             Else
                 ElementArray(i).Qd_Load = ElementArray(i).FreeLoad
@@ -2438,10 +2456,10 @@ L0:     Resume Next
             ConsoleLeft = supportArray(1).position
             theoreticalLength += ConsoleLeft
             Me.startElementIndex = Me.extraElemntsOnLeftSide
-            Me.endElementIndex = Me.nElements + Me.extraElemntsOnLeftSide
+            Me.endElementIndex = Me.endElementIndex + Me.extraElemntsOnLeftSide
             ' ElementArray was sized 2·nElements + 1 at construction, so the added console
             ' elements must fit in that spare room.
-            Me.nElements = Me.endElementIndex
+            Me.nElements = Me.nElements + Me.extraElemntsOnLeftSide
 
             ' move loads
 
@@ -2485,7 +2503,7 @@ L0:     Resume Next
                 End If
             Next
             'Copy the values in elementArray
-            For i = Me.extraElemntsOnLeftSide To Me.endElementIndex
+            For i = Me.extraElemntsOnLeftSide To Me.nElements
                 If (Me.Material = "Concrete") Then
                     tempSGArray(i) = New SBCConcreteElement()
                     Dim tempElement As SBCElement = tempSGArray(i)
@@ -2508,7 +2526,7 @@ L0:     Resume Next
                 tempSGArray(i).SetEI(ElementArray(i - Me.extraElemntsOnLeftSide).GetEI())
             Next
             'Now data should be replaced to the class array elementArray
-            For i = 0 To Me.endElementIndex
+            For i = 0 To Me.nElements
                 ElementArray(i) = tempSGArray(i)
             Next
 
@@ -2534,16 +2552,16 @@ L0:     Resume Next
             'Create a temp elementArray
             Dim tempSGArray() As SBCElement
             ReDim tempSGArray(Me.nElements + Me.extraElemntsOnLeftSide)
-            For i = 0 To Me.endElementIndex - Me.startElementIndex
+            For i = 0 To Me.nElements - Me.startElementIndex
                 tempSGArray(i) = New SBCElement
                 tempSGArray(i).SetEI(ElementArray(i + Me.startElementIndex).GetEI())
             Next
-            For i = 0 To Me.endElementIndex - Me.startElementIndex
+            For i = 0 To Me.nElements - Me.startElementIndex
                 ElementArray(i).SetEI(tempSGArray(i).GetEI())
             Next
             Me.startElementIndex = 0
-            Me.endElementIndex = Me.nElements - Me.extraElemntsOnLeftSide
-            Me.nElements = Me.endElementIndex
+            Me.endElementIndex = Me.endElementIndex - Me.extraElemntsOnLeftSide
+            Me.nElements = Me.nElements - Me.extraElemntsOnLeftSide
             ConsoleLeft = 0
             extraElemntsOnLeftSide = 0
         End If

@@ -1473,9 +1473,9 @@ Public Class ValviVan_mainform
 
     Private Sub KonsolVänsterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KonsolVänsterToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        ' Supports minus joints must be at least 3 for a console. For example, two supports and no
-        ' joints are refused.
-        If Beam.nSupports - Beam.nJoints < 3 Then
+        ' Supports minus joints must be at least 3 for a console, not counting the free end of a
+        ' console at the other end. For example, two supports and no joints are refused.
+        If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleRight, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
             Exit Sub
 
@@ -1494,7 +1494,7 @@ Public Class ValviVan_mainform
 
     Private Sub KonsolHögerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KonsolHögerToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        If Beam.nSupports - Beam.nJoints < 3 Then
+        If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleLeft, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
             Exit Sub
         End If
@@ -2054,10 +2054,8 @@ Public Class ValviVan_mainform
             End If
             SupportScreenPosition_X(i) = x
             If calculated And Not consoleEnd Then
-                ' A fixed end carries its stub support's reaction as well.
-                Dim j As Integer = If(i = 1 And Beam.hasFixedSupportLeft, 0, If(i = Beam.nSupports - 2 And Beam.hasFixedSupportRight, Beam.nSupports - 1, i))
-                Dim Rmax As Double = Beam.supportArray(i).maxSupportReactionVertikal + If(j <> i, Beam.supportArray(j).maxSupportReactionVertikal, 0)
-                Dim Rmin As Double = Beam.supportArray(i).minSupportReactionVertikal + If(j <> i, Beam.supportArray(j).minSupportReactionVertikal, 0)
+                Dim Rmax As Double = Beam.supportArray(i).maxSupportReactionVertikal
+                Dim Rmin As Double = Beam.supportArray(i).minSupportReactionVertikal
                 Dim R As String = "R" & (i + CInt(Beam.hasFixedSupportLeft)) & " = " & Math.Round(Rmax / 1000, 1) & If(Math.Abs(Rmax - Rmin) > 50, "/" & Math.Round(Rmin / 1000, 1), "") & " kN"
                 g.DrawString(R, f, Brushes.Black, x - g.MeasureString(R, f).Width / 2, SpanLengthTextPosition_Y + lineH + 2)
             End If
@@ -2117,7 +2115,7 @@ Public Class ValviVan_mainform
         ' the M, V and y boxes select, and for concrete the number of bars and I.
         Dim a As Single = Math.Max(10, Math.Min(topPosDiagrams - SpanLengthTextPosition_Y - 3 * lineH, bottom - topPosDiagrams - lineH))
         Dim el() As SBCElement = Beam.ElementArray
-        Dim maxAbs As Func(Of Func(Of SBCElement, Double), Double) = Function(v) Math.Max(1.0E-9, Enumerable.Range(Beam.startElementIndex, Beam.endElementIndex - Beam.startElementIndex + 1).Max(Function(i) Math.Abs(v(el(i)))))
+        Dim maxAbs As Func(Of Func(Of SBCElement, Double), Double) = Function(v) Math.Max(1.0E-9, Enumerable.Range(Beam.startElementIndex, Beam.endElementIndex - Beam.startElementIndex).Max(Function(i) Math.Abs(v(el(i)))))
         g.DrawLine(pen, sideMargin, topPosDiagrams, xEnd, topPosDiagrams)
         If PlotMoment_CheckBox.Checked Then
             momentScale = a / Math.Max(maxAbs(Function(e) e.maxMoment), maxAbs(Function(e) e.minMoment))
@@ -2155,13 +2153,13 @@ Public Class ValviVan_mainform
     End Sub
 
     ''' <summary>
-    ''' DrawEnvelope draws one envelope v over the beam's elements at topPosDiagrams + v * scale and
+    ''' DrawEnvelope draws one envelope v over the beam's elements, up to its real end, at topPosDiagrams + v * scale and
     ''' writes its largest value, times factor, in unit.
     ''' </summary>
     Private Sub DrawEnvelope(ByVal g As Graphics, ByVal f As Font, ByVal c As Color, ByVal scale As Double, ByVal factor As Double, ByVal unit As String, ByVal v As Func(Of SBCElement, Double))
         Dim pts As New List(Of PointF)
         Dim iMax As Integer = Beam.startElementIndex
-        For i = Beam.startElementIndex To Beam.endElementIndex
+        For i = Beam.startElementIndex To Beam.endElementIndex - 1
             pts.Add(New PointF(sideMargin + (i - Beam.extraElemntsOnLeftSide) * Beam.dx * xScale, topPosDiagrams + v(Beam.ElementArray(i)) * scale))
             If Math.Abs(v(Beam.ElementArray(i))) > Math.Abs(v(Beam.ElementArray(iMax))) Then iMax = i
         Next

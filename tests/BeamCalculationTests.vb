@@ -46,6 +46,35 @@ Public Class BeamCalculationTests
         Assert.AreEqual(deflection, tip.minDeflection + tip.maxDeflection, 0.00005)
     End Sub
 
+    ''' <summary>
+    ''' A varying load typed right to left keeps each intensity at its position: 10 kN/m at 0
+    ''' falling to 0 at 6 m gives 20 and 10 kN. A free point load over the middle support goes to
+    ''' that support once.
+    ''' </summary>
+    <TestCase("6", "0 10 6 0", False, New Double() {20000, 10000})>
+    <TestCase("6 6", "10 6", True, New Double() {0, 10000, 0})>
+    Public Sub LoadsGiveTheirReactions(ByVal spans As String, ByVal load As String, ByVal freePointLoad As Boolean, ByVal reactions() As Double)
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        If freePointLoad Then beam.AddPointLoad(load, True) Else beam.AddDistributedLoad(load, False)
+        beam.Calculate(False)
+        Assert.AreEqual(reactions, Enumerable.Range(0, beam.nSupports).Select(Function(i) Math.Round(beam.supportArray(i).maxSupportReactionVertikal / 100) * 100).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Three values are one pair and a skipped value, as five are two pairs and one.
+    ''' </summary>
+    <Test>
+    Public Sub OddCountsSkipTheLastValue()
+        Dim beam As SBCBeam = BeamTests.EIBeam("4 3 3")
+        MainWindowDialogTests.WhenShown(Of Form)(Sub(m) m.Close())
+        beam.AddPointLoad("10 3 5", False)
+        MainWindowDialogTests.WhenShown(Of Form)(Sub(m) m.Close())
+        beam.setSupportDeflections("1 10 2")
+        Assert.AreEqual(1, beam.nLoads)
+        Assert.AreEqual(3, beam.loadArray(0).StartPosition, 0.000001)
+        Assert.AreEqual(0.01, beam.supportArray(1).forcedDeflection)
+    End Sub
+
     <TestCase("6", False, 4.2)>
     <TestCase("2 6", True, 6.0)>
     Public Sub BucklingLengthIsTakenOverTheRealSpan(ByVal spans As String, ByVal consoleLeft As Boolean, ByVal lcr As Double)

@@ -247,4 +247,54 @@ Public Class MainWindowTests
         Assert.AreEqual(-180000, Enumerable.Range(b.startElementIndex, b.endElementIndex - b.startElementIndex).Min(Function(i) b.ElementArray(i).minMoment), 200)
     End Sub
 
+    ''' <summary>
+    ''' "4 3 3" with both consoles is the 10 m beam whichever end is set first, and taking the left
+    ''' console off again leaves the beam with the right console alone.
+    ''' </summary>
+    <Test>
+    Public Sub ConsolesGiveTheSameBeamInEitherOrder()
+        Dim beams As New List(Of SBCBeam)
+        For Each order As String() In {New String() {"KonsolHöger", "KonsolVänster"}, New String() {"KonsolVänster", "KonsolHöger"}, New String() {"KonsolHöger", "KonsolVänster", "KonsolVänster"}, New String() {"KonsolHöger"}}
+            Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam("4 3 3", 1))
+            f.Beam.AddDistributedLoad("10", False)
+            For Each item As String In order
+                Handle(f, item & "ToolStripMenuItem_Click", EventArgs.Empty)
+            Next
+            beams.Add(f.Beam)
+        Next
+        Assert.AreEqual(10, (beams(0).endElementIndex - beams(0).startElementIndex) * beams(0).dx, 0.000001)
+        For k As Integer = 0 To 2 Step 2
+            Assert.AreEqual(beams(k + 1).endElementIndex - beams(k + 1).startElementIndex, beams(k).endElementIndex - beams(k).startElementIndex)
+            Assert.AreEqual(beams(k + 1).nElements, beams(k).nElements)
+            Assert.AreEqual(BeamTests.MaxDeflection(beams(k + 1)), BeamTests.MaxDeflection(beams(k)), 1)
+        Next
+    End Sub
+
+    <Test>
+    Public Sub SecondConsoleOnTwoSpansIsRefused()
+        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam("4 4"))
+        Handle(f, "KonsolVänsterToolStripMenuItem_Click", EventArgs.Empty)
+        MainWindowDialogTests.WhenShown(Of Form)(Sub(m) m.Close())
+        Handle(f, "KonsolHögerToolStripMenuItem_Click", EventArgs.Empty)
+        Assert.IsFalse(f.Beam.hasConsoleRight)
+    End Sub
+
+    ''' <summary>
+    ''' A fixed right end's reaction is the beam's end shear (a frame calculation gives 16.09 kN
+    ''' for "4 3 3", and 9.08 / 6.55 kN for "5 4" with a free 2 kN/m from 1 to 7 m), and the shear
+    ''' diagram ends there, scaled to the beam's Vmax.
+    ''' </summary>
+    <TestCase("4 3 3", "", 16090, 16090)>
+    <TestCase("5 4", "2 1 7", 9080, 6550)>
+    Public Sub FixedRightEndShowsItsReaction(ByVal spans As String, ByVal freeLoad As String, ByVal rMax As Double, ByVal rMin As Double)
+        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam(spans, 1))
+        f.Beam.AddDistributedLoad(If(freeLoad = "", "10", "5"), False)
+        If freeLoad <> "" Then f.Beam.AddDistributedLoad(freeLoad, True)
+        Handle(f, "FastInspHögerToolStripMenuItem_Click", EventArgs.Empty)
+        Dim support As SBCSupport = f.Beam.supportArray(f.Beam.nSupports - 2)
+        Assert.AreEqual(rMax, support.maxSupportReactionVertikal, 60)
+        Assert.AreEqual(rMin, support.minSupportReactionVertikal, 60)
+        Assert.AreEqual(f.Beam.maxShearForce / f.Beam.maxMoment, f.momentScale / f.shearScale, 0.01 * f.Beam.maxShearForce / f.Beam.maxMoment)
+    End Sub
+
 End Class
