@@ -390,8 +390,8 @@ Public Class ValviVan_mainform
 
         If e.Button = MouseButtons.Right Then
             If (Math.Abs(e.Y - topPosBeam)) < 2000 Then
-                If e.X > sideMargin Then
-                    If e.X < Me.Width - sideMargin Then
+                If e.X >= sideMargin Then
+                    If e.X <= Me.Width - sideMargin Then
                         If Beam.dx > 0 Then
                             ' The element index comes from the screen x. For example, with
                             ' sideMargin 100, xScale 100 px/m and dx 0.1 m, a click at x = 350 is
@@ -965,6 +965,9 @@ Public Class ValviVan_mainform
 
         dlg.ShowDialog()
         DrawAllLoadCombinations = dlg.ShowAllLoadComb
+        SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
+        SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
+        SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
 
         Me.reDraw()
         Beam.isSaved = False
@@ -1286,6 +1289,8 @@ Public Class ValviVan_mainform
             ' A beam defined only by EI has no material, so the section menu stays disabled.
             Beam.Material = ""
             Material = ""
+            Beam.BeamMaterial = ""
+            Beam.BeamSection = ""
         End If
 
         ' The beam is recalculated even when the input was cancelled.
@@ -2175,25 +2180,28 @@ Public Class ValviVan_mainform
     End Sub
 
     ''' <summary>
-    ''' A load's value in kN/m, kN or kNm as typed, both ends of a varying distributed load.
+    ''' A load's value in kN/m, kN or kNm as typed, both ends of a varying distributed load; a point
+    ''' load or moment has its start value only.
     ''' </summary>
     Private Function LoadText(ByVal ld As SBCLoad) As String
-        Return ld.StartLoad / 1000 & If(ld.EndLoad = ld.StartLoad, "", " - " & ld.EndLoad / 1000) & Choose(ld.LoadType, " kN/m", " kN", " kNm")
+        Return ld.StartLoad / 1000 & If(ld.EndLoad = ld.StartLoad Or ld.LoadType > 1, "", " - " & ld.EndLoad / 1000) & Choose(ld.LoadType, " kN/m", " kN", " kNm")
     End Function
 
     ''' <summary>
-    ''' The beam's material and section and its key results, for the picture and the print.
+    ''' The beam's material and section and its key results, for the picture and the print; for
+    ''' concrete also the largest crack width.
     ''' </summary>
     Private Function ResultText() As String
         Dim s As String = Beam.BeamMaterial & "  " & Beam.BeamSection & vbCrLf
         s &= "Mmax = " & Math.Round(Beam.maxMoment / 1000, 1) & " kNm   Vmax = " & Math.Round(Beam.maxShearForce / 1000, 1) & " kN   ymax = " & Math.Round(Beam.maxDeflection * 1000, 1) & " mm"
         If Beam.MaxMomentResistance > 0 Then s &= "   MRd = " & Math.Round(Beam.MaxMomentResistance / 1000, 1) & " kNm   VRd = " & Math.Round(Beam.MaxShearResistance / 1000, 1) & " kN   U = " & Math.Round(Beam.MaxUtilizationRatio, 2)
+        If Beam.Material = "Concrete" Then s &= "   wk = " & Math.Round(Beam.maxCrackSize_Concrete * 1000, 2) & " mm"
         Return s
     End Function
 
     ''' <summary>
-    ''' document_PrintPage prints the picture of reDraw fitted to the upper half of the page, then the
-    ''' project data, the loads and the results.
+    ''' document_PrintPage prints the picture of reDraw fitted to the upper half of the page, then in
+    ''' the rest of the page the project data, the loads and the results.
     ''' </summary>
     Friend Sub document_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         ' Mono prints text drawn in the default unit (1/100 inch) at 100/72 of its place; in points
@@ -2209,13 +2217,15 @@ Public Class ValviVan_mainform
         If Beam Is Nothing Then Exit Sub
 
         Dim text As String = "Projekt: " & Beam.ProjectName & vbCrLf & "Ärende: " & Beam.Description & vbCrLf & "Littera: " & Beam.Littera & vbCrLf & "Utfärdad av: " & Beam.performedBy & vbCrLf & "Kontrollerad av: " & Beam.checkedBy & vbCrLf & vbCrLf
-        If Beam.eurocodeLoad.nLoadCategories > 0 Then text &= Beam.PrintECLoads() & vbCrLf
+        ' PrintECLoads puts one to three tabs between its columns and a rule wider than the page: one
+        ' tab each sets the columns under the tab stops, and the rule is cut to 100 dashes.
+        If Beam.eurocodeLoad.nLoadCategories > 0 Then text &= System.Text.RegularExpressions.Regex.Replace(Beam.PrintECLoads(), "(\t)\t*|(-{100})-+", "$1$2") & vbCrLf
         For i = 0 To Beam.nLoads - 1
             Dim ld As SBCLoad = Beam.loadArray(i)
             text &= Choose(ld.LoadType, "Linjelast", "Punktlast", "Punktmoment") & If(ld.isaFreeLoad, " (fri)", " (bunden)") & vbTab & LoadText(ld) & vbTab & "x = " & ld.StartPosition - Beam.ConsoleLeft & If(ld.LoadType = 1, " - " & ld.EndPosition - Beam.ConsoleLeft, "") & " m" & vbCrLf
         Next
         Dim sf As New StringFormat
-        sf.SetTabStops(0, New Single() {120})
-        e.Graphics.DrawString(text & vbCrLf & ResultText(), If(userFont, Font), Brushes.Black, New RectangleF(r.Left, r.Top + ClientSize.Height * s + 20, r.Width, r.Height / 2 - 20), sf)
+        sf.SetTabStops(0, New Single() {135, 75, 58, 58, 65})
+        e.Graphics.DrawString(text & vbCrLf & ResultText(), If(userFont, Font), Brushes.Black, New RectangleF(r.Left, r.Top + ClientSize.Height * s + 20, r.Width, r.Height - ClientSize.Height * s - 20), sf)
     End Sub
 End Class
