@@ -115,21 +115,27 @@ Public Class ConcreteMaterial_dlg
     End Function
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' The setters throw on values out of range, and the dialog then stays open.
+        ' The setters throw on values out of range, and the dialog then stays open. The concrete
+        ' values are tried on a new material first, so the caller's material is written only when
+        ' every value is accepted.
+        Dim SetConcrete = Sub(Material As SBCConcreteMaterial)
+                              Material.setGrade(GetConcreteGrade())
+                              Material.ExposureClass.ExposureClass = ExposureClass_ComboBox.Text
+                              Material.vct = Utility.strToDouble(vct_ComboBox.Text)
+                              Material.LifeTime = CInt(LifeTime_ComboBox.Text)
+                              ' 0 leaves the cover to be worked out from the exposure class.
+                              Material.userCover_c1 = Utility.strToDouble(Cover_TextBox.Text) / 1000
+                              Material.teta_ShearCracks = Utility.strToDouble(teta_TextBox.Text)
+                          End Sub
         Try
-            ConcreteMaterial.setGrade(GetConcreteGrade())
-            ConcreteMaterial.ExposureClass.ExposureClass = ExposureClass_ComboBox.Text
-            ConcreteMaterial.vct = Utility.strToDouble(vct_ComboBox.Text)
-            ConcreteMaterial.LifeTime = CInt(LifeTime_ComboBox.Text)
-            ' 0 leaves the cover to be worked out from the exposure class.
-            ConcreteMaterial.userCover_c1 = Utility.strToDouble(Cover_TextBox.Text) / 1000
-            ConcreteMaterial.teta_ShearCracks = Utility.strToDouble(teta_TextBox.Text)
+            SetConcrete(New SBCConcreteMaterial)
             TopReinforcementMaterial.Diameter = Utility.strToDouble(TopDiameter_ComboBox.Text) / 1000
             BottomReinforcementMaterial.Diameter = Utility.strToDouble(BottomDiameter_ComboBox.Text) / 1000
             StirrupReinforcementMaterial.Diameter = Utility.strToDouble(StirrupDiameter_ComboBox.Text) / 1000
             StirrupReinforcementMaterial.alfa_Stirrup = Utility.strToDouble(alfa_TextBox.Text)
             UserDefinedMinReinforcementTop = MinReinforcement(UserDefMinReinf_Top_CheckBox, noOfMinReinfBars_Top_ComboBox, Spacing_top_txtbox, TopReinforcementMaterial)
             UserDefinedMinReinforcementBottom = MinReinforcement(UserDefMinReinf_Bottom_CheckBox, noOfMinReinfBars_Bottom_ComboBox, Spacing_bottom_txtbox, BottomReinforcementMaterial)
+            SetConcrete(ConcreteMaterial)
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Sub

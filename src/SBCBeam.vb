@@ -1987,12 +1987,17 @@ L0:     Resume Next
                         Dim iResult As Integer
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
-                        ' The safety class and limit state lines are converted as read, without
-                        ' removing a // comment, so they must be written bare, as WriteData does.
+                        ' The safety class line is converted as read, without removing a //
+                        ' comment, so it must be written bare, as WriteData does.
                         Me.SafetyClass = a_sting_line
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
-                        Me.eurocodeLoad.ReversibleLimitState = a_sting_line
+                        Me.eurocodeLoad.ReversibleLimitState = Split(a_sting_line, "//")(0)
+                        If a_sting_line.Contains("Self weight") Then
+                            a_sting_line = objReader.ReadLine()
+                            data_row_number += 1
+                            Me.eurocodeLoad.BeamSelfWeight = Split(a_sting_line, "//")(0)
+                        End If
                         Me.hasEuroCodeLoad = True
                         For i = 0 To nLoadCategories - 1
                             masterloadCategory = New SBCEuroCodeLoadCategory
@@ -2024,6 +2029,12 @@ L0:     Resume Next
                     If (a_sting_line.Contains("-CONCRETE")) Then
                         Dim element As New SBCConcreteElement()
                         element.ReadData(objReader, data_row_number)
+                        ' The stirrup angle follows in a new version; older files end before it.
+                        Dim alfa As String = objReader.ReadLine()
+                        If alfa IsNot Nothing AndAlso alfa.Contains("Stirrup angle") Then
+                            data_row_number += 1
+                            element.GetStirrupReinforcementMaterial.alfa_Stirrup = Split(alfa, "//")(0)
+                        End If
                         Me.SetConcreteElement(element, -1, -1)
                         Material = "Concrete"
                     End If
@@ -2190,7 +2201,10 @@ L0:     Resume Next
                     objwriter.Write("-EUROCODE LOADS  ")
                     objwriter.WriteLine(Me.eurocodeLoad.nLoadCategories)
                     objwriter.WriteLine(Me.SafetyClass)
-                    objwriter.WriteLine(Me.eurocodeLoad.ReversibleLimitState)
+                    objwriter.Write(Me.eurocodeLoad.ReversibleLimitState)
+                    objwriter.WriteLine("// ReversibleLimitState, Self weight on next row, new version")
+                    objwriter.Write(Me.eurocodeLoad.BeamSelfWeight)
+                    objwriter.WriteLine("// BeamSelfWeight")
                     For i = 0 To Me.eurocodeLoad.nLoadCategories - 1
                         Me.eurocodeLoad.loadCategoriesArray(i).WriteData(objwriter)
                     Next
@@ -2226,7 +2240,11 @@ L0:     Resume Next
                     objwriter.Write(Me.ElementArray(0).GetConcreteElement.GetConcreteMaterial.dmax)
                     objwriter.WriteLine("// dmax, Creep value on next row, new version")
                     objwriter.Write(Me.ElementArray(0).GetConcreteElement.GetConcreteMaterial.creepValue)
-                    objwriter.WriteLine("// creep value")
+                    objwriter.WriteLine("// creep value, Cover and teta on next rows, new version")
+                    objwriter.Write(Me.ElementArray(0).GetConcreteElement.GetConcreteMaterial.userCover_c1)
+                    objwriter.WriteLine("// Cover c1")
+                    objwriter.Write(Me.ElementArray(0).GetConcreteElement.GetConcreteMaterial.teta_ShearCracks * 180 / Math.PI)
+                    objwriter.WriteLine("// teta ShearCracks")
                     objwriter.Write(Me.ElementArray(0).GetConcreteElement.GetConcreteMaterial.ExposureClass.ExposureClass)
                     objwriter.WriteLine("// ExposureClass")
                     objwriter.Write(Me.ElementArray(0).GetConcreteElement.GetBottomReinforcementMaterial.GetMaterialType)
@@ -2245,6 +2263,8 @@ L0:     Resume Next
                     objwriter.WriteLine("// Min reinforcement Bottom")
                     objwriter.Write(Me.ElementArray(0).GetConcreteElement.userDefinedMinReinforcementArea_top)
                     objwriter.WriteLine("// Min reinforcement Top")
+                    objwriter.Write(Me.ElementArray(0).GetConcreteElement.GetStirrupReinforcementMaterial.alfa_Stirrup * 180 / Math.PI)
+                    objwriter.WriteLine("// Stirrup angle, new version")
                 ElseIf Me.Material = "Steel" Then
                     objwriter.WriteLine("-STEEL")
                     objwriter.WriteLine(Me.ElementArray(0).GetSteelMaterial.MaterialType)

@@ -951,7 +951,8 @@ Public Class SBCConcreteMaterial
 
     ''' <summary>
     ''' Reads a fixed sequence of lines: grade, vct, life time, dmax (optionally marked for creep),
-    ''' the creep value if marked, then the exposure-class block. Row is passed ByRef and gains one
+    ''' the creep value if marked (optionally marked for cover and teta), the cover in m and teta
+    ''' in degrees if marked, then the exposure-class block. Row is passed ByRef and gains one
     ''' per line read, so the caller can report the position.
     ''' </summary>
     Public Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
@@ -1018,6 +1019,8 @@ Public Class SBCConcreteMaterial
         If hasCreep Then
             s = sr.ReadLine()
             Row += 1
+            ' The creep line may in turn mark the cover and teta rows that follow it, new version.
+            Dim hasCover As Boolean = s.Contains("Cover")
 
             If s.Contains("//") Then
                 Dim i As Integer = s.IndexOf("//")
@@ -1025,6 +1028,11 @@ Public Class SBCConcreteMaterial
             End If
 
             creepValue = s
+            If hasCover Then
+                userCover_c1 = Split(sr.ReadLine(), "//")(0)
+                teta_ShearCracks = Split(sr.ReadLine(), "//")(0)
+                Row += 2
+            End If
 
         Else
             ' Without the marker, creepValue goes back to 3.0, replacing any value set earlier.

@@ -732,7 +732,7 @@ Partial Public Class SBCSteelSection
 			DecreaseSection = -1
 		End If
 	End Function
-    'Namn h b d t R [mm]: höjd, flänsbredd, livtjocklek, flänstjocklek och radie för varje storlek i SetSectionType (UNE med flänsens medeltjocklek)
+    'Namn h b d t R [mm]: höjd, flänsbredd, livtjocklek, flänstjocklek och radie för varje storlek i SetSectionType (UNE med flänstjockleken vid b/2)
     Private Shared ReadOnly Profilmått() As String = {
         "IPE80 80 46 3.8 5.2 5", "IPE100 100 55 4.1 5.7 7", "IPE120 120 64 4.4 6.3 7", "IPE140 140 73 4.7 6.9 7", "IPE160 160 82 5 7.4 9", "IPE180 180 91 5.3 8 9",
         "IPE200 200 100 5.6 8.5 12", "IPE220 220 110 5.9 9.2 12", "IPE240 240 120 6.2 9.8 15", "IPE270 270 135 6.6 10.2 15", "IPE300 300 150 7.1 10.7 15", "IPE330 330 160 7.5 11.5 18",
@@ -786,17 +786,18 @@ Partial Public Class SBCSteelSection
             Dim s() As String = Split(rad)
             h = Val(s(1)) : b = Val(s(2)) : d = Val(s(3)) : t = Val(s(4)) : R = Val(s(5))
             Dim k As Integer = If(SectionType.StartsWith("U"), 1, 2) 'hörn per fläns
-            Dim yf As Double = h / 2 - t - 0.2234 * R 'hörnens avstånd till x-axeln
+            Dim lutning As Double = If(SectionType = "UNE", If(h > 300, 0.05, 0.08), 0) 'UNE-flänsens lutning
+            t = t - lutning * d / 2 'från tjockleken vid b/2 till flänsens medeltjocklek utanför livet
+            Dim yf As Double = h / 2 - t - lutning * (b - d) / 2 - 0.2234 * R 'hörnens avstånd till x-axeln
             A = 2 * b * t + (h - 2 * t) * d + 2 * k * f * R ^ 2
             Aliv = A - 2 * b * t + (d + k * R) * t
-            Ix = (b * h ^ 3 - (b - d) * (h - 2 * t) ^ 3) / 12 + 2 * k * hörn(R, yf)
-            Zx = d * h ^ 2 / 4 + (b - d) * (h - t) * t + 2 * k * f * R ^ 2 * yf
+            Ix = (b * h ^ 3 - (b - d) * (h - 2 * t) ^ 3) / 12 + 2 * k * hörn(R, yf) - lutning ^ 2 * (b - d) ^ 3 * (h / 2 - t) / 6
+            Zx = d * h ^ 2 / 4 + (b - d) * (h - t) * t + 2 * k * f * R ^ 2 * yf - lutning ^ 2 * (b - d) ^ 3 / 12
             If k = 2 Then
                 Iy = (2 * t * b ^ 3 + (h - 2 * t) * d ^ 3) / 12 + 4 * hörn(R, d / 2 + 0.2234 * R)
                 Wy = Iy / (b / 2)
             Else
                 'U-profil: statiskt moment och tröghet kring livets baksida, UNE med flänsens lutning kring medeltjockleken
-                Dim lutning As Double = If(SectionType = "UNE", If(h > 300, 0.05, 0.08), 0)
                 e = h * d ^ 2 / 2 + t * (b ^ 2 - d ^ 2) + 2 * f * R ^ 2 * (d + 0.2234 * R) + 2 * lutning * ((b + d) / 2 * (b ^ 2 - d ^ 2) / 2 - (b ^ 3 - d ^ 3) / 3)
                 Iy = h * d ^ 3 / 3 + 2 * t * (b ^ 3 - d ^ 3) / 3 + 2 * hörn(R, d + 0.2234 * R) + 2 * lutning * ((b + d) / 2 * (b ^ 3 - d ^ 3) / 3 - (b ^ 4 - d ^ 4) / 4)
                 e = e / A 'tyngdpunktens avstånd från livets baksida

@@ -154,6 +154,34 @@ Public Class DialogTests
     End Sub
 
     ''' <summary>
+    ''' Betong on a C30/37 beam: C50/60 with θ 60 is refused on OK, and Cancel then leaves the beam
+    ''' calculating as C30/37.
+    ''' </summary>
+    <Test>
+    Public Sub CancelAfterARefusedValueLeavesTheBeam()
+        Dim beam As SBCBeam = MainWindowTests.ConcreteBeam("5")
+        beam.AddDistributedLoad("10", False)
+        MainWindowTests.CalculateBeam(beam)
+        Dim deflection As Double = BeamTests.MaxDeflection(beam)
+        Dim f As ValviVan_mainform = MainWindowTests.MainWindow(beam)
+        ' As Öppna sets it
+        GetType(ValviVan_mainform).GetField("ConcreteMaterial", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, beam.ElementArray(0).GetConcreteElement().GetConcreteMaterial())
+        MainWindowDialogTests.WhenShown(Of ConcreteMaterial_dlg)(Sub(d)
+                                                                     d.ConcreteGrade_ComboBox.SelectedItem = "C50/60"
+                                                                     d.teta_TextBox.Text = "60"
+                                                                     Dim closeMessage As EventHandler = Sub() Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(m) m.Visible AndAlso m IsNot d)?.Close()
+                                                                     AddHandler Application.Idle, closeMessage
+                                                                     d.OK_Button.PerformClick()
+                                                                     RemoveHandler Application.Idle, closeMessage
+                                                                     d.Cancel_Button.PerformClick()
+                                                                 End Sub)
+        f.BetongToolStripMenuItem.PerformClick()
+        MainWindowTests.CalculateBeam(beam)
+        Assert.AreEqual("C30/37", beam.ElementArray(0).GetConcreteElement().GetConcreteMaterial().MaterialType)
+        Assert.AreEqual(deflection, BeamTests.MaxDeflection(beam), 0.000001)
+    End Sub
+
+    ''' <summary>
     ''' Betong again on a concrete beam: the caller shows the user's minimum reinforcement as a bar
     ''' count for a beam and as a spacing for a slab, and OK gives back the same area.
     ''' </summary>

@@ -46,6 +46,20 @@ Public Class SteelSectionTests
     End Sub
 
     ''' <summary>
+    ''' UNE flanges slope and the tables give t at b/2: UNE 200 has the standard I 1910 cm4, Wel
+    ''' 191 cm3 and Wpl 228 cm3, and in S235 MRd 53.6 kNm.
+    ''' </summary>
+    <Test>
+    Public Sub UneSizeGivesStandardStrongAxisValues()
+        Dim element As SBCSteelElement = SteelBeam("UNE", "200", "S 235").ElementArray(0)
+        Dim section As SBCSteelSection = element.GetSteelSection
+        Assert.AreEqual(0.0000191, section.GetI(True), 0.0000191 * 0.01)
+        Assert.AreEqual(0.000191, section.Wel, 0.000191 * 0.01)
+        Assert.AreEqual(0.000228, section.Wpl, 0.000228 * 0.01)
+        Assert.AreEqual(53580, element.MRd, 53580 * 0.01)
+    End Sub
+
+    ''' <summary>
     ''' HEA 240 is class 2 in S355 and HEA 260 class 3, so the class must follow the new size.
     ''' </summary>
     <Test>
