@@ -1500,6 +1500,8 @@ Public Class SBCBeam
                         Me.OutOfBoundsForShearforce = True
                     End If
                 End If
+                ' A fixed right end's stub elements carry the stub's shear: U leaves them out, as Mmax and Vmax do above.
+                If (Me.hasFixedSupportRight) And ((temp + 2) * dx > Me.supportArray(Me.nSupports - 2).position) Then Continue For
                 MaxMomentResistance = Math.Max(MaxMomentResistance, Me.ElementArray(temp).MRd())
                 MaxShearResistance = Math.Max(MaxShearResistance, Me.ElementArray(temp).VRd())
                 MaxUtilizationRatio = Math.Max(MaxUtilizationRatio, Me.ElementArray(temp).U())

@@ -399,6 +399,7 @@ Public Class ValviVan_mainform
                             ' the left side. CShort rounds to the nearest element.
                             i = CShort(((e.X - sideMargin) / xScale) / Beam.dx)
                             i = i + Beam.extraElemntsOnLeftSide
+                            i = Math.Min(i, LastBeamElement())
 
                             leadTextXpos = "x = " & Math.Round((e.X - sideMargin) / xScale, 3).ToString & " m"
                             ' Moments and shear forces are divided by 1000 for kNm and kN, and
@@ -813,6 +814,9 @@ Public Class ValviVan_mainform
             KonsolVänsterToolStripMenuItem.Checked = Beam.hasConsoleLeft
             FastInspHögerToolStripMenuItem.Checked = Beam.hasFixedSupportRight
             FastInspVänsterToolStripMenuItem.Checked = Beam.hasFixedSupportLeft
+            SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
+            SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
+            SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
 
             If Beam Is Nothing Then
             Else
@@ -1479,8 +1483,9 @@ Public Class ValviVan_mainform
     Private Sub KonsolVänsterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KonsolVänsterToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
         ' Supports minus joints must be at least 3 for a console, not counting the free end of a
-        ' console at the other end. For example, two supports and no joints are refused.
-        If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleRight, 1, 0) < 3 Then
+        ' console at the other end nor the stub support of a fixed end here, which the console
+        ' replaces. For example, two supports and no joints are refused.
+        If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleRight, 1, 0) - If(Beam.hasFixedSupportLeft, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
             Exit Sub
 
@@ -1499,7 +1504,7 @@ Public Class ValviVan_mainform
 
     Private Sub KonsolHögerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KonsolHögerToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleLeft, 1, 0) < 3 Then
+        If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleLeft, 1, 0) - If(Beam.hasFixedSupportRight, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
             Exit Sub
         End If
@@ -1588,6 +1593,9 @@ Public Class ValviVan_mainform
         KonsolHögerToolStripMenuItem.Checked = False
         FastInspVänsterToolStripMenuItem.Checked = False
         FastInspHögerToolStripMenuItem.Checked = False
+        SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
+        SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
+        SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
         Me.EnableDisableToolstripMenus()
 
         Me.reDraw()
@@ -1767,6 +1775,9 @@ Public Class ValviVan_mainform
             Dim dlg As New EditBeamLoads_Dlg
             dlg.Beam = Beam
             dlg.ShowDialog()
+            SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
+            SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
+            SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
             CalculateBeam()
 
         Else
@@ -2120,7 +2131,7 @@ Public Class ValviVan_mainform
         ' the M, V and y boxes select, and for concrete the number of bars and I.
         Dim a As Single = Math.Max(10, Math.Min(topPosDiagrams - SpanLengthTextPosition_Y - 3 * lineH, bottom - topPosDiagrams - lineH))
         Dim el() As SBCElement = Beam.ElementArray
-        Dim maxAbs As Func(Of Func(Of SBCElement, Double), Double) = Function(v) Math.Max(1.0E-9, Enumerable.Range(Beam.startElementIndex, Beam.endElementIndex - Beam.startElementIndex).Max(Function(i) Math.Abs(v(el(i)))))
+        Dim maxAbs As Func(Of Func(Of SBCElement, Double), Double) = Function(v) Math.Max(1.0E-9, Enumerable.Range(Beam.startElementIndex, LastBeamElement() - Beam.startElementIndex + 1).Max(Function(i) Math.Abs(v(el(i)))))
         g.DrawLine(pen, sideMargin, topPosDiagrams, xEnd, topPosDiagrams)
         If PlotMoment_CheckBox.Checked Then
             momentScale = a / Math.Max(maxAbs(Function(e) e.maxMoment), maxAbs(Function(e) e.minMoment))
@@ -2164,7 +2175,7 @@ Public Class ValviVan_mainform
     Private Sub DrawEnvelope(ByVal g As Graphics, ByVal f As Font, ByVal c As Color, ByVal scale As Double, ByVal factor As Double, ByVal unit As String, ByVal v As Func(Of SBCElement, Double))
         Dim pts As New List(Of PointF)
         Dim iMax As Integer = Beam.startElementIndex
-        For i = Beam.startElementIndex To Beam.endElementIndex - 1
+        For i = Beam.startElementIndex To LastBeamElement()
             pts.Add(New PointF(sideMargin + (i - Beam.extraElemntsOnLeftSide) * Beam.dx * xScale, topPosDiagrams + v(Beam.ElementArray(i)) * scale))
             If Math.Abs(v(Beam.ElementArray(i))) > Math.Abs(v(Beam.ElementArray(iMax))) Then iMax = i
         Next
@@ -2176,6 +2187,14 @@ Public Class ValviVan_mainform
         If p.Y < topPosDiagrams Then p.Y -= f.GetHeight(g)
         If v(Beam.ElementArray(iMax)) <> 0 Then g.DrawString(text, f, New SolidBrush(c), p)
     End Sub
+
+    ''' <summary>
+    ''' The beam's last element: at a fixed right end the support's own element carries the stub's
+    ''' shear, so the one before it.
+    ''' </summary>
+    Private Function LastBeamElement() As Integer
+        Return Beam.endElementIndex - If(Beam.hasFixedSupportRight, 1, 0)
+    End Function
 
     ''' <summary>
     ''' A load's value in kN/m, kN or kNm as typed, both ends of a varying distributed load; a point
@@ -2216,14 +2235,31 @@ Public Class ValviVan_mainform
 
         Dim text As String = "Projekt: " & Beam.ProjectName & vbCrLf & "Ärende: " & Beam.Description & vbCrLf & "Littera: " & Beam.Littera & vbCrLf & "Utfärdad av: " & Beam.performedBy & vbCrLf & "Kontrollerad av: " & Beam.checkedBy & vbCrLf & vbCrLf
         ' PrintECLoads puts one to three tabs between its columns and a rule wider than the page: one
-        ' tab each sets the columns under the tab stops, and the rule is cut to 100 dashes.
+        ' tab each sets the columns under the tab stops, and the rule is cut to 100 dashes (and below to the table's width).
         If Beam.eurocodeLoad.nLoadCategories > 0 Then text &= System.Text.RegularExpressions.Regex.Replace(Beam.PrintECLoads(), "(\t)\t*|(-{100})-+", "$1$2") & vbCrLf
         For i = 0 To Beam.nLoads - 1
             Dim ld As SBCLoad = Beam.loadArray(i)
             text &= Choose(ld.LoadType, "Linjelast", "Punktlast", "Punktmoment") & If(ld.isaFreeLoad, " (fri)", " (bunden)") & vbTab & LoadText(ld) & vbTab & "x = " & ld.StartPosition - Beam.ConsoleLeft & If(ld.LoadType = 1, " - " & ld.EndPosition - Beam.ConsoleLeft, "") & " m" & vbCrLf
         Next
-        Dim sf As New StringFormat
-        sf.SetTabStops(0, New Single() {135, 75, 58, 58, 65})
-        e.Graphics.DrawString(text & vbCrLf & ResultText(), If(userFont, Font), Brushes.Black, New RectangleF(r.Left, r.Top + ClientSize.Height * s + 20, r.Width, r.Height - ClientSize.Height * s - 20), sf)
+        ' Each column is as wide as its widest cell, an em apart, and the rule as wide as the
+        ' table. A table wider than the page prints in a smaller size of the chosen font, so that a
+        ' row prints on one line under its headers in any font.
+        Dim f As Font = If(userFont, Font)
+        Dim sf As New StringFormat(StringFormatFlags.MeasureTrailingSpaces)
+        Dim widths(5) As Single
+        Do
+            Array.Clear(widths, 0, widths.Length)
+            For Each row As String In text.Split({vbCrLf}, StringSplitOptions.None)
+                Dim cells() As String = row.Split(vbTab)
+                For c = 0 To Math.Min(cells.Length, 6) - 1
+                    If cells.Length > 1 Then widths(c) = Math.Max(widths(c), e.Graphics.MeasureString(cells(c), f, PointF.Empty, sf).Width + f.SizeInPoints)
+                Next
+            Next
+            If widths.Sum() <= r.Width Then Exit Do
+            f = New Font(f.FontFamily, f.SizeInPoints * r.Width / widths.Sum(), f.Style)
+        Loop
+        text = text.Replace(New String("-"c, 100), New String("-"c, Math.Max(0, Int(100 * (widths.Sum() - f.SizeInPoints) / e.Graphics.MeasureString(New String("-"c, 100), f).Width))))
+        sf.SetTabStops(0, widths.Take(5).ToArray())
+        e.Graphics.DrawString(text & vbCrLf & ResultText(), f, Brushes.Black, New RectangleF(r.Left, r.Top + ClientSize.Height * s + 20, r.Width, r.Height - ClientSize.Height * s - 20), sf)
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class DialogTests
     ''' <summary>
     ''' Trä, then Profil: the timber dialogs as the main window shows them, and the beam it builds.
     ''' </summary>
-    Private Shared Function TimberBeam(ByVal spans As String, ByVal sizes() As String) As SBCBeam
+    Public Shared Function TimberBeam(ByVal spans As String, ByVal sizes() As String) As SBCBeam
         Dim materialDlg As New TimberMaterial_dlg
         materialDlg.Show()
         materialDlg.Grade_ComboBox.SelectedItem = "C24"

@@ -215,9 +215,27 @@ Public Class MainWindowTests
         Assert.AreEqual({False, False, True}, {f.SK1ToolStripMenuItem.Checked, f.SK2ToolStripMenuItem.Checked, f.SK3ToolStripMenuItem.Checked})
     End Sub
 
+    ''' <summary>
+    ''' Arkiv → Ny on a beam of safety class 1, the span dialog cancelled: the new beam's class 3 is ticked.
+    ''' </summary>
+    <Test>
+    Public Sub NewBeamTicksItsSafetyClass()
+        Dim f As ValviVan_mainform = MainWindow(New SBCBeam With {.SafetyClass = 1, .isSaved = True})
+        f.SK1ToolStripMenuItem.Checked = True
+        f.SK3ToolStripMenuItem.Checked = False
+        MainWindowDialogTests.WhenShown(Of GenericInput_dlg)(Sub(d) d.Cancel_Button.PerformClick())
+        Handle(f, "NyToolStripMenuItem_Click", EventArgs.Empty)
+        Assert.AreEqual({False, False, True}, {f.SK1ToolStripMenuItem.Checked, f.SK2ToolStripMenuItem.Checked, f.SK3ToolStripMenuItem.Checked})
+    End Sub
+
+    ''' <summary>
+    ''' Enter opens the newest autosave, a concrete beam of safety class 3, after class 1 was ticked.
+    ''' </summary>
     <Test>
     Public Sub EnterRestoresTheConcreteSectionAndBars()
         Dim f As ValviVan_mainform = MainWindow(New SBCBeam)
+        f.SK1ToolStripMenuItem.Checked = True
+        f.SK3ToolStripMenuItem.Checked = False
         Dim dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
         Dim cwd As String = Environment.CurrentDirectory
         SavedBeam(IO.Path.Combine(dir, "Autosaved0.sbb"))
@@ -230,6 +248,7 @@ Public Class MainWindowTests
         End Try
         Assert.AreEqual(0.5, Field(f, "ConcreteSection").Height)
         Assert.AreEqual(0.016, CDbl(Field(f, "TopReinforcementMaterial").Diameter), 0.0001)
+        Assert.AreEqual({False, False, True}, {f.SK1ToolStripMenuItem.Checked, f.SK2ToolStripMenuItem.Checked, f.SK3ToolStripMenuItem.Checked})
     End Sub
 
     <Test>
@@ -270,19 +289,39 @@ Public Class MainWindowTests
         Next
     End Sub
 
-    <Test>
-    Public Sub SecondConsoleOnTwoSpansIsRefused()
-        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam("4 4"))
-        Handle(f, "KonsolVänsterToolStripMenuItem_Click", EventArgs.Empty)
-        MainWindowDialogTests.WhenShown(Of Form)(Sub(m) m.Close())
-        Handle(f, "KonsolHögerToolStripMenuItem_Click", EventArgs.Empty)
-        Assert.IsFalse(f.Beam.hasConsoleRight)
+    ''' <summary>
+    ''' A console that leaves a mechanism, counting neither the other end's console tip nor the
+    ''' stub of a fixed end at its own end, is refused with a message and leaves the ends as they
+    ''' were; a console at the other end of a fixed end is allowed.
+    ''' </summary>
+    <TestCase("4 4", "KonsolVänster", "KonsolHöger", True)>
+    <TestCase("5", "FastInspHöger", "KonsolHöger", True)>
+    <TestCase("4 4", "KonsolVänster FastInspHöger", "KonsolHöger", True)>
+    <TestCase("5", "FastInspVänster", "KonsolVänster", True)>
+    <TestCase("5", "FastInspHöger", "KonsolVänster", False)>
+    Public Sub ConsoleThatGivesAMechanismIsRefused(ByVal spans As String, ByVal before As String, ByVal console As String, ByVal refused As Boolean)
+        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam(spans))
+        f.Beam.AddDistributedLoad("10", False)
+        For Each item As String In before.Split(" "c)
+            Handle(f, item & "ToolStripMenuItem_Click", EventArgs.Empty)
+        Next
+        Dim ends As Func(Of Boolean()) = Function() {f.Beam.hasConsoleLeft, f.Beam.hasFixedSupportLeft, f.Beam.hasConsoleRight, f.Beam.hasFixedSupportRight}
+        Dim was() As Boolean = ends()
+        Dim shown As Boolean = False
+        ' A console that is allowed shows no message, so only a refusal is answered.
+        If refused Then MainWindowDialogTests.WhenShown(Of Form)(Sub(m)
+                                                                      shown = True
+                                                                      m.Close()
+                                                                  End Sub)
+        Handle(f, console & "ToolStripMenuItem_Click", EventArgs.Empty)
+        Assert.AreEqual(refused, shown)
+        Assert.AreEqual(refused, was.SequenceEqual(ends()))
     End Sub
 
     ''' <summary>
     ''' A fixed right end's reaction is the beam's end shear (a frame calculation gives 16.09 kN
-    ''' for "4 3 3", and 9.08 / 6.55 kN for "5 4" with a free 2 kN/m from 1 to 7 m), and the shear
-    ''' diagram ends there, scaled to the beam's Vmax.
+    ''' for "4 3 3", and 9.08 / 6.55 kN for "5 4" with a free 2 kN/m from 1 to 7 m), the shear
+    ''' diagram ends there, scaled to the beam's Vmax, and a right click on the end shows it.
     ''' </summary>
     <TestCase("4 3 3", "", 16090, 16090)>
     <TestCase("5 4", "2 1 7", 9080, 6550)>
@@ -295,6 +334,37 @@ Public Class MainWindowTests
         Assert.AreEqual(rMax, support.maxSupportReactionVertikal, 60)
         Assert.AreEqual(rMin, support.minSupportReactionVertikal, 60)
         Assert.AreEqual(f.Beam.maxShearForce / f.Beam.maxMoment, f.momentScale / f.shearScale, 0.01 * f.Beam.maxShearForce / f.Beam.maxMoment)
+        Handle(f, "ValviVan_mainform_MouseClick", New MouseEventArgs(MouseButtons.Right, 1, f.Width - f.sideMargin, f.topPosBeam, 0))
+        StringAssert.Contains("V= " & Math.Round(-support.maxSupportReactionVertikal / 1000, 1) & "kN", f.leadTextMin)
+    End Sub
+
+    ''' <summary>
+    ''' A timber beam, "5 4" with a free 2 kN/m from 1 to 7 m, fixed at its right end, is as utilised
+    ''' as the same beam mirrored and fixed at its left end.
+    ''' </summary>
+    <Test>
+    Public Sub FixedEndGivesTheSameUtilisationOnEitherSide()
+        Dim U As New List(Of Double)
+        For Each side As String In {"Höger", "Vänster"}
+            Dim f As ValviVan_mainform = MainWindow(DialogTests.TimberBeam(If(side = "Höger", "5 4", "4 5"), {"115", "315"}))
+            f.Beam.AddDistributedLoad(If(side = "Höger", "2 1 7", "2 2 8"), True)
+            Handle(f, "FastInsp" & side & "ToolStripMenuItem_Click", EventArgs.Empty)
+            U.Add(f.Beam.MaxUtilizationRatio)
+        Next
+        Assert.AreEqual(U(1), U(0), 0.001)
+    End Sub
+
+    ''' <summary>
+    ''' "4 4" with Konsol höger: the deflection diagram reaches the console's tip, so that it is
+    ''' scaled to the beam's ymax as the moment diagram is to its Mmax.
+    ''' </summary>
+    <Test>
+    Public Sub DiagramsReachTheConsoleTip()
+        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam("4 4", 1))
+        f.Beam.AddDistributedLoad("10", False)
+        f.PlotDeflection_CheckBox.Checked = True
+        Handle(f, "KonsolHögerToolStripMenuItem_Click", EventArgs.Empty)
+        Assert.AreEqual(f.Beam.maxMoment / f.Beam.maxDeflection, f.deflectionScale / f.momentScale, 0.00001 * f.Beam.maxMoment / f.Beam.maxDeflection)
     End Sub
 
 End Class

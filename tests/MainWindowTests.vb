@@ -92,11 +92,14 @@ Public Class MainWindowPictureTests
     ''' <summary>
     ''' A concrete beam with twelve Eurocode loads on a Letter page: every line of text prints, the
     ''' five of the project data, the load table a row a line under its header and rule with three
-    ''' lines after it, and the two of the results with the crack width in mm.
+    ''' lines after it, and the two of the results with the crack width in mm; in the window's font
+    ''' and in a chosen one, DejaVu Serif Bold 10.
     ''' </summary>
-    <Test>
-    Public Sub PrintsAConcreteBeamWithEurocodeLoadsWhole()
+    <TestCase("")>
+    <TestCase("DejaVu Serif")>
+    Public Sub PrintsAConcreteBeamWithEurocodeLoadsWhole(ByVal userFont As String)
         Using form As ValviVan_mainform = EurocodeWindow(MainWindowTests.ConcreteBeam("6"), 12), page As New Bitmap(612, 792)
+            If userFont <> "" Then GetType(ValviVan_mainform).GetField("userFont", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, New Font(userFont, 10, FontStyle.Bold))
             Assert.Greater(form.Beam.maxCrackSize_Concrete, 0)
             StringAssert.EndsWith("   wk = " & Math.Round(form.Beam.maxCrackSize_Concrete * 1000, 2) & " mm", Result(form, "ResultText"))
             page.SetResolution(72, 72)
@@ -173,16 +176,18 @@ Public Class MainWindowPictureTests
     End Sub
 
     ''' <summary>
-    ''' Last → Eurocode PK-last, SK 1 chosen in the dialog: the Säkerhetsklass menu ticks SK1.
+    ''' Last → Eurocode PK-last or Redigera laster, SK 1 chosen in the dialog: the Säkerhetsklass
+    ''' menu ticks SK1.
     ''' </summary>
-    <Test>
-    Public Sub EurocodeDialogTicksTheSafetyClass()
+    <TestCase("EurocodePKlastToolStripMenuItem_Click")>
+    <TestCase("VisaLasterToolStripMenuItem_Click")>
+    Public Sub EurocodeDialogTicksTheSafetyClass(ByVal handler As String)
         Using form As ValviVan_mainform = EurocodeWindow(BeamTests.EIBeam("6"), 1)
             MainWindowDialogTests.WhenShown(Of EditBeamLoads_Dlg)(Sub(d)
                                                                      d.SK1_RadioButton.Checked = True
                                                                      d.Cancel_Button.PerformClick()
                                                                  End Sub)
-            MainWindowTests.Handle(form, "EurocodePKlastToolStripMenuItem_Click", EventArgs.Empty)
+            MainWindowTests.Handle(form, handler, EventArgs.Empty)
             Assert.IsTrue(form.SK1ToolStripMenuItem.Checked)
             Assert.IsFalse(form.SK3ToolStripMenuItem.Checked)
         End Using
