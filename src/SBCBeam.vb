@@ -635,10 +635,11 @@ Public Class SBCBeam
             dx = theoreticalLength / nElements
         Else 'Lägger till balkstöd i mitten
             i = nSupports - 1
-            While (pos < supportArray(i).position)
+            While (pos < supportArray(i - 1).position)
                 supportArray(i) = supportArray(i - 1)
                 i -= 1
             End While
+            supportArray(i) = New SBCSupport() ' The moved one now stands in slot i + 1
             supportArray(i).position = pos
         End If
     End Sub
@@ -763,12 +764,12 @@ Public Class SBCBeam
             Me.eurocodeLoad.loadCategoriesArray(i).LoadEndCoordinate = Math.Min(Me.eurocodeLoad.loadCategoriesArray(i).LoadEndCoordinate, Me.totalLength)
         Next
 
-        'Add the joints again
+        'Add the joints again, less the console that addJoint adds to the stored positions
         For i = 0 To nJ - 1
             If (arrJointPosition(i) >= (Me.supportArray(iSupport).position - lengthAdjustment)) Then
-                Me.addJoint((arrJointPosition(i) + lengthAdjustment).ToString)
+                Me.addJoint((arrJointPosition(i) + lengthAdjustment - Me.ConsoleLeft).ToString)
             Else
-                Me.addJoint((arrJointPosition(i)).ToString)
+                Me.addJoint((arrJointPosition(i) - Me.ConsoleLeft).ToString)
             End If
         Next
     End Sub
@@ -2690,7 +2691,7 @@ L0:     Resume Next
             End If
         Next
         ' Sort breakpoints
-        Me.SortArray(brakePoints, nBrakePoints - 1)
+        Me.SortArray(brakePoints, nBrakePoints)
     End Sub
     Public Function GetLoadIntensityAtPosition(ByVal xCoordinate As Double, ByVal wantBoundedLoad As Boolean, ByVal wantFreeLoad As Boolean) As Double
         ' Positions past the last element return 0.

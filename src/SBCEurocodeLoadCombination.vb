@@ -329,7 +329,7 @@ Public Class SBCEurocodeLoadCombination
     Public Sub SetQd_ServiceLimitState() 'beams as suplied version
         'This version creates a load combination for every variable load
         Dim ii, jj, ll As Short
-        Dim i_Load As Short
+        Dim i_Load As Short = -1 ' Stays -1 until a combination is written here
         Dim tempLoad As SBCLoad
 
         ' ReversibleLimitState is True by default, so the frequent branch runs unless it is set to
@@ -568,10 +568,8 @@ Public Class SBCEurocodeLoadCombination
 
             Next ii
         End If
-        ' i_Load is still 0 when no combination was written here, because it starts at 0. It is
-        ' also 0 when the first combination written here landed at index 0, and in that case the
-        ' self-weight-only combination is added after it.
-        If i_Load = 0 Then
+        ' i_Load is still -1 when no combination was written here.
+        If i_Load = -1 Then
             i_Load = nLoadCombinations
             nLoadCombinations += 1
 

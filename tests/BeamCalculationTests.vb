@@ -112,13 +112,37 @@ Public Class BeamCalculationTests
         Assert.AreEqual(0, beam.nJoints)
     End Sub
 
-    <TestCase(True, New Double() {3, 9})>
-    <TestCase(False, New Double() {3, 10, 16})>
-    Public Sub JointsFollowSupportAndSpanEdits(ByVal removeFirstSupport As Boolean, ByVal joints() As Double)
-        Dim beam As SBCBeam = BeamTests.EIBeam("6 6 6 6 6 6")
+    ''' <summary>
+    ''' With a 2 m console on the left, the joint typed at 3 m is stored at 5 m and stays there
+    ''' when a later span grows.
+    ''' </summary>
+    <TestCase("6 6 6 6 6 6", False, True, 1, New Double() {3, 9})>
+    <TestCase("6 6 6 6 6 6", False, False, 1, New Double() {3, 10, 16})>
+    <TestCase("2 6 6 6", True, False, 2, New Double() {5, 12, 18})>
+    Public Sub JointsFollowSupportAndSpanEdits(ByVal spans As String, ByVal consoleLeft As Boolean, ByVal removeFirstSupport As Boolean, ByVal support As Integer, ByVal joints() As Double)
+        Dim beam As SBCBeam = BeamTests.EIBeam(spans)
+        If consoleLeft Then beam.SetConsoleLeft(True)
         beam.addJoint("3 9 15")
-        If removeFirstSupport Then beam.removeSupport(0) Else beam.changeSpanLength(1, 1)
+        If removeFirstSupport Then beam.removeSupport(0) Else beam.changeSpanLength(support, 1)
         Assert.AreEqual(joints, beam.JointPositionsArray.Take(beam.nJoints).ToArray())
+    End Sub
+
+    <Test>
+    Public Sub SupportAddedInsideTheBeamTakesItsPlace()
+        Dim beam As SBCBeam = BeamTests.EIBeam("6 6")
+        beam.addSupport(3)
+        Assert.AreEqual({0.0, 3, 6, 12}, Enumerable.Range(0, beam.nSupports).Select(Function(i) beam.supportArray(i).position).ToArray())
+        Assert.AreEqual(12, beam.totalLength, 0.000001)
+    End Sub
+
+    <Test>
+    Public Sub LoadBreakPointsAreSorted()
+        Dim beam As SBCBeam = BeamTests.EIBeam("6")
+        beam.AddPointLoad("10 5 10 2", False)
+        Dim points(10) As Double
+        Dim n As Integer
+        beam.GetLoadBrakePoints(points, n, True, False)
+        Assert.AreEqual({2.0, 5}, points.Take(n).ToArray())
     End Sub
 
     ''' <summary>
@@ -168,6 +192,19 @@ Public Class BeamCalculationTests
         MainWindowTests.CalculateBeam(beam)
         Assert.AreEqual(7, beam.eurocodeLoad.nLoadCategories)
         Assert.AreEqual(7500, beam.supportArray(1).minSupportReactionVertikal, 20)
+    End Sub
+
+    ''' <summary>
+    ''' Service combinations alone, self weight and one imposed load: the one frequent combination
+    ''' and no self-weight-only one.
+    ''' </summary>
+    <Test>
+    Public Sub ServiceCombinationsBuiltFirstHaveOnePerLeadingLoad()
+        Dim beam As SBCBeam = BeamTests.EIBeam("6")
+        AddCategory(beam, "Egentyngd", "")
+        AddCategory(beam, "Nyttig last", "B")
+        beam.eurocodeLoad.SetQd_ServiceLimitState()
+        Assert.AreEqual(1, beam.eurocodeLoad.nLoadCombinations)
     End Sub
 
 End Class
