@@ -280,8 +280,7 @@ Public Class SBCReinforcementMaterial
 
     ''' <summary>
     ''' Reads two lines: the grade name, then the diameter in mm. Text from "//" on is dropped.
-    ''' Whatever remains of the first line must match a grade name exactly, trailing spaces
-    ''' included.
+    ''' Whatever remains of the first line, trimmed, must match a grade name exactly.
     ''' </summary>
     Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
         Dim temp As String = ""
@@ -292,7 +291,7 @@ Public Class SBCReinforcementMaterial
             column = temp.IndexOf("//")
             temp = temp.Remove(column)
         End If
-        setGrade(temp)
+        setGrade(temp.Trim)
 
         temp = sr.ReadLine
         Row += 1
@@ -414,7 +413,7 @@ Public Class SBCSteelMaterial
         GradeArray(12) = "S 235 W"
         GradeArray(13) = "S 355 W"
 
-        GradeArray(14) = "S 460 Q/QL/QL1"
+        GradeArray(32) = "S 460 Q/QL/QL1"
 
         GradeArray(14) = "S 235 H"
         GradeArray(15) = "S 275 H"
@@ -440,7 +439,7 @@ Public Class SBCSteelMaterial
         GradeArray(31) = "S 420NC"
 
         ' Index of the last filled entry, as in the reinforcement class.
-        GradeNr = 31
+        GradeNr = 32
     End Sub
 
     ''' <summary>
@@ -591,7 +590,7 @@ Public Class SBCSteelMaterial
     End Sub
 
     ''' <summary>
-    ''' Reads one line, drops text from "//" on, and sets the grade from what remains.
+    ''' Reads one line, drops text from "//" on, and sets the grade from what remains, trimmed.
     ''' </summary>
     Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
         Dim temp As String = ""
@@ -603,7 +602,7 @@ Public Class SBCSteelMaterial
             temp = temp.Remove(column)
         End If
 
-        setGrade(temp)
+        setGrade(temp.Trim)
 
     End Function
 

@@ -2013,11 +2013,11 @@ L0:     Resume Next
                         Me.SafetyClass = a_sting_line
                         a_sting_line = objReader.ReadLine()
                         data_row_number += 1
-                        Me.eurocodeLoad.ReversibleLimitState = Split(a_sting_line, "//")(0)
+                        Me.eurocodeLoad.ReversibleLimitState = Split(a_sting_line, "//")(0).Trim
                         If a_sting_line.Contains("Self weight") Then
                             a_sting_line = objReader.ReadLine()
                             data_row_number += 1
-                            Me.eurocodeLoad.BeamSelfWeight = Split(a_sting_line, "//")(0)
+                            Me.eurocodeLoad.BeamSelfWeight = Split(a_sting_line, "//")(0).Trim
                         End If
                         Me.hasEuroCodeLoad = True
                         For i = 0 To nLoadCategories - 1

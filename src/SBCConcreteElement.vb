@@ -355,7 +355,7 @@ Public Class SBCConcreteElement
             Anom += GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BeamArea
             SRet = (S0 + S1 + S2) / Anom
         ElseIf stype = ConcreteSection.TypeArray(5) Then 'platta
-            S0 = ConcreteSection.Height * 1 * ConcreteSection.Height / 2 'The moment of area of the concrete with respect to the bottom
+            S0 = ConcreteSection.Height * ConcreteSection.B * ConcreteSection.Height / 2 'The moment of area of the concrete with respect to the bottom
             S1 = GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BeamArea * d  'The moment of area of the bottom reinforcement
             S2 = GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BeamArea * (ConcreteSection.Height - d)  'The moment of area of the top reinforcement
             Anom = ConcreteSection.Height * ConcreteSection.B 'The area of the concrete
@@ -382,9 +382,9 @@ Public Class SBCConcreteElement
             ' nLayers_top is written both by GetReinforcementTop and by
             ' CalculateMomentReinforcement, so the spacing depends on which of them ran last.
             If nLayers_top = 1 Then
-                Return (GetConcreteSection().B - 2 * c2side - TopReinforcement.Diameter) / nTopReinforcementBars
+                Return (GetConcreteSection().B - 2 * c2side - TopReinforcement.Diameter) / (nTopReinforcementBars - 1)
             Else
-                Return (GetConcreteSection().B - 2 * c2side - TopReinforcement.Diameter) / maxBeamsPerLayer_top
+                Return (GetConcreteSection().B - 2 * c2side - TopReinforcement.Diameter) / (maxBeamsPerLayer_top - 1)
             End If
         Else
             MsgBox("Sektionstypen är inte implementerad")
@@ -396,9 +396,9 @@ Public Class SBCConcreteElement
             Return BottomReinforcement.BeamArea / BottomReinforcementArea
         ElseIf ConcreteSection.SectionType = "Rektangulär balk" Then
             If nLayers_bottom = 1 Then
-                Return (GetConcreteSection().B - 2 * c2side - BottomReinforcement.Diameter) / nBottomReinforcementBars
+                Return (GetConcreteSection().B - 2 * c2side - BottomReinforcement.Diameter) / (nBottomReinforcementBars - 1)
             Else
-                Return (GetConcreteSection().B - 2 * c2side - BottomReinforcement.Diameter) / maxBeamsPerLayer_bottom
+                Return (GetConcreteSection().B - 2 * c2side - BottomReinforcement.Diameter) / (maxBeamsPerLayer_bottom - 1)
             End If
         Else
             MsgBox("Sektionstypen är inte implementerad")
@@ -628,9 +628,9 @@ Public Class SBCConcreteElement
         Acteff = heff * GetConcreteSection().B ' Chapter 6.3.3.2 Ekvation 4.
         roeteff = [AS] / Acteff
 
-        ' When the bars stand further apart than the cover plus half a diameter, the spacing is
-        ' taken from the height of the tension zone instead.
-        If l_barspacing > c2 + d_bars / 2 Then
+        ' When the bars stand further apart than five times the cover plus half a diameter, the
+        ' spacing is taken from the height of the tension zone instead.
+        If l_barspacing > 5 * (c2 + d_bars / 2) Then
             Srm = 1.3 * (GetConcreteSection().Height - x)
         ElseIf roeteff = 0.0 Then
             Srm = 0.0
@@ -829,7 +829,7 @@ Public Class SBCConcreteElement
                     asL = M_st / (d_ök - ds) / fyd
                     ' This bar count for the opposite side is applied only after both loops, so
                     ' neither loop's convergence test sees it.
-                    n_minLayer_bottom = CInt(asL / BottomReinforcement.BeamArea)
+                    n_minLayer_bottom = CInt(asL / BottomReinforcement.BeamArea + 0.5 - 0.009)
                     TopReinforcementArea = TopReinforcementArea + asL
 
                     If as_min > TopReinforcementArea Then
@@ -1063,7 +1063,7 @@ Public Class SBCConcreteElement
         ' fck is held in Pa, hence the division by 1e6 to get MPa. Example: fck 30 MPa gives
         ' 0.6*(1 - 0.12) = 0.528.
         nyCalc = 0.6 * (1 - ConcreteMaterial.fck / 250 / 1000000)
-        VRDmax = z * nyCalc * ConcreteMaterial.fcd * bmin * d
+        VRDmax = z * nyCalc * ConcreteMaterial.fcd * bmin * 0.9 * d
         ' The larger of the two shear force magnitudes is checked against the compression strut
         ' capacity. When it is exceeded, no stirrup spacing is set.
         If Math.Max(Math.Abs(minShearForce), maxShearForce) > VRDmax Then
@@ -1301,8 +1301,10 @@ Public Class SBCConcreteElement
         kc = 2 / 3 'kc =1 for a pure tension element
         ' fctm cancels out, so with kc = 2/3 this is always 0.4*(1 - 0.75) = 0.1 for nonzero fctm.
         ksigmaC = 0.4 * (1 - fctm * 0.5 / (kc * fctm))
-        ' Example: h 0.5, fctm 2.9 MPa and fyk 500 MPa give 0.1*0.86*2.9*0.25/500 = 1.25e-4.
-        SRet = ksigmaC * krandspänningar * fctm * du / fyk
+        ' The tension zone is du deep over the section's width. Example: h 0.5, b 0.3, fctm 2.9 MPa
+        ' and fyk 500 MPa give 0.1*0.86*2.9*0.25*0.3/500 = 3.74e-5.
+        Ac = du * ConcreteSection.B
+        SRet = ksigmaC * krandspänningar * fctm * Ac / fyk
         Return SRet
     End Function
 End Class

@@ -524,9 +524,9 @@ ArgumentError:
 #Region "Saving"
     ''' <summary>
     ''' This reads exactly one line and advances Row by one. It stores the text before the first
-    ''' "//" as the exposure class. Spaces are not trimmed, so "XC1 // note" stores "XC1 ", which
-    ''' the lookups reject. A blank line, or one holding only a comment, makes the setter throw. At
-    ''' end of stream ReadLine gives Nothing and the Contains call fails.
+    ''' "//", trimmed, as the exposure class, so "XC1 // note" stores "XC1". A blank line, or one
+    ''' holding only a comment, makes the setter throw. At end of stream ReadLine gives Nothing and
+    ''' the Contains call fails.
     ''' </summary>
     Public Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
         Dim tempString As String
@@ -544,7 +544,7 @@ ArgumentError:
         End If
 
         'Store the name
-        ExposureClass = tempString
+        ExposureClass = tempString.Trim
 
     End Function
 #End Region

@@ -970,9 +970,9 @@ Public Class SBCConcreteMaterial
             s = s.Remove(i)
         End If
 
-        ' The remaining text must match a grade label exactly. Otherwise setGrade throws
+        ' The remaining text, trimmed, must match a grade label exactly. Otherwise setGrade throws
         ' ArgumentException.
-        setGrade(s)
+        setGrade(s.Trim)
 
         s = sr.ReadLine()
         Row += 1

@@ -202,7 +202,7 @@ Public Class SBCConcreteSection
             Dim p As Integer = ln.IndexOf("//")
             ln = ln.Remove(p)
         End If
-        SectionType = ln
+        SectionType = ln.Trim
         If SectionType = TypeArray(0) Or SectionType = TypeArray(5) Then
             ln = sr.ReadLine
             Row += 1

@@ -400,8 +400,9 @@ Partial Public Class SBCSteelSection
     End Function
 
     ''' <summary>
-    ''' Returns the buckling imperfection factor, and bz picks the axis. Empty, HSQ, Rälsprofil and
-    ''' any other unlisted type return 0.
+    ''' Returns the buckling imperfection factor, and bz picks the axis. HSQ is a welded box (curve
+    ''' b) and Rälsprofil a welded I section (curves b and c). Empty and any other unlisted type
+    ''' return 0.
     ''' </summary>
     Function alfa(ByVal bz As Boolean, ByVal fy As Double) As Double
         Select Case SectionType
@@ -427,6 +428,10 @@ Partial Public Class SBCSteelSection
                 Return KKR_alfa(bz, fy)
             Case "KKR HxB"
                 Return KKR_alfa(bz, fy)
+            Case "HSQ"
+                Return 0.34
+            Case "Rälsprofil"
+                Return If(bz, 0.34, 0.49)
             Case Else
                 Debug.WriteLine("Kan inte räkna ut av för denna profil")
         End Select

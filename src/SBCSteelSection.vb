@@ -88,7 +88,7 @@ Partial Public Class SBCSteelSection
         tl = intl
 
         'arean av tvärsnittet
-        A = h * tl * 2 + bo * t_o + bu * tu
+        A = h * tl * 2 + (bo - 2 * tl) * t_o + bu * tu
 
         'viktning g per m
         g = A * 0.00785
@@ -107,7 +107,7 @@ Partial Public Class SBCSteelSection
         Zx = Zx / 1000 '[m m3]
 
         'Tyngdpunktens läge över livets nederkant
-        Dim tp As Double = (bu * tu * (tu / 2) + 2 * h * tl * (h / 2 + tu) + (bo - 2 * tl) * t_o * (tu + h - t_o / 2)) / (bu * tu + 2 * h * tl + bo * t_o)
+        Dim tp As Double = (bu * tu * (tu / 2) + 2 * h * tl * (h / 2 + tu) + (bo - 2 * tl) * t_o * (tu + h - t_o / 2)) / (bu * tu + 2 * h * tl + (bo - 2 * tl) * t_o)
 
         'tröghetsmomentet
         Ix = (bu * tu ^ 3 / 12 + bu * tu * (tp - tu / 2) ^ 2 + t_o ^ 3 * (bo - 2 * tl) / 12 + t_o * (bo - 2 * tl) * (h + tu - tp - t_o / 2) ^ 2 + 2 * tl * h ^ 3 / 12 + 2 * tl * h * (h / 2 + tu - tp) ^ 2) / 1000000.0#
@@ -142,7 +142,7 @@ Partial Public Class SBCSteelSection
         Dim tp As Double 'Tyngdpunktens läge
 
         h_u = h - t_o 'Den inre höjden mellan fötterna
-        A = h * tl + bo * t_o + bu * tu
+        A = h_u * tl + bo * t_o + bu * tu
         g = A * 0.00785  'viktning g per m
         ' Equal-area axis from the underside of the bottom flange, counting the web only over h_u:
         ' bu*tu + tl*(a - tu) = tl*(h_u + tu - a) + bo*t_o. Example: h = 200, t_o = tu = 20, tl =

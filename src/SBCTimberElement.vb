@@ -154,8 +154,8 @@ Public Class SBCTimberElement
     End Function
     ''' <summary>
     ''' Buckling factor. The slenderness Lcr/i is made relative with sqrt(fck/E0_05). Example:
-    ''' relative slenderness 1.0 and beta_c 0.2 give Ktemp = 1.07 and kc ≈ 0.69. The result is not
-    ''' capped at 1: relative slenderness 0.2 gives ≈ 1.02.
+    ''' relative slenderness 1.0 and beta_c 0.2 give Ktemp = 1.07 and kc ≈ 0.69. The result is
+    ''' capped at 1, which a stocky member below relative slenderness 0.3 reaches.
     ''' </summary>
     Private Function kc(ByVal bz As Boolean, ByVal Lcr As Double) As Double
         Dim i As Double
@@ -166,7 +166,7 @@ Public Class SBCTimberElement
         k = Lam / System.Math.PI * Math.Sqrt(Me.TimberMaterial.fck / Me.TimberMaterial.E0_05)
         Dim Ktemp As Double
         Ktemp = 0.5 * (1 + Me.TimberMaterial.beta_c * (k - 0.3) + k * k)
-        Return 1 / (Ktemp + Math.Sqrt(Ktemp * Ktemp - k * k))
+        Return Math.Min(1, 1 / (Ktemp + Math.Sqrt(Ktemp * Ktemp - k * k)))
     End Function
 #End Region
     ''' <summary>

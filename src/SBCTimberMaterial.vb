@@ -356,6 +356,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 11600   'Table 4.2
                 m_E90mean = 320   'Assumed
                 m_Gmean = 590     'Table 4.2
+                m_fi0_05 = 350    'Table 4.2
                 m_fimean = 350    'Table 4.2
                 MaterialType = "Glued laminated timber"
             Case "GL28c"
@@ -369,6 +370,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 12600   'Table 4.2
                 m_E90mean = 390   'Assumed
                 m_Gmean = 720     'Table 4.2
+                m_fi0_05 = 380    'Table 4.2
                 m_fimean = 380    'Table 4.2
                 MaterialType = "Glued laminated timber"
             Case "GL32c"
@@ -382,7 +384,22 @@ Public Class SBCTimberMaterial
                 m_Emean = 13700   'Table 4.2
                 m_E90mean = 420   'Assumed
                 m_Gmean = 780     'Table 4.2
+                m_fi0_05 = 410    'Table 4.2
                 m_fimean = 410    'Table 4.2
+                MaterialType = "Glued laminated timber"
+            Case "GL36c"
+                m_fmk = 36        'Table 4.2
+                m_ftk = 22.5      'Table 4.2
+                m_ft90k = 0.5     'Assumed
+                m_fck = 29        'Table 4.2
+                m_fc90k = 3.3     'Table 4.2
+                m_fvk = 3.8       'Table 4.2
+                m_E0_05 = 11900   'Table 4.2
+                m_Emean = 14700   'Table 4.2
+                m_E90mean = 460   'Assumed
+                m_Gmean = 850     'Table 4.2
+                m_fi0_05 = 430    'Table 4.2
+                m_fimean = 430    'Table 4.2
                 MaterialType = "Glued laminated timber"
             Case "GL24h"
                 m_fmk = 24        'Table 4.2
@@ -395,6 +412,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 11600   'Table 4.2
                 m_E90mean = 390   'Assumed
                 m_Gmean = 720     'Table 4.2
+                m_fi0_05 = 380    'Table 4.2
                 m_fimean = 380    'Table 4.2
                 MaterialType = "Glued laminated timber"
             Case "GL28h"
@@ -408,6 +426,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 12600   'Table 4.2
                 m_E90mean = 420   'Assumed
                 m_Gmean = 780     'Table 4.2
+                m_fi0_05 = 410    'Table 4.2
                 m_fimean = 410    'Table 4.2
                 MaterialType = "Glued laminated timber"
             Case "GL32h"
@@ -421,6 +440,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 13700   'Table 4.2
                 m_E90mean = 420   'Assumed
                 m_Gmean = 850     'Table 4.2
+                m_fi0_05 = 430    'Table 4.2
                 m_fimean = 430    'Table 4.2
                 MaterialType = "Glued laminated timber"
             Case "GL36h"
@@ -434,6 +454,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 14700   'Table 4.2
                 m_E90mean = 460   'Assumed
                 m_Gmean = 910     'Table 4.2
+                m_fi0_05 = 450    'Table 4.2
                 m_fimean = 450    'Table 4.2
                 MaterialType = "Glued laminated timber"
             Case "L40s"
@@ -447,6 +468,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 13200   'Table 4.3
                 m_E90mean = 410   'Assumed
                 m_Gmean = 760     'Table 4.3
+                m_fi0_05 = 430    'Table 4.3
                 m_fimean = 430    'Table 4.3
                 MaterialType = "Glued laminated timber"
             Case "L40c"
@@ -460,6 +482,7 @@ Public Class SBCTimberMaterial
                 m_Emean = 13000   'Table 4.3
                 m_E90mean = 410   'Assumed
                 m_Gmean = 760     'Table 4.3
+                m_fi0_05 = 400    'Table 4.3
                 m_fimean = 400    'Table 4.3
                 MaterialType = "Glued laminated timber"
             Case Else
@@ -658,15 +681,14 @@ Public Class SBCTimberMaterial
         ' service class. Row rises by one for each line read.
         tempstring = sr.ReadLine
         Row = Row + 1
-        ' Only the text before "//" is kept, and it is not trimmed. So "C24 // comment" leaves
-        ' "C24 ", which setGrade rejects with ArgumentException.
+        ' Only the text before "//" is kept, trimmed, so "C24 // comment" leaves "C24".
         If tempstring.Contains("//") Then
             Dim i As Integer = tempstring.IndexOf("//")
             tempstring = tempstring.Remove(i)
         End If
         ' setGrade on the next line replaces this value, because every known grade sets its own
         ' MaterialType.
-        MaterialType = tempstring
+        MaterialType = tempstring.Trim
 
 
         tempstring = sr.ReadLine
@@ -676,7 +698,7 @@ Public Class SBCTimberMaterial
             tempstring = tempstring.Remove(i)
         End If
         ' An unknown grade throws here, leaving the load duration and service class lines unread.
-        setGrade(tempstring)
+        setGrade(tempstring.Trim)
         tempstring = sr.ReadLine
         Row = Row + 1
         If tempstring.Contains("//") Then
@@ -685,7 +707,7 @@ Public Class SBCTimberMaterial
         End If
         ' An invalid load duration or service class from the file only shows a message box and
         ' keeps the earlier value, and reading continues.
-        LoadDurationClass = tempstring
+        LoadDurationClass = tempstring.Trim
 
         tempstring = sr.ReadLine
         Row = Row + 1
@@ -693,7 +715,7 @@ Public Class SBCTimberMaterial
             Dim i As Integer = tempstring.IndexOf("//")
             tempstring = tempstring.Remove(i)
         End If
-        ServiceClass = tempstring
+        ServiceClass = tempstring.Trim
 
 
     End Function

@@ -142,18 +142,18 @@ Partial Public Class SBCTimberSection
             'Change already been made. Dont do it again
             Return 0
         End If
-        If rectangular Then
+        If rectangular And h > 0.045 Then
 
             m_h = h - 0.045
             changedThisTime = True
             Return 1
-        ElseIf circular Then
+        ElseIf circular And d > 0.045 Then
 
             m_d = d - 0.045
             changedThisTime = True
             Return 1
         Else
-            MsgBox("Det finns ingen större dimension av denna typ")
+            MsgBox("Det finns ingen mindre dimension av denna typ")
             changedThisTime = True
             Return -1
         End If

@@ -166,6 +166,33 @@ Public Class BeamCalculationTests
         Assert.AreEqual(BeamTests.MaxMoment(plain), BeamTests.MaxMoment(beam), 1)
     End Sub
 
+    ''' <summary>
+    ''' A concrete beam of 6 + 6 m under 100 kN/m: over the middle support the compression steel
+    ''' asks for between three and three and a half 16 mm bars, and four are placed.
+    ''' </summary>
+    <Test>
+    Public Sub CompressionBarsAreCountedUp()
+        Dim beam As SBCBeam = MainWindowTests.ConcreteBeam("6 6")
+        beam.AddDistributedLoad("100", False)
+        beam.Calculate(False)
+        Assert.AreEqual(4, beam.ElementArray(beam.nElements \ 2).GetConcreteElement().nBottomReinforcementBars)
+    End Sub
+
+    ''' <summary>
+    ''' 1 m of 300 x 500 in C30/37 under 1300 kN/m: 650 kN of shear crushes the struts, whose
+    ''' capacity at θ 45° over the lever arm 0.9d is 0.5 · 0.528 · 20 MPa · 0.3 · 0.9 · 0.447 = 637 kN.
+    ''' </summary>
+    <Test>
+    Public Sub ShearBeyondTheStrutsIsRefused()
+        Dim beam As SBCBeam = MainWindowTests.ConcreteBeam("1")
+        beam.AddDistributedLoad("1300", False)
+        Dim closeMessages As EventHandler = Sub() Array.ForEach(Application.OpenForms.OfType(Of Form).Where(Function(m) m.Visible).ToArray(), Sub(m) m.Close())
+        AddHandler Application.Idle, closeMessages
+        beam.Calculate(False)
+        RemoveHandler Application.Idle, closeMessages
+        Assert.IsTrue(beam.OutOfBoundsForShearforce)
+    End Sub
+
     Private Shared Sub AddCategory(ByVal beam As SBCBeam, ByVal category As String, ByVal subCategory As String)
         Dim cat As New SBCEuroCodeLoadCategory
         If category = "Egentyngd" Then cat.SetSelfWeight(1.0) Else cat.SetCategory(category, subCategory)

@@ -14,8 +14,11 @@ Public Class DialogTests
         materialDlg.Grade_ComboBox.SelectedItem = "C24"
         materialDlg.LoadDuration_ComboBox.SelectedItem = "Medellång"
         materialDlg.ServiceClass_ComboBox.SelectedItem = "1"
+        Assert.AreEqual(New SBCTimberMaterial().GradeNr + 1, materialDlg.Grade_ComboBox.Items.Count)
         For Each grade As String In materialDlg.Grade_ComboBox.Items
-            Call New SBCTimberMaterial().setGrade(grade)
+            Dim material As New SBCTimberMaterial
+            material.setGrade(grade)
+            Assert.Greater(material.fi0_05, 0, grade)
         Next
         materialDlg.OK_Button.PerformClick()
         Assert.AreEqual(DialogResult.OK, materialDlg.DialogResult)
@@ -49,6 +52,26 @@ Public Class DialogTests
         Dim beam As SBCBeam = TimberBeam("6", {"90", "270"})
         ' 0.8 * 24 MPa / 1.3 * 0.09 * 0.27² / 6
         Assert.AreEqual(16150, beam.ElementArray(0).MRd, 20)
+        ' A stocky column, 1 m of 300 x 300, does not buckle: 0.8 * 21 MPa / 1.3 * 0.09
+        Assert.AreEqual(1163077, TimberBeam("1", {"300", "300"}).NbRd(), 1)
+    End Sub
+
+    ''' <summary>
+    ''' The minus key steps a 90 x 90 section down to 90 x 45, and there it stops with a message.
+    ''' </summary>
+    <Test>
+    Public Sub TimberSectionStepsDownToItsSmallestDepth()
+        Dim f As ValviVan_mainform = MainWindowTests.MainWindow(TimberBeam("6", {"90", "90"}))
+        Dim shown As Boolean = False
+        MainWindowTests.Handle(f, "ValviVan_mainform_KeyUp", New KeyEventArgs(Keys.OemMinus))
+        MainWindowDialogTests.WhenShown(Of Form)(Sub(m)
+                                                     shown = True
+                                                     m.Close()
+                                                 End Sub)
+        MainWindowTests.Handle(f, "ValviVan_mainform_KeyUp", New KeyEventArgs(Keys.OemMinus))
+        Dim section As SBCTimberSection = f.Beam.ElementArray(0).GetSection()
+        Assert.IsTrue(shown)
+        Assert.AreEqual(0.045, section.h, 0.000001)
     End Sub
 
     <Test>
@@ -56,6 +79,13 @@ Public Class DialogTests
         Dim beam As SBCBeam = TimberBeam("6", {"200"})
         Dim path As String = IO.Path.GetTempFileName()
         beam.WriteData(path)
+        ' A comment after each material line, as a file written by hand may have
+        Dim lines As List(Of String) = IO.File.ReadAllLines(path).ToList()
+        Dim k As Integer = lines.IndexOf("-TIMBER")
+        For i As Integer = k + 1 To k + 4
+            lines(i) &= " // material"
+        Next
+        IO.File.WriteAllLines(path, lines)
         Dim opened As New SBCBeam
         opened.ReadData(path)
         IO.File.Delete(path)

@@ -82,17 +82,21 @@ Public Class SteelSectionTests
     End Sub
 
     ''' <summary>
-    ''' HSQ and rail sections read from a file weigh A times 7850 kg/m3.
+    ''' HSQ and rail sections read from a file, h 300, flanges 200 x 10 and 150 x 12, webs 8: the
+    ''' HSQ top flange lies between its two webs and the rail web stands under its top flange. They
+    ''' weigh A times 7850 kg/m3 and buckle about the weak axis on the curves of welded sections.
     ''' </summary>
-    <TestCase("HSQ")>
-    <TestCase("Rälsprofil")>
-    Public Sub PlateSectionWeighsItsArea(ByVal type As String)
+    <TestCase("HSQ", 0.00844, 0.000739077, 0.34)>
+    <TestCase("Rälsprofil", 0.00612, 0.000632454, 0.49)>
+    Public Sub PlateSectionWeighsItsArea(ByVal type As String, ByVal area As Double, ByVal Wel As Double, ByVal alfa As Double)
         Dim section As New SBCSteelSection
         Using sr As New System.IO.StreamReader(New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(type & vbLf & "300 200 150 10 12 8" & vbLf & "True" & vbLf)))
             section.ReadData(sr, 0)
         End Using
-        Assert.Greater(section.GetA, 0)
+        Assert.AreEqual(area, section.GetA, 0.0000001)
+        Assert.AreEqual(Wel, section.Wel, 0.000000001)
         Assert.AreEqual(section.GetA * 7850, section.GetWeight, 0.000001)
+        Assert.AreEqual(alfa, section.alfa(False, 235000000.0))
     End Sub
 
     <TestCase("IPE")>
