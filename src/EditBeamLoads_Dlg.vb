@@ -162,6 +162,7 @@ Public Class EditBeamLoads_Dlg
                 ' The whole entry is replaced by the category the dialog built.
                 Beam.eurocodeLoad.loadCategoriesArray(n) = Diag.EuroCodeLoadCat
                 LastWidth = Diag.LastWidth
+                Beam.isSaved = False
                 Me.ReloadListBox()
             End If
         Else 'Old type of loads
@@ -176,6 +177,7 @@ Public Class EditBeamLoads_Dlg
                 Beam.loadArray(n).CopyFrom(LoadDlg.myLoad)
                 Beam.loadArray(n).StartPosition += Beam.ConsoleLeft
                 Beam.loadArray(n).EndPosition += Beam.ConsoleLeft
+                Beam.isSaved = False
                 Me.ReloadListBox()
             End If
         End If
@@ -206,6 +208,7 @@ Public Class EditBeamLoads_Dlg
                 Next b
                 Me.ReloadListBox()
             End If
+            Beam.isSaved = False
 
         End If
 
@@ -397,6 +400,7 @@ Public Class EditBeamLoads_Dlg
         If Diag.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Beam.eurocodeLoad.addCategory(Diag.EuroCodeLoadCat)
             LastWidth = Diag.LastWidth
+            Beam.hasEuroCodeLoad = True
         End If
         ' This runs even when the dialog is cancelled, so the list switches to the Eurocode layout
         ' from here on.

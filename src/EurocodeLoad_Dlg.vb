@@ -23,8 +23,8 @@ Public Class EurocodeLoad_Dlg
     Private Beamlength As Double
 
     ''' <summary>
-    ''' These start as Nothing. In VB, Nothing = "" is True, so Enter does nothing in a box until an
-    ''' accepted key has been typed there.
+    ''' Each takes its box's text when the box is entered, so a key that types nothing, or is not
+    ''' accepted, puts that text back. Until then they are Nothing, which equals "" in VB.
     ''' </summary>
     Private LoadStartCoordinate_TextBox_sLastAcceptedInput As String
     Private LoadEndCoordinate_TextBox_sLastAcceptedInput As String
@@ -293,6 +293,13 @@ Public Class EurocodeLoad_Dlg
 
     End Sub
 
+    Private Sub Coordinate_TextBox_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadStartCoordinate_TextBox.Enter, LoadEndCoordinate_TextBox.Enter, LoadWidthAtStart_TextBox.Enter, LoadWidthAtEnd_TextBox.Enter
+        If sender Is LoadStartCoordinate_TextBox Then LoadStartCoordinate_TextBox_sLastAcceptedInput = sender.Text
+        If sender Is LoadEndCoordinate_TextBox Then LoadEndCoordinate_TextBox_sLastAcceptedInput = sender.Text
+        If sender Is LoadWidthAtStart_TextBox Then LoadWidthAtStart_TextBox_sLastAcceptedInput = sender.Text
+        If sender Is LoadWidthAtEnd_TextBox Then LoadWidthAtEnd_TextBox_sLastAcceptedInput = sender.Text
+    End Sub
+
     ''' <summary>
     ''' The check runs after the key is already in the text. Accepted keys record the current text;
     ''' any other key puts back the last recorded text.
@@ -416,6 +423,7 @@ Public Class EurocodeLoad_Dlg
 
 
         SubCat_Label.Text = "Typ av nyttig last"
+        q_kar_Label.Text = "q_kar"
         SubCat_Label.Visible = True
         SubCategory_ComboBox.Visible = True
         SubCategory_ComboBox.SelectedIndex = SubCategory_ComboBox.FindString(SubCategoryval)
@@ -489,6 +497,7 @@ Public Class EurocodeLoad_Dlg
         SubCategory_ComboBox.Items.Add("5.5")
 
         SubCat_Label.Text = "Snözon"
+        q_kar_Label.Text = "q_kar"
         SubCat_Label.Visible = True
         SubCategory_ComboBox.Visible = True
         SubCategory_ComboBox.SelectedItem = SubCategoryVal

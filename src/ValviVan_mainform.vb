@@ -1487,6 +1487,7 @@ Public Class ValviVan_mainform
         ' replaces. For example, two supports and no joints are refused.
         If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleRight, 1, 0) - If(Beam.hasFixedSupportLeft, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
+            Me.Cursor = Cursors.Default
             Exit Sub
 
         End If
@@ -1506,6 +1507,7 @@ Public Class ValviVan_mainform
         Me.Cursor = Cursors.WaitCursor
         If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleLeft, 1, 0) - If(Beam.hasFixedSupportRight, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
         If Beam.hasFixedSupportRight Then
@@ -1566,8 +1568,8 @@ Public Class ValviVan_mainform
 
     Private Sub TaBortAllaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TaBortAllaToolStripMenuItem.Click
         Dim i As Short
-        ' All joints are removed by position, then the joint count is cleared.
-        For i = 0 To Beam.nJoints
+        ' All joints are removed by position, the last first, then the joint count is cleared.
+        For i = Beam.nJoints - 1 To 0 Step -1
             Beam.RemoveJointAtPosition(Beam.JointPositionsArray(i))
         Next
         Beam.nJoints = 0
@@ -1792,7 +1794,7 @@ Public Class ValviVan_mainform
         ' for the column check.
         If Beam.nSupports = 2 And Not (Beam.hasFixedSupportLeft Or Beam.hasFixedSupportRight Or Beam.hasConsoleLeft Or Beam.hasConsoleRight) Then
             Return True
-        ElseIf Beam.nSupports = 3 And (Beam.hasFixedSupportLeft And Beam.hasConsoleRight) Or (Beam.hasFixedSupportRight And Beam.hasConsoleLeft) Then
+        ElseIf Beam.nSupports = 3 And ((Beam.hasFixedSupportLeft And Beam.hasConsoleRight) Or (Beam.hasFixedSupportRight And Beam.hasConsoleLeft)) Then
             Return True
         ElseIf Beam.nSupports = 4 And (Beam.hasFixedSupportLeft And Beam.hasFixedSupportRight) Then
             Return True
@@ -1844,11 +1846,14 @@ Public Class ValviVan_mainform
 
         Dim s As Size = Me.Size
 
+        If memoryImage IsNot Nothing Then memoryImage.Dispose()
         memoryImage = New Bitmap(s.Width, s.Height, myGraphics)
 
         Dim memoryGraphics As Graphics = Graphics.FromImage(memoryImage)
 
         memoryGraphics.CopyFromScreen(Me.Location.X, Me.Location.Y, 0, 0, s)
+        memoryGraphics.Dispose()
+        myGraphics.Dispose()
     End Sub
 
     Private Sub printDocument1_PrintPage(ByVal sender As System.Object, _

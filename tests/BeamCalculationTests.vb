@@ -146,23 +146,20 @@ Public Class BeamCalculationTests
     End Sub
 
     ''' <summary>
-    ''' An EI-only beam keeps its joint in the element's EI; "Ta bort alla" after a fixed end has
-    ''' moved the joint must leave a beam that calculates as one without joints.
+    ''' An EI-only beam keeps its joints in the elements' EI; "Ta bort alla" after a fixed end has
+    ''' moved three joints must leave a beam that calculates as one without joints.
     ''' </summary>
     <Test>
     Public Sub RemovingAllJointsLeavesNoHinge()
-        Dim beam As SBCBeam = BeamTests.EIBeam("6 6")
-        Dim plain As SBCBeam = BeamTests.EIBeam("6 6")
-        beam.addJoint("3")
+        Dim beam As SBCBeam = BeamTests.EIBeam("6 6 6 6")
+        Dim plain As SBCBeam = BeamTests.EIBeam("6 6 6 6")
+        beam.addJoint("3 9 15")
         For Each b As SBCBeam In {beam, plain}
             b.AddDistributedLoad("10", False)
             b.SetFixedSupportLeft(True)
         Next
-        For i As Integer = 0 To beam.nJoints
-            beam.RemoveJointAtPosition(beam.JointPositionsArray(i))
-        Next
-        beam.nJoints = 0
-        beam.Calculate(False)
+        plain.Calculate(False)
+        MainWindowTests.Handle(MainWindowTests.MainWindow(beam), "TaBortAllaToolStripMenuItem_Click", EventArgs.Empty)
         Assert.AreEqual(BeamTests.MaxMoment(plain), BeamTests.MaxMoment(beam), 1)
     End Sub
 

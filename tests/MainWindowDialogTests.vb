@@ -339,6 +339,27 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
+    ''' Normalkraft asks for the axial load on a single span, and refuses two spans with a left
+    ''' console and a fixed right end.
+    ''' </summary>
+    <TestCase("6", "", True)>
+    <TestCase("2 4 4", "KonsolVänster FastInspHöger", False)>
+    Public Sub AxialLoadIsAskedOnlyOfAColumn(ByVal spans As String, ByVal ends As String, ByVal asked As Boolean)
+        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam(spans))
+        f.Beam.AddDistributedLoad("10", False)
+        For Each item As String In ends.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Handle(f, item & "ToolStripMenuItem_Click", EventArgs.Empty)
+        Next
+        Dim shown As Form = Nothing
+        MainWindowDialogTests.WhenShown(Of Form)(Sub(d)
+                                                     shown = d
+                                                     d.Close()
+                                                 End Sub)
+        Handle(f, "NormalkraftToolStripMenuItem_Click", EventArgs.Empty)
+        Assert.AreEqual(asked, TypeOf shown Is AxialLoad_Dlg)
+    End Sub
+
+    ''' <summary>
     ''' A timber beam, "5 4" with a free 2 kN/m from 1 to 7 m, fixed at its right end, is as utilised
     ''' as the same beam mirrored and fixed at its left end.
     ''' </summary>

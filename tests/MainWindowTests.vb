@@ -137,7 +137,8 @@ Public Class MainWindowPictureTests
     End Sub
 
     ''' <summary>
-    ''' Redigera laster: a 10 kN point load at 3 m edited to 15 kN at 4 m reads 15 kN.
+    ''' Redigera laster: a 10 kN point load at 3 m edited to 15 kN at 4 m reads 15 kN, and the edit
+    ''' and then the Delete key each leave the beam unsaved.
     ''' </summary>
     <Test>
     Public Sub EditedPointLoadShowsItsValue()
@@ -147,6 +148,7 @@ Public Class MainWindowPictureTests
             dlg.Beam = beam
             dlg.Show()
             dlg.ListBox1.SelectedIndex = 0
+            beam.isSaved = True
             MainWindowDialogTests.WhenShown(Of EditLoad_Dlg)(Sub(d)
                                                                 d.StartLoad_TextBox.Text = "15"
                                                                 d.StartPosition_TextBox.Text = "4"
@@ -154,6 +156,12 @@ Public Class MainWindowPictureTests
                                                             End Sub)
             GetType(EditBeamLoads_Dlg).GetMethod("ListBox1_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, {dlg.ListBox1, EventArgs.Empty})
             Assert.AreEqual("15 kN", Result(form, "LoadText", beam.loadArray(0)))
+            Assert.IsFalse(beam.isSaved)
+            beam.isSaved = True
+            dlg.ListBox1.SelectedIndex = 0
+            GetType(EditBeamLoads_Dlg).GetMethod("ListBox1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, {dlg.ListBox1, New KeyEventArgs(Keys.Delete)})
+            Assert.AreEqual(0, beam.nLoads)
+            Assert.IsFalse(beam.isSaved)
         End Using
     End Sub
 
