@@ -78,7 +78,7 @@ Public Class DialogTests
     Public Sub CircularTimberSurvivesSaveAndOpen()
         Dim beam As SBCBeam = TimberBeam("6", {"200"})
         Dim path As String = IO.Path.GetTempFileName()
-        beam.WriteData(path)
+        beam.WriteData(path, 1)
         ' A comment after each material line, as a file written by hand may have
         Dim lines As List(Of String) = IO.File.ReadAllLines(path).ToList()
         Dim k As Integer = lines.IndexOf("-TIMBER")
@@ -87,7 +87,7 @@ Public Class DialogTests
         Next
         IO.File.WriteAllLines(path, lines)
         Dim opened As New SBCBeam
-        opened.ReadData(path)
+        opened.ReadData(path, 1)
         IO.File.Delete(path)
         Dim section As SBCTimberSection = opened.ElementArray(0).GetSection
         Assert.AreEqual(0.2, section.d, 0.000001)
