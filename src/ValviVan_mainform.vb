@@ -814,9 +814,7 @@ Public Class ValviVan_mainform
             KonsolVänsterToolStripMenuItem.Checked = Beam.hasConsoleLeft
             FastInspHögerToolStripMenuItem.Checked = Beam.hasFixedSupportRight
             FastInspVänsterToolStripMenuItem.Checked = Beam.hasFixedSupportLeft
-            SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
-            SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
-            SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
+            CheckSafetyClass()
 
             If Beam Is Nothing Then
             Else
@@ -924,9 +922,7 @@ Public Class ValviVan_mainform
             KonsolVänsterToolStripMenuItem.Checked = Beam.hasConsoleLeft
             FastInspHögerToolStripMenuItem.Checked = Beam.hasFixedSupportRight
             FastInspVänsterToolStripMenuItem.Checked = Beam.hasFixedSupportLeft
-            SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
-            SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
-            SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
+            CheckSafetyClass()
 
             If Beam.Material = "Concrete" Then
                 Material = "Concrete"
@@ -969,9 +965,7 @@ Public Class ValviVan_mainform
 
         dlg.ShowDialog()
         DrawAllLoadCombinations = dlg.ShowAllLoadComb
-        SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
-        SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
-        SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
+        CheckSafetyClass()
 
         Me.reDraw()
         Beam.isSaved = False
@@ -1595,9 +1589,7 @@ Public Class ValviVan_mainform
         KonsolHögerToolStripMenuItem.Checked = False
         FastInspVänsterToolStripMenuItem.Checked = False
         FastInspHögerToolStripMenuItem.Checked = False
-        SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
-        SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
-        SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
+        CheckSafetyClass()
         Me.EnableDisableToolstripMenus()
 
         Me.reDraw()
@@ -1729,6 +1721,15 @@ Public Class ValviVan_mainform
     End Sub
 
     ''' <summary>
+    ''' Ticks the beam's safety class in the Säkerhetsklass menu.
+    ''' </summary>
+    Private Sub CheckSafetyClass()
+        SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
+        SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
+        SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
+    End Sub
+
+    ''' <summary>
     ''' The safety classes are mutually exclusive, and the class feeds the ultimate limit state
     ''' factors in CalculateBeam.
     ''' </summary>
@@ -1777,9 +1778,7 @@ Public Class ValviVan_mainform
             Dim dlg As New EditBeamLoads_Dlg
             dlg.Beam = Beam
             dlg.ShowDialog()
-            SK1ToolStripMenuItem.Checked = (Beam.SafetyClass = 1)
-            SK2ToolStripMenuItem.Checked = (Beam.SafetyClass = 2)
-            SK3ToolStripMenuItem.Checked = (Beam.SafetyClass = 3)
+            CheckSafetyClass()
             CalculateBeam()
 
         Else

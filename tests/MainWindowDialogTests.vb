@@ -82,11 +82,11 @@ Public Class MainWindowTests
     End Function
 
     ''' <summary>
-    ''' Runs one of the window's private handlers as its event would.
+    ''' Runs one of a window's private handlers as its event would.
     ''' </summary>
-    Public Shared Sub Handle(ByVal f As ValviVan_mainform, ByVal handler As String, ByVal e As EventArgs)
+    Public Shared Sub Handle(ByVal f As Form, ByVal handler As String, ByVal e As EventArgs)
         Try
-            GetType(ValviVan_mainform).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f, e})
+            f.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f, e})
         Catch ex As Reflection.TargetInvocationException
             Throw ex.InnerException
         End Try

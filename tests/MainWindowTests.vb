@@ -154,12 +154,12 @@ Public Class MainWindowPictureTests
                                                                 d.StartPosition_TextBox.Text = "4"
                                                                 d.OK_Button.PerformClick()
                                                             End Sub)
-            GetType(EditBeamLoads_Dlg).GetMethod("ListBox1_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, {dlg.ListBox1, EventArgs.Empty})
+            MainWindowTests.Handle(dlg, "ListBox1_DoubleClick", EventArgs.Empty)
             Assert.AreEqual("15 kN", Result(form, "LoadText", beam.loadArray(0)))
             Assert.IsFalse(beam.isSaved)
             beam.isSaved = True
             dlg.ListBox1.SelectedIndex = 0
-            GetType(EditBeamLoads_Dlg).GetMethod("ListBox1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, {dlg.ListBox1, New KeyEventArgs(Keys.Delete)})
+            MainWindowTests.Handle(dlg, "ListBox1_KeyDown", New KeyEventArgs(Keys.Delete))
             Assert.AreEqual(0, beam.nLoads)
             Assert.IsFalse(beam.isSaved)
         End Using
