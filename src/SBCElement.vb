@@ -84,8 +84,7 @@ Public Class SBCElement
         Set(ByVal Value As Double)
             ' Effective depths must be positive; zero or negative throws.
             If Value <= 0 Then
-                Dim e As New Exception("d >0")
-                Throw e
+                Throw New Exception("d >0")
             End If
             m_d_ök = Value
         End Set
@@ -96,8 +95,7 @@ Public Class SBCElement
         End Get
         Set(ByVal Value As Double)
             If Value <= 0 Then
-                Dim e As New Exception("d >0")
-                Throw e
+                Throw New Exception("d >0")
             End If
             m_d_uk = Value
         End Set
@@ -139,8 +137,7 @@ Public Class SBCElement
         End Get
         Set(ByVal Value As Double)
             If Value <= 0 Then
-                Dim e As New Exception("CrackIncl >0")
-                Throw e
+                Throw New Exception("CrackIncl >0")
             End If
             m_CrackIncl = Value
         End Set

@@ -43,8 +43,7 @@ Public Class SBCEuroCodeLoadCategory
         Set(ByVal value As Double)
             ' Written as Not (value >= 0) so that NaN is rejected along with negative values.
             If Not (value >= 0) Then
-                Dim InvalidVal As New Exception("LoadStartCoordinate<0")
-                Throw InvalidVal
+                Throw New Exception("LoadStartCoordinate<0")
             End If
             m_shapeCoefficient = value
         End Set
@@ -57,8 +56,7 @@ Public Class SBCEuroCodeLoadCategory
         End Get
         Set(ByVal value As Double)
             If Not (value >= 0) Then
-                Dim InvalidVal As New Exception("LoadStartCoordinate<0")
-                Throw InvalidVal
+                Throw New Exception("LoadStartCoordinate<0")
             End If
             m_LoadStartCoordinate = value
         End Set
@@ -72,8 +70,7 @@ Public Class SBCEuroCodeLoadCategory
         End Get
         Set(ByVal value As Double)
             If Not (value >= 0) Then
-                Dim InvalidVal As New Exception("LoadEndCoordinate<0")
-                Throw InvalidVal
+                Throw New Exception("LoadEndCoordinate<0")
             End If
             m_LoadEndCoordinate = value
         End Set
@@ -87,8 +84,7 @@ Public Class SBCEuroCodeLoadCategory
         End Get
         Set(ByVal value As Double)
             If Not (value >= 0) Then
-                Dim InvalidVal As New Exception("LoadWidthAtStart<0")
-                Throw InvalidVal
+                Throw New Exception("LoadWidthAtStart<0")
             End If
             m_LoadWidthAtStart = value
         End Set
@@ -101,8 +97,7 @@ Public Class SBCEuroCodeLoadCategory
         End Get
         Set(ByVal value As Double)
             If Not (value >= 0) Then
-                Dim InvalidVal As New Exception("LoadWidthAtEnd<0")
-                Throw InvalidVal
+                Throw New Exception("LoadWidthAtEnd<0")
             End If
             m_LoadWidthAtEnd = value
         End Set

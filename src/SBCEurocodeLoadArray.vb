@@ -3,14 +3,13 @@
 ''' </summary>
 Public Class SBCEurocodeLoadArray
 
-    Dim Utility As New SBCUtilities
     ''' <summary>
     ''' 101 slots (0 to 100); nLoads is both the count and the next free index. A 102nd add raises
     ''' IndexOutOfRangeException.
     ''' </summary>
     Public loadArray(100) As SBCLoad
     Public nLoads As Int16
-    Public LoadCaseDecription As String
+    Public LoadCaseDescription As String
     Public ServiceLimitState As Boolean
 
 
@@ -23,8 +22,7 @@ Public Class SBCEurocodeLoadArray
         Set(ByVal Value As Double)
             ' The factor stays 0 until set, and only positive values are accepted.
             If Value <= 0 Then
-                Dim e As New Exception("SelfWeightFactor >0")
-                Throw e
+                Throw New Exception("SelfWeightFactor >0")
             End If
             m_SelfWeightFactor = Value
         End Set
@@ -42,7 +40,7 @@ Public Class SBCEurocodeLoadArray
 
     End Function
 
-    Public Function AddSelfeWeightLoad() As SBCLoad
+    Public Function AddSelfWeightLoad() As SBCLoad
         loadArray(nLoads) = New SBCLoad
         ' Self-weight is always added as a bounded load, never a free one.
         loadArray(nLoads).LoadType = SBCDefinitions.SELFWEIGHT_LOAD

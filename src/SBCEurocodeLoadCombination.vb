@@ -11,7 +11,6 @@ Public Class SBCEurocodeLoadCombination
     ''' increments it.
     ''' </summary>
     Public loadCategoriesArray(100) As SBCEuroCodeLoadCategory
-    Private HeadLoad As SBCEuroCodeLoadCategory               ' Design load
     ''' <summary>
     ''' Declared with bound 100, so it holds indices 0 to 100: at most 101 combinations in total
     ''' across all the Set calls.
@@ -49,9 +48,6 @@ Public Class SBCEurocodeLoadCombination
     End Sub
     Private Function alfa_a(ByRef ECLC As SBCEuroCodeLoadCategory)
         alfa_a = 1
-        Exit Function
-        Dim z, y, x As Double
-        Dim dummy1, dummy2, dummy3, dummy4, dummy5 As Boolean
     End Function
     ''' <summary>
     ''' Appends qda, with every variable load reduced by psi_0, and then one qdb combination per
@@ -59,16 +55,12 @@ Public Class SBCEurocodeLoadCombination
     ''' without psi, and the others use 1.5 × psi_0. Every factor is also multiplied by the
     ''' safety-class factor.
     ''' </summary>
-    Public Sub SetQd_UltimatLimitState(ByVal SafetyClass As Short) ' Gammel version se kopia
+    Public Sub SetQd_UltimatLimitState(ByVal SafetyClass As Short)
         'Makes Combinations allFreeLoads should have the same combination factors
         'Every combination beeing dimensionat
 
-        Dim ii, jj, ll, nn As Short
+        Dim ii, jj, ll As Short
         Dim maxLoad As Double = 0                             ' Sums the Loadcombination to find the maxiumuum load
-        Dim maxLoad_FreeLoad As Double = 0
-        Dim maxLoadCombination As Double = 0                  ' The number of maximumload-combination
-        ' Declared but not read within this method.
-        Dim maxLoad_Category_Number As Short = 0
         Dim qLine As Double = 0
 
         Dim i_Load As Short = 0
@@ -93,12 +85,12 @@ Public Class SBCEurocodeLoadCombination
         ' qda takes the first free slot. Every variable load is at its combination value and none
         ' is leading.
         EuroLoadCombinationsArray(i_Load) = New SBCEurocodeLoadArray
-        EuroLoadCombinationsArray(i_Load).LoadCaseDecription = "qda"
+        EuroLoadCombinationsArray(i_Load).LoadCaseDescription = "qda"
         EuroLoadCombinationsArray(i_Load).ServiceLimitState = False
 
         ll = 0
         If BeamSelfWeight = True Then
-            tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfeWeightLoad
+            tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfWeightLoad
 
             ' Only a factor is set on the self-weight load; no positions or end value are given.
             ' Class 2 gives 1.35 × 0.91 = 1.2285.
@@ -173,17 +165,16 @@ Public Class SBCEurocodeLoadCombination
             ' passes this test: it gets a combination of its own, the inner loop shows the message
             ' for it, and it adds no load.
             If loadCategoriesArray(ii).BeenHeadLoad = False And loadCategoriesArray(ii).CategoryName <> "Egentyngd" Then
-                HeadLoad = loadCategoriesArray(ii)
                 i_Load = i_Load + 1                    'a new load combination is gonna be calculated (one woth this as the HeadLoad)
                 If i_Load > 100 Then
                     MessageBox.Show("Error in SetQd_UltimatLimitState() ;i_LoadCombinations > 100")
                 End If
 
                 EuroLoadCombinationsArray(i_Load) = New SBCEurocodeLoadArray
-                EuroLoadCombinationsArray(i_Load).LoadCaseDecription = "qdb Huvudlast:" & loadCategoriesArray(ii).CategoryName & " " & loadCategoriesArray(ii).SubCategoryName
+                EuroLoadCombinationsArray(i_Load).LoadCaseDescription = "qdb Huvudlast:" & loadCategoriesArray(ii).CategoryName & " " & loadCategoriesArray(ii).SubCategoryName
                 EuroLoadCombinationsArray(i_Load).ServiceLimitState = False
                 If BeamSelfWeight = True Then
-                    tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfeWeightLoad
+                    tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfWeightLoad
                     ' 0.89 × 1.35 = 1.2015. At safety class 1 this gives 1.2015 × 0.83 ≈ 0.997.
                     tempLoad.StartLoad = SafetyFaktor * 0.89 * 1.35
                 End If
@@ -270,7 +261,7 @@ Public Class SBCEurocodeLoadCombination
                         Else
                             ' An accompanying Egen last is always added with True, even when the
                             ' category's own FreeLoad is False. Only the leading and
-                            ' same-subcategory cases at 193 and 200 keep the category's FreeLoad.
+                            ' same-subcategory cases above keep the category's FreeLoad.
                             tempLoad = EuroLoadCombinationsArray(i_Load).AddDistributedLoad(True)  ' Free load? no should always be treated as bounded
                             tempLoad.StartPosition = loadCategoriesArray(jj).LoadStartCoordinate
                             tempLoad.StartLoad = SafetyFaktor * 1.5 * loadCategoriesArray(jj).psi_0 * loadCategoriesArray(jj).q_kar * loadCategoriesArray(jj).LoadWidthAtStart * 1000
@@ -342,17 +333,16 @@ Public Class SBCEurocodeLoadCombination
             For ii = 0 To nLoadCategories - 1    ' variable
                 If loadCategoriesArray(ii).BeenHeadLoad = False And loadCategoriesArray(ii).CategoryName <> "Egentyngd" Then
 
-                    HeadLoad = loadCategoriesArray(ii)
                     ' Unlike the qdb loop, the slot is taken from nLoadCombinations and advanced
                     ' at once.
                     i_Load = nLoadCombinations
                     nLoadCombinations += 1
 
                     EuroLoadCombinationsArray(i_Load) = New SBCEurocodeLoadArray
-                    EuroLoadCombinationsArray(i_Load).LoadCaseDecription = "Kar. lk med huvudlast " & loadCategoriesArray(ii).CategoryName & " " & loadCategoriesArray(ii).SubCategoryName
+                    EuroLoadCombinationsArray(i_Load).LoadCaseDescription = "Kar. lk med huvudlast " & loadCategoriesArray(ii).CategoryName & " " & loadCategoriesArray(ii).SubCategoryName
                     EuroLoadCombinationsArray(i_Load).ServiceLimitState = True
                     If BeamSelfWeight = True Then
-                        tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfeWeightLoad
+                        tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfWeightLoad
                         ' In the serviceability state the self-weight factor is 1.
                         tempLoad.StartLoad = 1
                     End If
@@ -461,13 +451,12 @@ Public Class SBCEurocodeLoadCombination
                 If loadCategoriesArray(ii).BeenHeadLoad = False And loadCategoriesArray(ii).CategoryName <> "Egentyngd" Then
                     i_Load = nLoadCombinations
                     nLoadCombinations += 1
-                    HeadLoad = loadCategoriesArray(ii)
 
                     EuroLoadCombinationsArray(i_Load) = New SBCEurocodeLoadArray
-                    EuroLoadCombinationsArray(i_Load).LoadCaseDecription = "Frek. lk med huvudlast " & loadCategoriesArray(ii).CategoryName & " " & loadCategoriesArray(ii).SubCategoryName
+                    EuroLoadCombinationsArray(i_Load).LoadCaseDescription = "Frek. lk med huvudlast " & loadCategoriesArray(ii).CategoryName & " " & loadCategoriesArray(ii).SubCategoryName
                     EuroLoadCombinationsArray(i_Load).ServiceLimitState = True
                     If BeamSelfWeight = True Then
-                        tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfeWeightLoad
+                        tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfWeightLoad
                         tempLoad.StartLoad = 1
                     End If
                     For jj = 0 To nLoadCategories - 1
@@ -575,11 +564,11 @@ Public Class SBCEurocodeLoadCombination
 
             EuroLoadCombinationsArray(i_Load) = New SBCEurocodeLoadArray
             ' A combination with permanent load only, so the serviceability set is never empty.
-            EuroLoadCombinationsArray(i_Load).LoadCaseDecription = "Enbart egenvikt i brukgränstillstånd "
+            EuroLoadCombinationsArray(i_Load).LoadCaseDescription = "Enbart egenvikt i brukgränstillstånd "
             EuroLoadCombinationsArray(i_Load).ServiceLimitState = True
             If BeamSelfWeight = True Then
                 ' Only added when BeamSelfWeight is True, as in the other combinations.
-                tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfeWeightLoad
+                tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfWeightLoad
                 tempLoad.StartLoad = 1
             End If
             ' Normally reached only when every category is Egentyngd. Each category is then added
@@ -611,10 +600,10 @@ Public Class SBCEurocodeLoadCombination
         i_Load = nLoadCombinations
         nLoadCombinations += 1
         EuroLoadCombinationsArray(i_Load) = New SBCEurocodeLoadArray
-        EuroLoadCombinationsArray(i_Load).LoadCaseDecription = "Kvasipermanent"
+        EuroLoadCombinationsArray(i_Load).LoadCaseDescription = "Kvasipermanent"
         EuroLoadCombinationsArray(i_Load).ServiceLimitState = True
         If BeamSelfWeight = True Then
-            tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfeWeightLoad
+            tempLoad = EuroLoadCombinationsArray(i_Load).AddSelfWeightLoad
             ' Self-weight factor 1, as in the other serviceability combinations.
             tempLoad.StartLoad = 1
         End If

@@ -300,7 +300,7 @@ Public Class ValviVan_mainform
                 ' The quasi-permanent combination is always calculated with ServiceLimitstate
                 ' False, and its results are stored separately below. Every other combination uses
                 ' its own ServiceLimitState flag.
-                If Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).LoadCaseDecription = "Kvasipermanent" Then
+                If Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).LoadCaseDescription = "Kvasipermanent" Then
                     Beam.ServiceLimitstate = False
                 Else
                     Beam.ServiceLimitstate = Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).ServiceLimitState
@@ -311,10 +311,10 @@ Public Class ValviVan_mainform
                 ' with its description pauses the loop until the user closes it.
                 If DrawAllLoadCombinations Then
                     reDraw()
-                    MsgBox(Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).LoadCaseDecription)
+                    MsgBox(Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).LoadCaseDescription)
                 End If
 
-                If Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).LoadCaseDecription = "Kvasipermanent" Then
+                If Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).LoadCaseDescription = "Kvasipermanent" Then
 
                     Beam.UpdateDimValForKvasiPermanentLoadCompination() ' Save deflections and stresses from a service limit state = kvasipermanent load combination
                 Else
