@@ -44,7 +44,7 @@ Public Class Curtailment_dlg
     ''' </summary>
     Private Sub ShowPosition()
         Dim x As Double = Me.Position_TrackBar.Value * Beam.dx
-        Dim i As Integer = Me.Position_TrackBar.Value + Beam.extraElemntsOnLeftSide
+        Dim i As Integer = Me.Position_TrackBar.Value + Beam.extraElementsOnLeftSide
         Me.Position_Label.Text = "x = " & Math.Round(x, 3).ToString & " m"
         Me.Bottom_Label.Text = "UK: behov " & Math.Round(Beam.ElementArray(i).maxUFs / 1000, 1).ToString & " kN"
         Me.Top_Label.Text = "ÖK: behov " & Math.Round(Beam.ElementArray(i).maxOFs / 1000, 1).ToString & " kN"

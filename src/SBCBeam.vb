@@ -9,12 +9,12 @@ Public Class SBCBeam
     ''' </summary>
     Public dx As Double    ' Length of each element
     Private nSegments As Short
-    Public loadArray(100) As SBCLoad 'Maximum 100 loads
+    Public loadArray(SBCDefinitions.MAX_LOADS) As SBCLoad 'Maximum 100 loads
     Public eurocodeLoad As New SBCEurocodeLoadCombination(Me)
     Public nLoads As Short
     Public LastLoadWidth As String = "1.2" 'Width of load in meter
     Public nSupports As Short
-    Public supportArray(100) As SBCSupport
+    Public supportArray(SBCDefinitions.MAX_SUPPORTS) As SBCSupport
     ''' <summary>
     ''' The size is fixed at construction as 2·nElements + 1 (4801 with 2400). Consoles raise
     ''' nElements later and use the spare entries.
@@ -32,8 +32,8 @@ Public Class SBCBeam
     Public endElementIndex As Short = 2400
     Public ConsoleLeft As Double = 0.0 'Console left on the beam
     Public ConsoleRight As Double = 0.0 'Console right on the beam
-    Public extraElemntsOnRightSide As Short
-    Public extraElemntsOnLeftSide As Short
+    Public extraElementsOnRightSide As Short
+    Public extraElementsOnLeftSide As Short
     ''' <summary>
     ''' Set True only when the whole beam is set from one steel or timber element. UN, NbRd and the
     ''' MaxUN update in Calculate require it.
@@ -73,7 +73,6 @@ Public Class SBCBeam
             Return m_NEd
         End Get
         Set(ByVal value As Double)
-            Dim test As Boolean = True
             m_NEd = value
         End Set
     End Property
@@ -646,8 +645,7 @@ Public Class SBCBeam
 
     Public Sub removeSupport(ByVal k As Integer)
         Dim i As Integer
-        Dim myException As New Exception("Out of range in removeSupport")
-        If ((k < 0) Or (k > Me.nSupports - 1)) Then Throw myException
+        If ((k < 0) Or (k > Me.nSupports - 1)) Then Throw New Exception("Out of range in removeSupport")
         If (k = 0) Then
             For i = 0 To Me.nLoads - 1
                 ' Removing the first support cuts off the first span. Loads shift left by the old
@@ -794,12 +792,12 @@ Public Class SBCBeam
         Dim text As String
         Me.nLoads = 0
         For i = 0 To ELA.nLoads - 1
-            If (ELA.loadArray(i).LoadType = 4) Then
+            If (ELA.loadArray(i).LoadType = SBCDefinitions.SELFWEIGHT_LOAD) Then
                 ' Type 4 becomes a single intensity, that is, a uniform load over the whole beam.
                 text = (ELA.loadArray(i).StartLoad * Me.ElementArray(0).GetWeight() / 100).ToString
                 Debug.WriteLine(text)
                 Me.AddDistributedLoad(text, ELA.loadArray(i).isaFreeLoad)
-            ElseIf (ELA.loadArray(i).LoadType = 1) Then
+            ElseIf (ELA.loadArray(i).LoadType = SBCDefinitions.DISTRIBUTED_LOAD) Then
                 ' Loads are stored in N, and AddDistributedLoad reads kN and multiplies by 1000,
                 ' hence the division. Four tokens give the linear form.
                 text = (ELA.loadArray(i).StartLoad / 1000).ToString
@@ -840,7 +838,7 @@ Public Class SBCBeam
         ' ignored and reused.
         loadArray(nLoads) = New SBCLoad()
 
-        loadArray(nLoads).LoadType = 1
+        loadArray(nLoads).LoadType = SBCDefinitions.DISTRIBUTED_LOAD
         loadArray(nLoads).isaFreeLoad = bFreeLoad
 
         sa = Split(s, " ")
@@ -951,7 +949,7 @@ Public Class SBCBeam
         End If
         For i = 0 To StringLength - 1
             loadArray(nLoads) = New SBCLoad()
-            loadArray(nLoads).LoadType = 2
+            loadArray(nLoads).LoadType = SBCDefinitions.POINT_LOAD
             loadArray(nLoads).isaFreeLoad = bFreeLoad
             tl = Utility.strToDouble(sa(i * 2)) * 1000 'kN --> N
             If (Utility.ConvertToCoordinate(Me, sa(i * 2 + 1)) = 1) Then
@@ -983,7 +981,7 @@ Public Class SBCBeam
             Dim i As Short
             For i = 0 To Na - 1
                 loadArray(nLoads) = New SBCLoad()
-                loadArray(nLoads).LoadType = 3
+                loadArray(nLoads).LoadType = SBCDefinitions.MOMENT_LOAD
                 ' Moment loads are always bounded, and bFreeLoad is not read. SetupLoadCase
                 ' clears the concentrated moments in the free-load cases.
                 loadArray(nLoads).isaFreeLoad = False
@@ -1034,12 +1032,12 @@ Public Class SBCBeam
             Me.OutOfBoundsForReinforcement = False
             Me.OutOfBoundsForShearforce = False
         End If
-        Dim load_itteration As Integer
-        load_itteration = 0
+        Dim load_iteration As Integer
+        load_iteration = 0
 
         Dim j As Short
-        Dim Ra_itteration_1 As Double
-        Dim Rb_itteration_1 As Double
+        Dim Ra_iteration_1 As Double
+        Dim Rb_iteration_1 As Double
 
         Dim Ra_it_2_3 As Double
         Dim Rb_it_2_3 As Double
@@ -1049,7 +1047,7 @@ Public Class SBCBeam
 
         Dim deflectionAtSupports() As Double
         Dim j1, j2 As Short
-        For load_itteration = 1 To istart
+        For load_iteration = 1 To istart
             OutOfBoundsForReinforcement = False
             OutOfBoundsForShearforce = False
 
@@ -1087,14 +1085,14 @@ Public Class SBCBeam
             ResetJoints()
             For j = 0 To nJoints - 1
                 Dim k As Short
-                Dim newStiffeness As Double
+                Dim newStiffness As Double
                 k = Int(nElements * JointPositionsArray(j) / theoreticalLength)
                 ' The reduced stiffness is taken from element k + 1, which still holds the full
                 ' EI. Repeated calls to Calculate therefore set the same value instead of dividing
                 ' the joint element again. Dividing by 800000 leaves almost no bending stiffness,
                 ' so the element acts as a hinge.
-                newStiffeness = Me.ElementArray(k + 1).GetEI / 800000
-                Me.ElementArray(k).SetEI(newStiffeness) ' Can not handle two joints next to each other
+                newStiffness = Me.ElementArray(k + 1).GetEI / 800000
+                Me.ElementArray(k).SetEI(newStiffness) ' Can not handle two joints next to each other
                 Me.ElementArray(k).setJoint(True)
             Next
 
@@ -1193,13 +1191,13 @@ Public Class SBCBeam
                 ' bounded-load case and always runs first, so its end reactions are the base that
                 ' each free-load span case is added to.
                 If (temp = 0) Then
-                    Ra_itteration_1 = Ra
-                    Rb_itteration_1 = Rb
+                    Ra_iteration_1 = Ra
+                    Rb_iteration_1 = Rb
                     Ra_it_2_3 = Ra
                     Rb_it_2_3 = Rb
                 Else
-                    Ra_it_2_3 = Ra_itteration_1 + Ra
-                    Rb_it_2_3 = Rb_itteration_1 + Rb
+                    Ra_it_2_3 = Ra_iteration_1 + Ra
+                    Rb_it_2_3 = Rb_iteration_1 + Rb
                 End If
                 ' The end supports keep the largest and smallest of "bounded plus one loaded
                 ' span", not a sum over spans. ResetSupportReactions starts them at ±1.0E+9, so
@@ -1542,7 +1540,7 @@ Public Class SBCBeam
     Public Mpf() As Double = New Double(2 * nElements) {}
     Public Mp() As Double = New Double(2 * nElements) {}
 
-    Private Sub CalculateBeamMomentAndShear(ByVal firstItteration As Boolean)
+    Private Sub CalculateBeamMomentAndShear(ByVal firstIteration As Boolean)
         Dim i As Short
         Ra = 0
         Rb = 0
@@ -1556,7 +1554,7 @@ Public Class SBCBeam
             Rb += i * Me.ElementArray(i).Qd_Load
             Ra += Me.ElementArray(i).Qd_Load
         Next
-        If (firstItteration) Then
+        If (firstIteration) Then
             Rb /= nElements
             ' A net concentrated moment Rp is balanced by an opposite pair of end forces, each of
             ' Rp / theoreticalLength.
@@ -1571,7 +1569,7 @@ Public Class SBCBeam
         End If
 
         Me.ElementArray(0).ShearForce = Ra - Me.ElementArray(0).Qd_Load
-        If firstItteration Then
+        If firstIteration Then
             Me.ElementArray(0).Moment = Mpf(0)
         Else
             Me.ElementArray(0).Moment = Ma
@@ -1621,9 +1619,9 @@ Public Class SBCBeam
             El_average = ElementArray(i).GetEI()
             ' Console elements use EI divided by 800000 here, the same factor addJoint applies at
             ' a joint.
-            If ConsoleLeft > 0 And i < extraElemntsOnLeftSide Then
+            If ConsoleLeft > 0 And i < extraElementsOnLeftSide Then
                 El_average = El_average / 800000 'Add console moments
-            ElseIf ConsoleRight > 0 And i > (nElements - extraElemntsOnRightSide) Then
+            ElseIf ConsoleRight > 0 And i > (nElements - extraElementsOnRightSide) Then
                 El_average = El_average / 800000 'Add console moments
             End If
             Rp += Mpf(i)
@@ -1643,9 +1641,9 @@ Public Class SBCBeam
         ElementArray(0).Deflection = Mpf(0)
         For i = 1 To nElements
             El_average = ElementArray(i).GetEI()
-            If ConsoleLeft > 0 And i < extraElemntsOnLeftSide Then
+            If ConsoleLeft > 0 And i < extraElementsOnLeftSide Then
                 El_average = El_average / 800000 'Add console moments
-            ElseIf ConsoleRight > 0 And i > (nElements - extraElemntsOnRightSide) Then
+            ElseIf ConsoleRight > 0 And i > (nElements - extraElementsOnRightSide) Then
                 El_average = El_average / 800000 'Add console moments
             End If
             ' Deflection integrates the angle, and the angle integrates -M/EI, starting from the
@@ -1670,7 +1668,7 @@ Public Class SBCBeam
 
         For i = 0 To nLoads - 1
 
-            If loadArray(i).LoadType = 1 Then
+            If loadArray(i).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                 ' A distributed load covers elements Int(start/dx) to Int(end/dx) - 1, each
                 ' carrying its intensity times dx. Example: 5000 N/m with dx 0.0025 m puts 12.5 on
                 ' each element.
@@ -1693,7 +1691,7 @@ Public Class SBCBeam
                     End If
                 Next
 
-            ElseIf loadArray(i).LoadType = 2 Then
+            ElseIf loadArray(i).LoadType = SBCDefinitions.POINT_LOAD Then
                 ' Point loads and moments go to element Int(position/dx), clamped to the range 0
                 ' to nElements.
                 j1 = Int(loadArray(i).StartPosition / dx)
@@ -1708,7 +1706,7 @@ Public Class SBCBeam
                 Else
                     Me.ElementArray(j1).BoundedLoad += loadArray(i).StartLoad
                 End If
-            ElseIf loadArray(i).LoadType = 3 Then
+            ElseIf loadArray(i).LoadType = SBCDefinitions.MOMENT_LOAD Then
                 j1 = Int(loadArray(i).StartPosition / dx)
                 If j1 < 0 Then
                     j1 = 0
@@ -1789,7 +1787,7 @@ Public Class SBCBeam
 
             ' Only distributed loads are summed here. Point loads enter the element loads in
             ' SetupFiniteElementLoads.
-            If loadArray(i).LoadType = 1 Then
+            If loadArray(i).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                 istart = Math.Max(0, Int(loadArray(i).StartPosition / dx))
                 iend = Math.Min(nElements, Int(loadArray(i).EndPosition / dx)) - 1
 
@@ -2041,8 +2039,7 @@ L0:     Resume Next
                             a_sting_line = a_sting_line.Remove(count)
                         End If
                         data_row_number += 1
-                        Dim tempUtility As New SBCUtilities()
-                        tempUtility.CleanUpStringForReading(a_sting_line)
+                        Utility.CleanUpStringForReading(a_sting_line)
                         ' ConsoleLeft is still 0 here, so these positions stay in file coordinates
                         ' until SetConsoleLeft shifts them.
                         Me.addJoint(a_sting_line)
@@ -2432,18 +2429,18 @@ L0:     Resume Next
             addSupport(-extraSegmentLengthLeft)
             Me.supportArray(1).SetSupportType(2)
             Me.startElementIndex = 6
-            Me.extraElemntsOnLeftSide = 6
+            Me.extraElementsOnLeftSide = 6
         Else 'Removing left support
             extraSegmentLengthLeft = 0
             removeSupport(0)
             supportArray(0).SetSupportType(1)
             Me.startElementIndex = 0
-            Me.extraElemntsOnLeftSide = 0
+            Me.extraElementsOnLeftSide = 0
         End If
         Calculate()
         Me.isSaved = False
     End Sub
-    Public Sub SetFixedSupportRight(ByVal FixedLeft As Boolean)
+    Public Sub SetFixedSupportRight(ByVal FixedRight As Boolean)
         ' Same toggle as SetFixedSupportLeft. The extra support goes six elements past
         ' totalLength, so the real end support becomes nSupports - 2.
         hasFixedSupportRight = Not hasFixedSupportRight
@@ -2452,13 +2449,13 @@ L0:     Resume Next
             addSupport(totalLength + extraSegmentLengthRight)
             Me.supportArray(nSupports - 2).SetSupportType(2)
             Me.endElementIndex = Me.nElements - 6
-            Me.extraElemntsOnRightSide = 6
+            Me.extraElementsOnRightSide = 6
         Else 'Removing right support
             extraSegmentLengthRight = 0
             removeSupport(nSupports - 1)
             supportArray(nSupports - 1).SetSupportType(1)
             Me.endElementIndex = Me.nElements
-            Me.extraElemntsOnRightSide = 0
+            Me.extraElementsOnRightSide = 0
         End If
         Calculate()
         Me.isSaved = False
@@ -2475,14 +2472,14 @@ L0:     Resume Next
             'alfa Spetsfast radera, dvs ingen hänsyn till extra element
             'Set the support as a console left
             supportArray(0).SetSupportType(0)
-            extraElemntsOnLeftSide = supportArray(1).position / dx
+            extraElementsOnLeftSide = supportArray(1).position / dx
             ConsoleLeft = supportArray(1).position
             theoreticalLength += ConsoleLeft
-            Me.startElementIndex = Me.extraElemntsOnLeftSide
-            Me.endElementIndex = Me.endElementIndex + Me.extraElemntsOnLeftSide
+            Me.startElementIndex = Me.extraElementsOnLeftSide
+            Me.endElementIndex = Me.endElementIndex + Me.extraElementsOnLeftSide
             ' ElementArray was sized 2·nElements + 1 at construction, so the added console
             ' elements must fit in that spare room.
-            Me.nElements = Me.nElements + Me.extraElemntsOnLeftSide
+            Me.nElements = Me.nElements + Me.extraElementsOnLeftSide
 
             ' move loads
 
@@ -2503,8 +2500,8 @@ L0:     Resume Next
             Dim tempSGArray() As SBCElement
             ReDim tempSGArray(Me.nElements + 1)
             ' The new console elements copy the material and section of element 0. The others are
-            ' copied from the old index less extraElemntsOnLeftSide.
-            For i = 0 To Me.extraElemntsOnLeftSide
+            ' copied from the old index less extraElementsOnLeftSide.
+            For i = 0 To Me.extraElementsOnLeftSide
                 If (Me.Material = "Concrete") Then
                     tempSGArray(i) = New SBCConcreteElement()
                     Dim tempElement As SBCElement = tempSGArray(i)
@@ -2526,27 +2523,27 @@ L0:     Resume Next
                 End If
             Next
             'Copy the values in elementArray
-            For i = Me.extraElemntsOnLeftSide To Me.nElements
+            For i = Me.extraElementsOnLeftSide To Me.nElements
                 If (Me.Material = "Concrete") Then
                     tempSGArray(i) = New SBCConcreteElement()
                     Dim tempElement As SBCElement = tempSGArray(i)
-                    tempElement.SetMaterial(ElementArray(i - Me.extraElemntsOnLeftSide))
-                    tempElement.SetSection(ElementArray(i - Me.extraElemntsOnLeftSide).GetSection())
+                    tempElement.SetMaterial(ElementArray(i - Me.extraElementsOnLeftSide))
+                    tempElement.SetSection(ElementArray(i - Me.extraElementsOnLeftSide).GetSection())
                 ElseIf (Me.Material = "Timber") Then
                     tempSGArray(i) = New SBCTimberElement()
                     Dim tempElement As SBCElement = tempSGArray(i)
-                    tempElement.SetMaterial(ElementArray(i - Me.extraElemntsOnLeftSide).GetTimberMaterial())
-                    tempElement.SetSection(ElementArray(i - Me.extraElemntsOnLeftSide).GetSection())
+                    tempElement.SetMaterial(ElementArray(i - Me.extraElementsOnLeftSide).GetTimberMaterial())
+                    tempElement.SetSection(ElementArray(i - Me.extraElementsOnLeftSide).GetSection())
                 ElseIf (Me.Material = "Steel") Then
                     tempSGArray(i) = New SBCSteelElement()
                     Dim tempElement As SBCElement = tempSGArray(i)
-                    tempElement.SetMaterial(ElementArray(i - Me.extraElemntsOnLeftSide).GetSteelMaterial())
-                    tempElement.SetSection(ElementArray(i - Me.extraElemntsOnLeftSide).GetSection())
+                    tempElement.SetMaterial(ElementArray(i - Me.extraElementsOnLeftSide).GetSteelMaterial())
+                    tempElement.SetSection(ElementArray(i - Me.extraElementsOnLeftSide).GetSection())
                 Else
                     tempSGArray(i) = New SBCElement()
-                    tempSGArray(i).SetEI(ElementArray(i - Me.extraElemntsOnLeftSide).GetEI())
+                    tempSGArray(i).SetEI(ElementArray(i - Me.extraElementsOnLeftSide).GetEI())
                 End If
-                tempSGArray(i).SetEI(ElementArray(i - Me.extraElemntsOnLeftSide).GetEI())
+                tempSGArray(i).SetEI(ElementArray(i - Me.extraElementsOnLeftSide).GetEI())
             Next
             'Now data should be replaced to the class array elementArray
             For i = 0 To Me.nElements
@@ -2557,7 +2554,7 @@ L0:     Resume Next
             'alfa Spetsfast radera, dvs ingen hänsyn till extra element
             'Set the support as a simple support
             supportArray(0).SetSupportType(1)
-            extraElemntsOnLeftSide = supportArray(1).position / dx / 2.0
+            extraElementsOnLeftSide = supportArray(1).position / dx / 2.0
             theoreticalLength -= ConsoleLeft
             For i = 0 To nLoads - 1
                 loadArray(i).StartPosition -= ConsoleLeft
@@ -2574,7 +2571,7 @@ L0:     Resume Next
             Next
             'Create a temp elementArray
             Dim tempSGArray() As SBCElement
-            ReDim tempSGArray(Me.nElements + Me.extraElemntsOnLeftSide)
+            ReDim tempSGArray(Me.nElements + Me.extraElementsOnLeftSide)
             For i = 0 To Me.nElements - Me.startElementIndex
                 tempSGArray(i) = New SBCElement
                 tempSGArray(i).SetEI(ElementArray(i + Me.startElementIndex).GetEI())
@@ -2583,10 +2580,10 @@ L0:     Resume Next
                 ElementArray(i).SetEI(tempSGArray(i).GetEI())
             Next
             Me.startElementIndex = 0
-            Me.endElementIndex = Me.endElementIndex - Me.extraElemntsOnLeftSide
-            Me.nElements = Me.nElements - Me.extraElemntsOnLeftSide
+            Me.endElementIndex = Me.endElementIndex - Me.extraElementsOnLeftSide
+            Me.nElements = Me.nElements - Me.extraElementsOnLeftSide
             ConsoleLeft = 0
-            extraElemntsOnLeftSide = 0
+            extraElementsOnLeftSide = 0
         End If
         Calculate()
         Me.isSaved = False
@@ -2602,23 +2599,23 @@ L0:     Resume Next
             'Set the support as a console right
             supportArray(nSupports - 1).SetSupportType(0)
             ConsoleRight = supportArray(nSupports - 1).position - supportArray(nSupports - 2).position
-            extraElemntsOnRightSide = ConsoleRight / dx 'The next supports's position will be changed
+            extraElementsOnRightSide = ConsoleRight / dx 'The next supports's position will be changed
             theoreticalLength += ConsoleRight
 
-            Me.startElementIndex = Me.extraElemntsOnLeftSide
+            Me.startElementIndex = Me.extraElementsOnLeftSide
             Me.endElementIndex = Me.nElements
-            Me.nElements = Me.endElementIndex + Me.extraElemntsOnRightSide
+            Me.nElements = Me.endElementIndex + Me.extraElementsOnRightSide
             supportArray(nSupports - 1).position += ConsoleRight
 
             'Create a temp elementArray
             Dim tempSGArray() As SBCElement
-            ReDim tempSGArray(Me.nElements + Me.extraElemntsOnRightSide)
+            ReDim tempSGArray(Me.nElements + Me.extraElementsOnRightSide)
             For i = 0 To Me.endElementIndex - 1
                 tempSGArray(i) = New SBCElement
                 tempSGArray(i).SetEI(ElementArray(i).GetEI())
             Next
             ' New added elements
-            For i = 0 To Me.extraElemntsOnRightSide - 1
+            For i = 0 To Me.extraElementsOnRightSide - 1
                 tempSGArray(Me.endElementIndex + i) = New SBCElement()
                 tempSGArray(Me.endElementIndex + i).SetEI(ElementArray(Me.endElementIndex - 1).GetEI())
             Next
@@ -2632,66 +2629,66 @@ L0:     Resume Next
             theoreticalLength -= ConsoleRight
             supportArray(nSupports - 1).position -= ConsoleRight
 
-            Me.endElementIndex = Me.nElements - Me.extraElemntsOnRightSide
+            Me.endElementIndex = Me.nElements - Me.extraElementsOnRightSide
             Me.nElements = Me.endElementIndex
 
             ConsoleRight = 0
-            extraElemntsOnRightSide = 0
+            extraElementsOnRightSide = 0
         End If
         Calculate()
         Me.isSaved = False
     End Sub
-    Public Sub GetLoadBrakePoints(ByRef brakePoints() As Double, ByRef nBrakePoints As Integer, ByVal wantBoundedLoad As Boolean, ByVal wantFreeLoad As Boolean)
+    Public Sub GetLoadBreakPoints(ByRef breakPoints() As Double, ByRef nBreakPoints As Integer, ByVal wantBoundedLoad As Boolean, ByVal wantFreeLoad As Boolean)
         Dim i, j, preLoad As Short
         Dim newPosition, copy As Boolean
-        nBrakePoints = 0
+        nBreakPoints = 0
         For i = 0 To nLoads - 1
-            If (Me.loadArray(i).LoadType = 1) Then
+            If (Me.loadArray(i).LoadType = SBCDefinitions.DISTRIBUTED_LOAD) Then
                 If (wantBoundedLoad And (Me.loadArray(i).isaFreeLoad = False)) Or (wantFreeLoad And loadArray(i).isaFreeLoad) Then
                     ' A load's breakpoints are its start and its end less one dx, so the end falls
                     ' on the last loaded element.
                     If (i = 0) Then 'First Breakpoints are at the beginning and the end
-                        brakePoints(0) = loadArray(0).StartPosition
-                        brakePoints(1) = loadArray(0).EndPosition - Me.dx
-                        nBrakePoints += 2
+                        breakPoints(0) = loadArray(0).StartPosition
+                        breakPoints(1) = loadArray(0).EndPosition - Me.dx
+                        nBreakPoints += 2
                     Else
                         newPosition = False
                         copy = False
                         preLoad = i - 1
                         For j = 0 To preLoad
-                            If brakePoints(j) = Me.loadArray(i).StartPosition Then
+                            If breakPoints(j) = Me.loadArray(i).StartPosition Then
                                 newPosition = True
-                            ElseIf brakePoints(j) = Me.loadArray(i).EndPosition Then
+                            ElseIf breakPoints(j) = Me.loadArray(i).EndPosition Then
                                 copy = True
                             End If
                         Next
                         If Not newPosition Then
-                            brakePoints(nBrakePoints) = Me.loadArray(i).StartPosition
-                            nBrakePoints += 1
+                            breakPoints(nBreakPoints) = Me.loadArray(i).StartPosition
+                            nBreakPoints += 1
                         End If
                         If Not copy Then
-                            brakePoints(nBrakePoints) = Me.loadArray(i).EndPosition - Me.dx
-                            nBrakePoints += 1
+                            breakPoints(nBreakPoints) = Me.loadArray(i).EndPosition - Me.dx
+                            nBreakPoints += 1
                         End If
                     End If
                 End If
                 'IS Point loads
-            ElseIf (Me.loadArray(i).LoadType = 2) Then
+            ElseIf (Me.loadArray(i).LoadType = SBCDefinitions.POINT_LOAD) Then
                 newPosition = False
                 preLoad = i - 1
                 For j = 0 To preLoad
-                    If brakePoints(j) = Me.loadArray(i).StartPosition Then
+                    If breakPoints(j) = Me.loadArray(i).StartPosition Then
                         newPosition = True
                     End If
                 Next
                 If Not newPosition Then
-                    brakePoints(nBrakePoints) = Me.loadArray(i).StartPosition
-                    nBrakePoints += 1
+                    breakPoints(nBreakPoints) = Me.loadArray(i).StartPosition
+                    nBreakPoints += 1
                 End If
             End If
         Next
         ' Sort breakpoints
-        Me.SortArray(brakePoints, nBrakePoints)
+        Me.SortArray(breakPoints, nBreakPoints)
     End Sub
     Public Function GetLoadIntensityAtPosition(ByVal xCoordinate As Double, ByVal wantBoundedLoad As Boolean, ByVal wantFreeLoad As Boolean) As Double
         ' Positions past the last element return 0.

@@ -7,7 +7,7 @@ Public Class SBCEurocodeLoadArray
     ''' 101 slots (0 to 100); nLoads is both the count and the next free index. A 102nd add raises
     ''' IndexOutOfRangeException.
     ''' </summary>
-    Public loadArray(100) As SBCLoad
+    Public loadArray(SBCDefinitions.MAX_LOADS) As SBCLoad
     Public nLoads As Int16
     Public LoadCaseDescription As String
     Public ServiceLimitState As Boolean

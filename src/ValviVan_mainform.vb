@@ -398,7 +398,7 @@ Public Class ValviVan_mainform
                             ' 2.5 m along the beam, which is element 25 plus the extra elements on
                             ' the left side. CShort rounds to the nearest element.
                             i = CShort(((e.X - sideMargin) / xScale) / Beam.dx)
-                            i = i + Beam.extraElemntsOnLeftSide
+                            i = i + Beam.extraElementsOnLeftSide
                             i = Math.Min(i, LastBeamElement())
 
                             leadTextXpos = "x = " & Math.Round((e.X - sideMargin) / xScale, 3).ToString & " m"
@@ -2023,7 +2023,7 @@ Public Class ValviVan_mainform
     ''' <summary>
     ''' DrawBeam draws the picture in client coordinates for both the screen and the printer. The
     ''' beam runs from sideMargin to Width - sideMargin; x on screen is sideMargin + (position -
-    ''' extraElemntsOnLeftSide * dx) * xScale, the same mapping the right click uses. It sets the
+    ''' extraElementsOnLeftSide * dx) * xScale, the same mapping the right click uses. It sets the
     ''' support and span-label positions that ValviVan_mainform_MouseClick tests.
     ''' </summary>
     Private Sub DrawBeam(ByVal g As Graphics, ByVal f As Font)
@@ -2031,7 +2031,7 @@ Public Class ValviVan_mainform
         Dim pen As New Pen(Color.Black)
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         If Beam Is Nothing Then Exit Sub
-        Dim x0 As Double = Beam.extraElemntsOnLeftSide * Beam.dx
+        Dim x0 As Double = Beam.extraElementsOnLeftSide * Beam.dx
         Dim L As Double = (Beam.endElementIndex - Beam.startElementIndex) * Beam.dx
         If Beam.nSupports < 2 Or L <= 0 Then Exit Sub
         xScale = (Width - 2 * sideMargin) / L
@@ -2180,7 +2180,7 @@ Public Class ValviVan_mainform
         Dim pts As New List(Of PointF)
         Dim iMax As Integer = Beam.startElementIndex
         For i = Beam.startElementIndex To LastBeamElement()
-            pts.Add(New PointF(sideMargin + (i - Beam.extraElemntsOnLeftSide) * Beam.dx * xScale, topPosDiagrams + v(Beam.ElementArray(i)) * scale))
+            pts.Add(New PointF(sideMargin + (i - Beam.extraElementsOnLeftSide) * Beam.dx * xScale, topPosDiagrams + v(Beam.ElementArray(i)) * scale))
             If Math.Abs(v(Beam.ElementArray(i))) > Math.Abs(v(Beam.ElementArray(iMax))) Then iMax = i
         Next
         g.DrawLines(New Pen(c), pts.ToArray())

@@ -141,7 +141,7 @@ Public Class BeamCalculationTests
         beam.AddPointLoad("10 5 10 2", False)
         Dim points(10) As Double
         Dim n As Integer
-        beam.GetLoadBrakePoints(points, n, True, False)
+        beam.GetLoadBreakPoints(points, n, True, False)
         Assert.AreEqual({2.0, 5}, points.Take(n).ToArray())
     End Sub
 
