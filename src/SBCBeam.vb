@@ -1905,62 +1905,62 @@ L0:     Resume Next
             Using objReader As New System.IO.StreamReader(FilePath)
                 Dim data_row_number As Integer = 0
                 Dim count As Integer
-                Dim a_sting_line As String = ""
+                Dim a_string_line As String = ""
                 Dim array_string_elements() As String
                 Dim i As Integer
 
-                ReDim array_string_elements(50)
+                ReDim array_string_elements(SBCDefinitions.MAX_VALUES_IN_ROW)
 
-                a_sting_line = objReader.ReadLine()
+                a_string_line = objReader.ReadLine()
                 ' Ta bort kommentaren
-                If a_sting_line.Contains("//") Then
-                    count = a_sting_line.IndexOf("//")
-                    a_sting_line = a_sting_line.Remove(count)
+                If a_string_line.Contains("//") Then
+                    count = a_string_line.IndexOf("//")
+                    a_string_line = a_string_line.Remove(count)
                 End If
                 data_row_number += 1
 
-                Do While (Not a_sting_line Is Nothing)
-                    If a_sting_line.Contains("-META DATA") Then
-                        a_sting_line = objReader.ReadLine()
+                Do While (Not a_string_line Is Nothing)
+                    If a_string_line.Contains("-META DATA") Then
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
-                        If a_sting_line.Contains("//") Then
-                            count = a_sting_line.IndexOf("//")
-                            a_sting_line = a_sting_line.Remove(count)
+                        If a_string_line.Contains("//") Then
+                            count = a_string_line.IndexOf("//")
+                            a_string_line = a_string_line.Remove(count)
                         End If
-                        Me.ProjectName = a_sting_line.Trim
-                        a_sting_line = objReader.ReadLine()
+                        Me.ProjectName = a_string_line.Trim
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
-                        If a_sting_line.Contains("//") Then
-                            count = a_sting_line.IndexOf("//")
-                            a_sting_line = a_sting_line.Remove(count)
+                        If a_string_line.Contains("//") Then
+                            count = a_string_line.IndexOf("//")
+                            a_string_line = a_string_line.Remove(count)
                         End If
-                        Me.Description = a_sting_line.Trim
-                        a_sting_line = objReader.ReadLine()
+                        Me.Description = a_string_line.Trim
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
-                        If a_sting_line.Contains("//") Then
-                            count = a_sting_line.IndexOf("//")
-                            a_sting_line = a_sting_line.Remove(count)
+                        If a_string_line.Contains("//") Then
+                            count = a_string_line.IndexOf("//")
+                            a_string_line = a_string_line.Remove(count)
                         End If
-                        Me.Littera = a_sting_line.Trim
-                        a_sting_line = objReader.ReadLine()
+                        Me.Littera = a_string_line.Trim
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
-                        If a_sting_line.Contains("//") Then
-                            count = a_sting_line.IndexOf("//")
-                            a_sting_line = a_sting_line.Remove(count)
+                        If a_string_line.Contains("//") Then
+                            count = a_string_line.IndexOf("//")
+                            a_string_line = a_string_line.Remove(count)
                         End If
-                        Me.performedBy = a_sting_line.Trim
-                        a_sting_line = objReader.ReadLine()
+                        Me.performedBy = a_string_line.Trim
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
-                        If a_sting_line.Contains("//") Then
-                            count = a_sting_line.IndexOf("//")
-                            a_sting_line = a_sting_line.Remove(count)
+                        If a_string_line.Contains("//") Then
+                            count = a_string_line.IndexOf("//")
+                            a_string_line = a_string_line.Remove(count)
                         End If
-                        Me.checkedBy = a_sting_line.Trim
+                        Me.checkedBy = a_string_line.Trim
 
                     End If
                     ' Reads the Supports
-                    If (a_sting_line.Contains("-SUPPORTS")) Then
-                        array_string_elements = Split(a_sting_line, " ")
+                    If (a_string_line.Contains("-SUPPORTS")) Then
+                        array_string_elements = Split(a_string_line, " ")
                         nSupports = array_string_elements(array_string_elements.Length - 1)
                         nSegments = nSupports - 1
                         totalLength = 0
@@ -1978,20 +1978,20 @@ L0:     Resume Next
                         dx = totalLength / nElements
                         theoreticalLength = totalLength
                         'Redundant Reading the next line of data
-                        a_sting_line = objReader.ReadLine()
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
-                        If a_sting_line.Contains("//") Then
-                            count = a_sting_line.IndexOf("//")
-                            a_sting_line = a_sting_line.Remove(count)
+                        If a_string_line.Contains("//") Then
+                            count = a_string_line.IndexOf("//")
+                            a_string_line = a_string_line.Remove(count)
                         End If
                         ' This is the line of end flags that WriteData writes after the supports.
                         ' Its tokens are not used; the end types come from the supports
                         ' themselves.
-                        array_string_elements = Split(a_sting_line, " ")
+                        array_string_elements = Split(a_string_line, " ")
                     End If
                     ' Reads the loads
-                    If (a_sting_line.Contains("-LOADS")) Then
-                        array_string_elements = Split(a_sting_line, " ")
+                    If (a_string_line.Contains("-LOADS")) Then
+                        array_string_elements = Split(a_string_line, " ")
                         nLoads = array_string_elements(array_string_elements.Length - 1)
                         For i = 0 To Me.nLoads - 1
                             loadArray(i) = New SBCLoad()
@@ -1999,23 +1999,23 @@ L0:     Resume Next
                         Next
                     End If
                     ' Reads the EurocodeLoads
-                    If (a_sting_line.Contains("-EUROCODE LOADS")) Then
-                        array_string_elements = Split(a_sting_line, " ")
+                    If (a_string_line.Contains("-EUROCODE LOADS")) Then
+                        array_string_elements = Split(a_string_line, " ")
                         Dim nLoadCategories As Integer = array_string_elements(array_string_elements.Length - 1)
                         Dim masterloadCategory As SBCEuroCodeLoadCategory
                         Dim iResult As Integer
-                        a_sting_line = objReader.ReadLine()
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
                         ' The safety class line is converted as read, without removing a //
                         ' comment, so it must be written bare, as WriteData does.
-                        Me.SafetyClass = a_sting_line
-                        a_sting_line = objReader.ReadLine()
+                        Me.SafetyClass = a_string_line
+                        a_string_line = objReader.ReadLine()
                         data_row_number += 1
-                        Me.eurocodeLoad.ReversibleLimitState = Split(a_sting_line, "//")(0).Trim
-                        If a_sting_line.Contains("Self weight") Then
-                            a_sting_line = objReader.ReadLine()
+                        Me.eurocodeLoad.ReversibleLimitState = Split(a_string_line, "//")(0).Trim
+                        If a_string_line.Contains("Self weight") Then
+                            a_string_line = objReader.ReadLine()
                             data_row_number += 1
-                            Me.eurocodeLoad.BeamSelfWeight = Split(a_sting_line, "//")(0).Trim
+                            Me.eurocodeLoad.BeamSelfWeight = Split(a_string_line, "//")(0).Trim
                         End If
                         Me.hasEuroCodeLoad = True
                         For i = 0 To nLoadCategories - 1
@@ -2028,23 +2028,23 @@ L0:     Resume Next
                         Next
                     End If
                     'Defined the joints
-                    If (a_sting_line.Contains("-JOINTS")) Then
+                    If (a_string_line.Contains("-JOINTS")) Then
                         'Redundant row, the number of joints that are defined
-                        a_sting_line = objReader.ReadLine()
-                        If a_sting_line Is Nothing Then
+                        a_string_line = objReader.ReadLine()
+                        If a_string_line Is Nothing Then
                             Exit Do
                         End If
-                        If a_sting_line.Contains("//") Then
-                            count = a_sting_line.IndexOf("//")
-                            a_sting_line = a_sting_line.Remove(count)
+                        If a_string_line.Contains("//") Then
+                            count = a_string_line.IndexOf("//")
+                            a_string_line = a_string_line.Remove(count)
                         End If
                         data_row_number += 1
-                        Utility.CleanUpStringForReading(a_sting_line)
+                        Utility.CleanUpStringForReading(a_string_line)
                         ' ConsoleLeft is still 0 here, so these positions stay in file coordinates
                         ' until SetConsoleLeft shifts them.
-                        Me.addJoint(a_sting_line)
+                        Me.addJoint(a_string_line)
                     End If
-                    If (a_sting_line.Contains("-CONCRETE")) Then
+                    If (a_string_line.Contains("-CONCRETE")) Then
                         Dim element As New SBCConcreteElement()
                         element.ReadData(objReader, data_row_number)
                         ' The stirrup angle follows in a new version; older files end before it.
@@ -2056,19 +2056,19 @@ L0:     Resume Next
                         Me.SetConcreteElement(element, -1, -1)
                         Material = "Concrete"
                     End If
-                    If (a_sting_line.Contains("-STEEL")) Then
+                    If (a_string_line.Contains("-STEEL")) Then
                         Dim element As New SBCSteelElement()
                         element.ReadData(objReader, data_row_number)
                         Me.SetSteelElement(element, -1, -1)
                         Material = "Steel"
                     End If
-                    If (a_sting_line.Contains("-TIMBER")) Then
+                    If (a_string_line.Contains("-TIMBER")) Then
                         Dim element As New SBCTimberElement()
                         element.ReadData(objReader, data_row_number)
                         Me.SetTimberElement(element, -1, -1)
                         Material = "Timber"
                     End If
-                    If (a_sting_line.Contains("-EI")) Then
+                    If (a_string_line.Contains("-EI")) Then
                         Dim element As New SBCElement()
                         element.SetEI(objReader.ReadLine())
                         data_row_number += 1
@@ -2076,13 +2076,13 @@ L0:     Resume Next
                     End If
 
                     ' read the next line of data
-                    a_sting_line = objReader.ReadLine()
-                    If a_sting_line Is Nothing Then
+                    a_string_line = objReader.ReadLine()
+                    If a_string_line Is Nothing Then
                         Exit Do
                     End If
-                    If a_sting_line.Contains("//") Then
-                        count = a_sting_line.IndexOf("//")
-                        a_sting_line = a_sting_line.Remove(count)
+                    If a_string_line.Contains("//") Then
+                        count = a_string_line.IndexOf("//")
+                        a_string_line = a_string_line.Remove(count)
                     End If
                     data_row_number += 1
                 Loop

@@ -11,7 +11,7 @@ Public Class SBCDefinitions
     Public Const MOMENT_LOAD As Integer = 3
     Public Const SELFWEIGHT_LOAD As Integer = 4
 
-    'EN1990 load combination types - used in SBCLoad
+    'EN1990 load combination types
     Public Const ULTIMATE_LIMIT_STATE As Integer = 11
     Public Const SERVICE_LIMIT_STATE As Integer = 12
     Public Const KVASIPERMANENT_LIMIT_STATE As Integer = 13

@@ -369,7 +369,7 @@ Public Class SBCEuroCodeLoadCategory
     Public Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
         'Load data dependent on category type readline
         Dim tmpStr As String
-        Dim StrArr(50) As String 'Max 50 saker....
+        Dim StrArr(SBCDefinitions.MAX_VALUES_IN_ROW) As String 'Max 50 saker....
         Dim i, iCount As Short
         iCount = 0
 

@@ -62,7 +62,7 @@ Public Class SBCLoad
     End Sub
 
     Function ReadData(ByVal sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
-        Dim text() As String = New String(50) {}
+        Dim text() As String = New String(SBCDefinitions.MAX_VALUES_IN_ROW) {}
         Dim inputstring As String
         Dim i As Short
         Dim valuecounter As Short = 0

@@ -53,7 +53,7 @@ Public Class SBCSupport
     ''' failure the values already read are kept. A fourth value also makes the line fail.
     ''' </summary>
     Function ReadData(ByVal sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
-        Dim InputString(50) As String
+        Dim InputString(SBCDefinitions.MAX_VALUES_IN_ROW) As String
         Dim s As String
         Dim k As Short
         Dim ReadVariablesCounter As Short = 0
