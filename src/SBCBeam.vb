@@ -413,7 +413,7 @@ Public Class SBCBeam
     ''' Copies the current moment envelope. Call it right after the quasi-permanent combination is
     ''' calculated, because the next Calculate overwrites minMoment and maxMoment.
     ''' </summary>
-    Public Sub UpdateDimValForKvasiPermanentLoadCompination()
+    Public Sub UpdateDimValForKvasiPermanentLoadCombination()
         Dim i As Integer
         For i = 0 To Me.nElements
             Me.ElementArray(i).minMomentKP = Me.ElementArray(i).minMoment
@@ -1020,7 +1020,7 @@ Public Class SBCBeam
         Dim istart As Integer
 
         Dim q() As Short
-        Dim reactions_in_the_beam(,) As Double
+        Dim moments_in_the_beam(,) As Double
         Dim shear_forces_in_the_beam(,) As Double
         Dim basic_deflections(,) As Double
 
@@ -1062,7 +1062,7 @@ Public Class SBCBeam
             Dim kp(Me.nSupports) As Double
             ' Arrays are indexed [load case, element]. Case 0 holds the bounded loads and case k
             ' the free load on span k; they are combined after the loop.
-            ReDim reactions_in_the_beam(nSupports, nElements)
+            ReDim moments_in_the_beam(nSupports, nElements)
             ReDim shear_forces_in_the_beam(nSupports, nElements)
             ReDim basic_deflections(nSupports, nElements)
             ' Make the support positions right fore the support load calculation
@@ -1208,11 +1208,11 @@ Public Class SBCBeam
                 Me.supportArray(Me.nSupports - 1).minSupportReactionVertikal = Math.Min(Me.supportArray(Me.nSupports - 1).minSupportReactionVertikal, Rb_it_2_3)
 
 
-                'Making reaction_in_the_beam needed for plotting diagram properweise
+                'Making moments_in_the_beam needed for plotting diagram properweise
                 CalculateBeamDeflectionAndAngle()
                 Dim temp2 As Double
                 For s = 0 To nElements
-                    reactions_in_the_beam(temp, s) = Me.ElementArray(s).Moment
+                    moments_in_the_beam(temp, s) = Me.ElementArray(s).Moment
                     shear_forces_in_the_beam(temp, s) = Me.ElementArray(s).ShearForce
                     temp2 = If(temp = 0, Me.supportArray(0).forcedDeflection - (qt / totalLength) * s * dx, 0)
                     basic_deflections(temp, s) = Me.ElementArray(s).Deflection + temp2
@@ -1274,7 +1274,7 @@ Public Class SBCBeam
                 ' alone; plus one loaded span j1; plus the run of spans j1 to j2; plus one extra
                 ' span j2 on either side of j1; plus the run of spans 1 to j2 below j1. Maxima and
                 ' minima of moment, shear, OFs, UFs and deflection are kept over all these sums.
-                mt(temp) = reactions_in_the_beam(0, temp) 'No Load case
+                mt(temp) = moments_in_the_beam(0, temp) 'No Load case
                 Me.ElementArray(temp).maxMoment = Math.Max(mt(temp), Me.ElementArray(temp).maxMoment)
                 Me.ElementArray(temp).minMoment = Math.Min(mt(temp), Me.ElementArray(temp).minMoment)
                 qs(temp) = shear_forces_in_the_beam(0, temp) 'No Load case
@@ -1295,7 +1295,7 @@ Public Class SBCBeam
                 Me.ElementArray(temp).minDeflection = Math.Min(nd(temp), Me.ElementArray(temp).minDeflection)
 
                 For j1 = 1 To nSegments
-                    mt(temp) = (reactions_in_the_beam(0, temp) + reactions_in_the_beam(j1, temp))
+                    mt(temp) = (moments_in_the_beam(0, temp) + moments_in_the_beam(j1, temp))
                     Me.ElementArray(temp).maxMoment = Math.Max(mt(temp), Me.ElementArray(temp).maxMoment)
                     Me.ElementArray(temp).minMoment = Math.Min(mt(temp), Me.ElementArray(temp).minMoment)
 
@@ -1313,7 +1313,7 @@ Public Class SBCBeam
 
                     ' mt, qs and nd keep growing here, so each step is the run of spans j1 to j2.
                     For j2 = j1 + 1 To nSegments
-                        mt(temp) += reactions_in_the_beam(j2, temp)
+                        mt(temp) += moments_in_the_beam(j2, temp)
                         Me.ElementArray(temp).maxMoment = Math.Max(mt(temp), Me.ElementArray(temp).maxMoment)
                         Me.ElementArray(temp).minMoment = Math.Min(mt(temp), Me.ElementArray(temp).minMoment)
 
@@ -1331,7 +1331,7 @@ Public Class SBCBeam
                     Next
 
                     For j2 = (j1 + 1) To nSegments
-                        mt(temp) = (reactions_in_the_beam(0, temp) + reactions_in_the_beam(j1, temp) + reactions_in_the_beam(j2, temp))
+                        mt(temp) = (moments_in_the_beam(0, temp) + moments_in_the_beam(j1, temp) + moments_in_the_beam(j2, temp))
                         Me.ElementArray(temp).maxMoment = Math.Max(mt(temp), Me.ElementArray(temp).maxMoment)
                         Me.ElementArray(temp).minMoment = Math.Min(mt(temp), Me.ElementArray(temp).minMoment)
 
@@ -1349,11 +1349,11 @@ Public Class SBCBeam
                     Next
                     ' Resets to bounded plus span j1 before the spans below j1 are added one by
                     ' one.
-                    mt(temp) = (reactions_in_the_beam(0, temp) + reactions_in_the_beam(j1, temp))
+                    mt(temp) = (moments_in_the_beam(0, temp) + moments_in_the_beam(j1, temp))
                     qs(temp) = (shear_forces_in_the_beam(0, temp) + shear_forces_in_the_beam(j1, temp))
                     nd(temp) = (basic_deflections(0, temp) + basic_deflections(j1, temp))
                     For j2 = 1 To j1 - 1
-                        mt(temp) += reactions_in_the_beam(j2, temp)
+                        mt(temp) += moments_in_the_beam(j2, temp)
                         Me.ElementArray(temp).maxMoment = Math.Max(mt(temp), Me.ElementArray(temp).maxMoment)
                         Me.ElementArray(temp).minMoment = Math.Min(mt(temp), Me.ElementArray(temp).minMoment)
 
@@ -1373,7 +1373,7 @@ Public Class SBCBeam
 
                     For j2 = 1 To j1 - 1
 
-                        mt(temp) = reactions_in_the_beam(0, temp) + reactions_in_the_beam(j1, temp) + reactions_in_the_beam(j2, temp)
+                        mt(temp) = moments_in_the_beam(0, temp) + moments_in_the_beam(j1, temp) + moments_in_the_beam(j2, temp)
                         Me.ElementArray(temp).maxMoment = Math.Max(mt(temp), Me.ElementArray(temp).maxMoment)
                         Me.ElementArray(temp).minMoment = Math.Min(mt(temp), Me.ElementArray(temp).minMoment)
 
@@ -1586,7 +1586,6 @@ Public Class SBCBeam
     End Sub
 
     Private Sub CalculateReinforcement()
-        Dim elementMaterial As String = ElementArray(0).GetMaterial()
         Dim i As Integer
         If (Me.Material <> "Concrete") Then Exit Sub
         If (Not Me.OutOfBoundsForReinforcement) And (Not Me.OutOfBoundsForShearforce) Then

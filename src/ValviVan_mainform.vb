@@ -316,7 +316,7 @@ Public Class ValviVan_mainform
 
                 If Beam.eurocodeLoad.EuroLoadCombinationsArray(iComb).LoadCaseDescription = "Kvasipermanent" Then
 
-                    Beam.UpdateDimValForKvasiPermanentLoadCompination() ' Save deflections and stresses from a service limit state = kvasipermanent load combination
+                    Beam.UpdateDimValForKvasiPermanentLoadCombination() ' Save deflections and stresses from a service limit state = kvasipermanent load combination
                 Else
                     Beam.UpdateDimValInLoadCombinationCalculations() ' Save deflections and stresses from a ultimatte limit state for all load combinations
                 End If
