@@ -313,20 +313,20 @@ Public Class SBCSection
 
     Protected I As Double = 1 'I is the momemnt of inertia
 
-    Protected m_Load_Parrallel_to_Height As Boolean
-    Public Property Load_Parrallel_to_Height() As Boolean
+    Protected m_Load_Parallel_to_Height As Boolean
+    Public Property Load_Parallel_to_Height() As Boolean
         Get
-            Load_Parrallel_to_Height = m_Load_Parrallel_to_Height
+            Load_Parallel_to_Height = m_Load_Parallel_to_Height
         End Get
         Set(ByVal Value As Boolean)
-            m_Load_Parrallel_to_Height = Value
-            Debug.Write("Load_Parrallel_to_Height= ")
-            Debug.WriteLine(m_Load_Parrallel_to_Height)
+            m_Load_Parallel_to_Height = Value
+            Debug.Write("Load_Parallel_to_Height= ")
+            Debug.WriteLine(m_Load_Parallel_to_Height)
         End Set
     End Property
 
     Public Sub New()
-        Load_Parrallel_to_Height = True
+        Load_Parallel_to_Height = True
     End Sub
 
     Public Overridable Function GetXSection() As String

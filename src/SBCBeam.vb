@@ -279,7 +279,7 @@ Public Class SBCBeam
             Next i
             Me.BeamSection = sg.GetSteelSection.GetXSection
             ' The label gets this prefix when the load is not parallel to the height.
-            If sg.GetSteelSection.Load_Parrallel_to_Height = False Then Me.BeamSection = " Liggande " + Me.BeamSection
+            If sg.GetSteelSection.Load_Parallel_to_Height = False Then Me.BeamSection = " Liggande " + Me.BeamSection
             Me.BeamMaterial = sg.GetMaterial ' Used for making Diagrams
         End If
     End Sub
@@ -2296,7 +2296,7 @@ L0:     Resume Next
                     Dim tempstring As String = comment.Remove(0, xsection.Length)
                     objwriter.WriteLine(xsection)
                     objwriter.WriteLine(tempstring)
-                    objwriter.Write(Me.ElementArray(0).GetSection.Load_Parrallel_to_Height)
+                    objwriter.Write(Me.ElementArray(0).GetSection.Load_Parallel_to_Height)
                 ElseIf Me.Material = "Timber" Then
                     objwriter.WriteLine("-TIMBER")
                     objwriter.WriteLine(Me.ElementArray(0).GetTimberMaterial.MaterialType)
@@ -2305,7 +2305,7 @@ L0:     Resume Next
                     objwriter.WriteLine(Me.ElementArray(0).GetTimberMaterial.ServiceClass)
                     Dim xsection As String = Me.ElementArray(0).GetSection.GetXSection
                     objwriter.WriteLine(xsection)
-                    objwriter.Write(Me.ElementArray(0).GetSection.Load_Parrallel_to_Height)
+                    objwriter.Write(Me.ElementArray(0).GetSection.Load_Parallel_to_Height)
                 Else
                     objwriter.WriteLine("-EI")
                     objwriter.Write(Me.ElementArray(0).GetEI)

@@ -217,15 +217,15 @@ Public Class SBCSteelElement : Inherits SBCElement
 
     Public Overrides Function UN(ByVal NEd As Double, ByVal bz As Boolean, ByVal Lcr As Double) As Double
 
-        ' The four combinations of bz and Load_Parrallel_to_Height cover every case, so one branch
+        ' The four combinations of bz and Load_Parallel_to_Height cover every case, so one branch
         ' always returns.
-        If bz And SteelSection.Load_Parrallel_to_Height Then
+        If bz And SteelSection.Load_Parallel_to_Height Then
             Return (NEd / NbRd(bz, Lcr)) + (kyy(NEd, bz, Lcr) * System.Math.Max(System.Math.Abs(maxMoment), System.Math.Abs(minMoment))) / MRd()
-        ElseIf Not bz And SteelSection.Load_Parrallel_to_Height Then
+        ElseIf Not bz And SteelSection.Load_Parallel_to_Height Then
             Return (NEd / NbRd(bz, Lcr)) + (kzy() * System.Math.Max(System.Math.Abs(maxMoment), System.Math.Abs(minMoment))) / MRd()
-        ElseIf Not bz And Not SteelSection.Load_Parrallel_to_Height Then
+        ElseIf Not bz And Not SteelSection.Load_Parallel_to_Height Then
             Return (NEd / NbRd(bz, Lcr)) + (kzz(NEd, bz, Lcr) * System.Math.Max(System.Math.Abs(maxMoment), System.Math.Abs(minMoment))) / MRd()
-        ElseIf bz And Not SteelSection.Load_Parrallel_to_Height Then
+        ElseIf bz And Not SteelSection.Load_Parallel_to_Height Then
             Return (NEd / NbRd(bz, Lcr)) + (kyz(NEd, bz, Lcr) * System.Math.Max(System.Math.Abs(maxMoment), System.Math.Abs(minMoment))) / MRd()
         End If
 

@@ -12,77 +12,77 @@ Partial Public Class SBCSteelSection
             Case "IPE"
                 ' Only IPE honours braced_z, so a braced IPE keeps Ix even when lying. The other
                 ' types ignore the flag.
-                If Load_Parrallel_to_Height Or braced_z Then
+                If Load_Parallel_to_Height Or braced_z Then
                     resultI = Ix * 0.000001
                 Else
                     resultI = Iy * 0.000001
                 End If
 
             Case "HEA"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.000001
                 Else
                     resultI = Iy * 0.000001
                 End If
             Case "HEB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.000001
                 Else
                     resultI = Iy * 0.000001
                 End If
             Case "HEM"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.000001
                 Else
                     resultI = Iy * 0.000001
                 End If
             Case "UPE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.000001
                 Else
                     resultI = Iy * 0.000001
                 End If
             Case "UNE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.000001
                 Else
                     resultI = Iy * 0.000001
                 End If
 
             Case "VKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.00000001
                 Else
                     resultI = Iy * 0.00000001
                 End If
             Case "VKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.00000001
                 Else
                     resultI = Iy * 0.00000001
                 End If
 
             Case "KKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.00000001
                 Else
                     resultI = Iy * 0.00000001
                 End If
             Case "KKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.00000001
                 Else
                     resultI = Iy * 0.00000001
                 End If
 
             Case "HSQ"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.000001
                 Else
                     MsgBox("En HSQ kan inte ligga ner???")
                 End If
             Case "Rälsprofil"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     resultI = Me.Ix * 0.000001
                 Else
                     MsgBox("En HSQ kan inte ligga ner???")
@@ -99,7 +99,7 @@ Partial Public Class SBCSteelSection
     End Function
     Public Function Wel() As Double
         ' Lying profiles use Wy, and standing ones use Wx.
-        If Load_Parrallel_to_Height = False Then
+        If Load_Parallel_to_Height = False Then
             Return Wy * 0.000001
         Else
             If (WebClass = 3 And FlangeClass < 3) Then
@@ -115,7 +115,7 @@ Partial Public Class SBCSteelSection
             Case ""
                 MsgBox("En tom profiltyp?")
             Case "IPE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     ' b·t·(h−t) in mm^3, and the 1e-9 turns it into m^3. Example: h=200, t=8.5,
                     ' b=100 gives 162775 mm^3, which is 1.63e-4 m^3.
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
@@ -123,57 +123,57 @@ Partial Public Class SBCSteelSection
                     MsgBox("Interaktion moment och tvärkraft behövs göras vilket inte är implementerat för liggande profiler?")
                 End If
             Case "HEA"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     MsgBox("Interaktion moment och tvärkraft behövs göras vilket inte är implementerat för liggande profiler?")
                 End If
             Case "HEB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     MsgBox("Interaktion moment och tvärkraft behövs göras vilket inte är implementerat för liggande profiler?")
                 End If
             Case "HEM"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     MsgBox("Interaktion moment och tvärkraft behövs göras vilket inte är implementerat för liggande profiler?")
                 End If
             Case "UPE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     MsgBox("Interaktion moment och tvärkraft behövs göras vilket inte är implementerat för liggande profiler?")
                 End If
             Case "UNE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     MsgBox("Interaktion moment och tvärkraft behövs göras vilket inte är implementerat för liggande profiler?")
                 End If
             Case "VKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     ' Lying hollow sections swap b and h in the same expression.
                     Return (b - t) * t * h * 0.000000001  'Fast storleksordning!
                 End If
             Case "VKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     Return (b - t) * t * h * 0.000000001  'Fast storleksordning!
                 End If
 
             Case "KKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     Return (b - t) * t * h * 0.000000001  'Fast storleksordning!
                 End If
             Case "KKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t) * t * b * 0.000000001  'Fast storleksordning!
                 Else
                     Return (b - t) * t * h * 0.000000001  'Fast storleksordning!
@@ -219,7 +219,7 @@ Partial Public Class SBCSteelSection
             Case ""
                 MsgBox("En tom profiltyp?")
             Case "IPE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return Aliv * 0.000001
                 Else
                     ' When lying, both flanges 2·b·t are divided by 1.5. Example: b=100, t=8.5
@@ -227,25 +227,25 @@ Partial Public Class SBCSteelSection
                     Return 2 * b * t * 0.000001 / 1.5
                 End If
             Case "HEA"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return Aliv * 0.000001
                 Else
                     Return 2 * b * t * 0.000001 / 1.5
                 End If
             Case "HEB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return Aliv * 0.000001
                 Else
                     Return 2 * b * t * 0.000001 / 1.5
                 End If
             Case "HEM"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return Aliv * 0.000001
                 Else
                     Return 2 * b * t * 0.000001 / 1.5
                 End If
             Case "UPE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     ' Gross area minus both flanges 2·b·t, plus (d+R)·d, converted from mm^2 to
                     ' m^2.
                     Return (A - 2 * b * t + (d + R) * d) * 0.000001   'Fast storleksordning!
@@ -253,14 +253,14 @@ Partial Public Class SBCSteelSection
                     Return 2 * b * t * 0.000001 / 1.5
                 End If
             Case "UNE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (A - 2 * b * t + (d + R) * d) * 0.000001   'Fast storleksordning!
                 Else
                     Return 2 * b * t * 0.000001 / 1.5
                 End If
 
             Case "VKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     ' The gross area is split in proportion to the side parallel to the load, so a
                     ' standing 100x50 tube gets A·100/150, two thirds of A.
                     Return A * h / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
@@ -268,20 +268,20 @@ Partial Public Class SBCSteelSection
                     Return A * b / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
                 End If
             Case "VKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return A * h / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
                 Else
                     Return A * b / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
                 End If
 
             Case "KKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return A * h / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
                 Else
                     Return A * b / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
                 End If
             Case "KKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return A * h / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
                 Else
                     Return A * b / (b + h) * 0.000001   'Bruttoarea = För VKR har vi bara Atot = Aweb!!
@@ -308,7 +308,7 @@ Partial Public Class SBCSteelSection
             Case ""
                 MsgBox("En tom profiltyp?")
             Case "IPE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     ' This is the clear web depth h−2t−2R over web thickness d, divided by
                     ' 86.43·eps. Example: h=200, t=8.5, R=12, d=5.6, eps=1 gives 159/5.6=28.4, so
                     ' about 0.33. Lying open profiles get a fixed 0.5.
@@ -317,38 +317,38 @@ Partial Public Class SBCSteelSection
                     Return 0.5
                 End If
             Case "HEA"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / d / (37.4 * eps * 2.311)
                 Else
                     Return 0.5
                 End If
             Case "HEB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / d / (37.4 * eps * 2.311)
                 Else
                     Return 0.5
                 End If
             Case "HEM"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / d / (37.4 * eps * 2.311)
                 Else
                     Return 0.5
                 End If
             Case "UPE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / d / (37.4 * eps * 2.311)
                 Else
                     Return 0.5
                 End If
             Case "UNE"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / d / (37.4 * eps * 2.311)
                 Else
                     Return 0.5
                 End If
 
             Case "VKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     ' Hollow sections divide by the wall thickness t, and when lying, b takes the
                     ' place of h.
                     Return (h - t - t - R - R) / t / (37.4 * eps * 2.311)
@@ -356,20 +356,20 @@ Partial Public Class SBCSteelSection
                     Return (b - t - t - R - R) / t / (37.4 * eps * 2.311)
                 End If
             Case "VKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / t / (37.4 * eps * 2.311)
                 Else
                     Return (b - t - t - R - R) / t / (37.4 * eps * 2.311)
                 End If
 
             Case "KKR BxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / t / (37.4 * eps * 2.311)
                 Else
                     Return (b - t - t - R - R) / t / (37.4 * eps * 2.311)
                 End If
             Case "KKR HxB"
-                If Load_Parrallel_to_Height Then
+                If Load_Parallel_to_Height Then
                     Return (h - t - t - R - R) / t / (37.4 * eps * 2.311)
                 Else
                     Return (b - t - t - R - R) / t / (37.4 * eps * 2.311)

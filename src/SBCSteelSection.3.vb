@@ -1,7 +1,7 @@
 Partial Public Class SBCSteelSection
     Inherits SBCSection
 
-    'Instance Variables with dependency on Load_Parrallel_to_Height
+    'Instance Variables with dependency on Load_Parallel_to_Height
     ''' <summary>
     ''' Computes the class only once. CalcXSection is set before any work, so later calls return the
     ''' stored XSectionClass, even with another fy or orientation, until StartCalculationProcess
@@ -14,7 +14,7 @@ Partial Public Class SBCSteelSection
         End If
         Me.CalcXSection = True
         ' The flag is already set, so this fixed class 3 is also what every later call returns.
-        If Load_Parrallel_to_Height = False Then XSectionClass = 3 : Return XSectionClass 'Om balken ligger på höjden är böjkapaciteten 0 vi sätter därför tillvärsnittsklassen till 3 som enligt EC3] ger böjkapacitet >0 för balken.
+        If Load_Parallel_to_Height = False Then XSectionClass = 3 : Return XSectionClass 'Om balken ligger på höjden är böjkapaciteten 0 vi sätter därför tillvärsnittsklassen till 3 som enligt EC3] ger böjkapacitet >0 för balken.
         Select Case SectionType
             Case ""
                 MsgBox("En tom profiltyp?")
@@ -51,7 +51,7 @@ Partial Public Class SBCSteelSection
         ' fy is in Pa and must be positive. Example: fy = 355e6 gives dRef = sqrt(235/355) ≈ 0.81,
         ' so the class 1 web limit becomes 72 × 0.81 ≈ 58.6.
         dRef = Math.Sqrt(235000000.0 / fy)
-        If Load_Parrallel_to_Height = True Then
+        If Load_Parallel_to_Height = True Then
             'Bestäm tvärsnittsklass HEA HEB HEM
 
             'Livet på grund av tryck
@@ -139,7 +139,7 @@ Partial Public Class SBCSteelSection
     ''' Example: b = 100, t = 5, R = 5 gives c = 80 and c/t = 16, class 1.
     ''' </summary>
     Private Function VKR_XSectionClass(ByVal fy As Double) As Integer
-        If Load_Parrallel_to_Height = True Then
+        If Load_Parallel_to_Height = True Then
 
             'Bestäm tvärsnittsklass  VKR
             'Livet på grund av tryck
@@ -243,7 +243,7 @@ Partial Public Class SBCSteelSection
         ' tu with the outstand limits. Part between the webs: bo - 2·tl over the thinner of t_o
         ' and tu with the compression limits. FlangeClass is the worse of the two.
         Dim dRef As Double
-        If Load_Parrallel_to_Height = True Then
+        If Load_Parallel_to_Height = True Then
             'Webclass
             'Remember that t_o is thickness and tl is lenght...
             Dim ch As Double
@@ -325,7 +325,7 @@ Partial Public Class SBCSteelSection
         Dim dRef As Double
         Dim tuClass As Double
         Dim boClass As Double
-        If Load_Parrallel_to_Height = True Then
+        If Load_Parallel_to_Height = True Then
             'Webclass
             'Remember that t_o is thickness and tl is lenght...
             Dim ch As Double
@@ -573,7 +573,7 @@ Partial Public Class SBCSteelSection
             s = s.Remove(k)
         End If
         ' CBool takes "True"/"False" or a number, where any non-zero number means True.
-        Load_Parrallel_to_Height = CBool(s)
+        Load_Parallel_to_Height = CBool(s)
 
     End Function
 End Class

@@ -80,12 +80,12 @@ Partial Public Class SBCTimberSection
         End If
     End Function
     ''' <summary>
-    ''' Load_Parrallel_to_Height decides which side is the depth. For 120 × 360 mm with it true, the
+    ''' Load_Parallel_to_Height decides which side is the depth. For 120 × 360 mm with it true, the
     ''' result is 0.12 × 0.36² / 6 ≈ 2.59e-3 m³.
     ''' </summary>
     Public Function W() As Double
         If rectangular Then
-            If Load_Parrallel_to_Height = True Then
+            If Load_Parallel_to_Height = True Then
                 Return b * h * h / 6
             Else
                 Return b * b * h / 6
@@ -205,7 +205,7 @@ Partial Public Class SBCTimberSection
         End If
         ' The second line must be text CBool accepts, such as "True" or "False"; anything else
         ' makes CBool throw.
-        Load_Parrallel_to_Height = CBool(tempstring)
+        Load_Parallel_to_Height = CBool(tempstring)
     End Function
 
 End Class

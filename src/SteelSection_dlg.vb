@@ -148,7 +148,7 @@ Public Class SteelSection_dlg
             SteelSection.SetSectionType(Me.Profiltyp_ComboBox.Text)
             ' A checked Load_Y means weak-axis bending. HSQ and Rälsprofil uncheck and hide it, so
             ' they always get load parallel to the height.
-            SteelSection.Load_Parrallel_to_Height = Not Me.Load_Y.Checked
+            SteelSection.Load_Parallel_to_Height = Not Me.Load_Y.Checked
 
         Else
             MsgBox("Profiltypen finns inte i programmet. Välj bland alternativen i listan.")
