@@ -110,7 +110,7 @@ Partial Public Class SBCSteelSection
             End If
         End If
     End Function
-    Public Function Wf() As Double    'Används i SBCSteelSection_Build.vb  vid tvärkraftberäkningar
+    Public Function Wf() As Double    'Används i SBCSteelElement.vb vid tvärkraftberäkningar
         Select Case SectionType
             Case ""
                 MsgBox("En tom profiltyp?")
@@ -214,7 +214,7 @@ Partial Public Class SBCSteelSection
 
         End Select
     End Function
-    Public Function Av() As Double   'Används i SBCSteelSection_Build.vb  vid tvärkraftberäkningar
+    Public Function Av() As Double   'Används i SBCSteelElement.vb vid tvärkraftberäkningar
         Select Case SectionType
             Case ""
                 MsgBox("En tom profiltyp?")
