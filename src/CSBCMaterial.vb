@@ -116,7 +116,6 @@ Public Class SBCReinforcementMaterial
         End Set
     End Property
 
-    Private m_fyd As Double
     Public Property fyd() As Double
         Get
             ' Design strength in Pa. With fyk 500 MPa and gamma_s 1.15 this gives about 4.348E+8.

@@ -218,7 +218,7 @@ Public Class SBCConcreteElement
         ' Parallel axis rule: the concrete about its own centroid, plus the shift to the
         ' transformed centroid, plus each bar group as a point area.
         If stype = ConcreteSection.TypeArray(0) Then 'rektangulär balk
-            Dim I1 As Double, I2 As Double, I3 As Double, Ia As Double, I_reinf_bottom As Double, I_reinf_top As Double
+            Dim I1 As Double, I2 As Double, I3 As Double, I_reinf_bottom As Double, I_reinf_top As Double
             I1 = ConcreteSection.Height ^ 3 * ConcreteSection.B / 12 'The moment of inertia of the concrete
             I2 = ConcreteSection.Height * ConcreteSection.B * (ConcreteSection.Height / 2 - Getytp_top()) ^ 2  'The moment of inertia added due to the reinforcement
             I3 = 0.0 'The moment of inertia due to the reinforcement diamater (roomdimension)
@@ -230,7 +230,7 @@ Public Class SBCConcreteElement
 
             SRet = I1 + I2 + GetalfaEffective() * (I3 + I_reinf_bottom + I_reinf_top) 'The reinforcement part should not be adjusted with space factor
         ElseIf stype = ConcreteSection.TypeArray(5) Then 'platta
-            Dim I1 As Double, I2 As Double, I3 As Double, Ia As Double, I_reinf_bottom As Double, I_reinf_top As Double
+            Dim I1 As Double, I2 As Double, I3 As Double, I_reinf_bottom As Double, I_reinf_top As Double
             ' The slab works with a strip of unit width.
             I1 = ConcreteSection.Height ^ 3 * 1 / 12 'The moment of inertia of the concrete
             I2 = ConcreteSection.Height * 1 * (ConcreteSection.Height / 2 - Getytp_top()) ^ 2  'The moment of inertia added due to the reinforcement
@@ -406,7 +406,6 @@ Public Class SBCConcreteElement
     End Function
 
     Public Overrides Function GetReinforcementTop() As String
-        Dim s As String
         Dim i As Integer
         Dim SRet As String = ""
         If nTopReinforcementBars = 0 Then
@@ -442,7 +441,6 @@ Public Class SBCConcreteElement
         Return SRet
     End Function
     Public Overrides Function GetReinforcementBottom() As String
-        Dim s As String
         Dim i As Integer
         Dim SRet As String = ""
         If nBottomReinforcementBars = 0 Then
@@ -668,10 +666,9 @@ Public Class SBCConcreteElement
         End If
         alpha_eff = E / ConcreteMaterial.GetEcm * (1 + GetfiEffective)
         Dim alfae_ As Double = E / ConcreteMaterial.GetEcm
-        Dim Steg1, Steg2, Steg3, epsilonm_epsilonr As Double
+        Dim Steg1, Steg2, Steg3 As Double
         ' Steel stress from the cracked section: alfa_eff*M*(d - x)/I2.
         Steg1 = alpha_eff * M / GetI_2() * (d - x)
-        Steg2 = 0.6
         Steg2 = 0.4
         ' Mean strain difference (stress - 0.4*fctm*(1 + alfae*roeteff))/E, never less than
         ' 0.6*stress/E.
@@ -714,7 +711,7 @@ Public Class SBCConcreteElement
 
             'Övre armering
             'Vi beräknar först den erfodeliga mängden armering
-            Dim j As Integer, ytter_i As Double, ølayers As Double
+            Dim j As Integer, ytter_i As Double
             Dim teta As Double, asL As Double
             nLayers_top = 1 'Minst ett lager
             fyk = TopReinforcement.fyk
@@ -785,8 +782,6 @@ Public Class SBCConcreteElement
                     'Avsluta
                     'TEST IF STRESSES ARE CORRECT
                     Dim test1 As Double = ConcreteMaterial.alfa_compressionblock
-                    Dim test2 As Double = ConcreteMaterial.beta_compressionblock
-                    Dim test3 As Double = Math.Abs(maxMoment)
 
                     Dim test4 As Double = Int(TopReinforcementArea / TopReinforcement.BeamArea + 1 - 0.009) * TopReinforcement.BeamArea
 
@@ -896,7 +891,7 @@ Public Class SBCConcreteElement
         If (maxMoment > 0 Or userDefinedMinReinforcementArea_bottom > 0) Then
             'Nedre armering
             'Vi beräknar först den erfodeliga mängden armering
-            Dim j As Integer, ytter_i As Double, ølayers As Double
+            Dim j As Integer, ytter_i As Double
             Dim teta As Double, asL As Double
             nLayers_bottom = 1 'Minst ett lager
             fyk = BottomReinforcement.fyk
@@ -954,8 +949,6 @@ Public Class SBCConcreteElement
                     'Avsluta
                     'TEST IF STRESSES ARE CORRECT
                     Dim test1 As Double = ConcreteMaterial.alfa_compressionblock
-                    Dim test2 As Double = ConcreteMaterial.beta_compressionblock
-                    Dim test3 As Double = Math.Abs(maxMoment)
 
                     Dim test4 As Double = Int(BottomReinforcementArea / BottomReinforcement.BeamArea + 1 - 0.009) * BottomReinforcement.BeamArea
 
@@ -1049,7 +1042,7 @@ Public Class SBCConcreteElement
     Public Overrides Sub CalculateShearReinforcement()
         Dim b As Double, bmin As Double, sTheta As Double, sAlfa As Double
         Dim z As Double, ny As Double, k As Double, nyCalc As Double
-        Dim VRDmax As Double, Vrds As Double, Vrdc As Double
+        Dim VRDmax As Double, Vrds As Double
         bmin = ConcreteSection.Bmin
         b = ConcreteSection.B
         sTheta = ConcreteMaterial.teta_ShearCracks
@@ -1235,8 +1228,7 @@ Public Class SBCConcreteElement
     ''' <returns>Always 0.0 for concrete elements.</returns>
     ''' <remarks></remarks>
     Public Overrides Function U() As Double
-        Dim SRet1 As Double, SRet2 As Double, SRet As Double
-        Return Math.Max(SRet1, SRet2)
+        Return 0.0
     End Function
 
     ''' <summary>
@@ -1245,7 +1237,6 @@ Public Class SBCConcreteElement
     ''' the return value is always 0.
     ''' </summary>
     Public Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
-        Dim SRet As Integer
         ' This local shadows the field of the same name until it is passed to SetConcreteSection.
         Dim ConcreteSection As New SBCConcreteSection
         ConcreteSection.ReadData(sr, Row)
@@ -1273,7 +1264,7 @@ Public Class SBCConcreteElement
         s = sr.ReadLine : Row += 1
         If s.Contains("//") Then Dim i As Integer = s.IndexOf("//") : s = s.Remove(i)
         Me.userDefinedMinReinforcementArea_top = s
-        Return SRet
+        Return 0
     End Function
 
     Public Function CalculateMinCrackReinforcement() As Double

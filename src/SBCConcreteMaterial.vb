@@ -599,8 +599,6 @@ Public Class SBCConcreteMaterial
     Private m_epsilon_c3 As Object
     Private m_epsilon_cu3 As Object
 
-    Private m_epsilon_cu As Object
-
     Private m_epsilon_ctu As Object
 
     Private m_nKoefficient As Object
@@ -644,7 +642,6 @@ Public Class SBCConcreteMaterial
         m_gamma_c = 1.5
         m_gamma_cE = 1.2
 
-        m_epsilon_cu = 0.0035
         m_epsilon_ctu = 0
 
         m_alpha_cc = 1.0

@@ -529,7 +529,6 @@ Partial Public Class SBCSteelSection
     ''' </summary>
     Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
         Dim s As String
-        Dim st As String
 
         s = sr.ReadLine()
         Row += 1
