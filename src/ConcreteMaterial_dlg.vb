@@ -35,7 +35,7 @@ Public Class ConcreteMaterial_dlg
             ConcreteGrade_ComboBox.Items.Add(ConcreteMaterial.GradeArray(i))
         Next
         For i = 0 To ConcreteMaterial.ExposureClass.ClassNr
-            ExposureClass_ComboBox.Items.Add(ConcreteMaterial.ExposureClass.ExposurClassArray(i))
+            ExposureClass_ComboBox.Items.Add(ConcreteMaterial.ExposureClass.ExposureClassArray(i))
         Next
         For i = 0 To TopReinforcementMaterial.GradeNr
             TopGrade_ComboBox.Items.Add(TopReinforcementMaterial.GradeArray(i))

@@ -732,7 +732,7 @@ Public Class SBCConcreteElement
             as_max = 0.04 * Ac
 
             as_min = Math.Max(as_min, userDefinedMinReinforcementArea_top)
-            If ConcreteMaterial.CalculateMinReinforcmentForCrackWidthLimitation Then
+            If ConcreteMaterial.CalculateMinReinforcementForCrackWidthLimitation Then
                 as_min = Math.Max(as_min, CalculateMinCrackReinforcement())
             End If
 
@@ -908,7 +908,7 @@ Public Class SBCConcreteElement
             as_max = 0.04 * Ac
 
             as_min = Math.Max(as_min, userDefinedMinReinforcementArea_bottom)
-            If ConcreteMaterial.CalculateMinReinforcmentForCrackWidthLimitation Then
+            If ConcreteMaterial.CalculateMinReinforcementForCrackWidthLimitation Then
                 as_min = Math.Max(as_min, CalculateMinCrackReinforcement())
             End If
 

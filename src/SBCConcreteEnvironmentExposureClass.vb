@@ -5,29 +5,29 @@ Option Strict Off
 ''' cover for it. Class names are matched as exact strings such as "XC3".
 ''' </summary>
 Public Class SBCConcreteEnvironmentExposureClass
-    Public ExposurClassArray(20) As String
-    Public ServiceLifeTimArray(20) As String
+    Public ExposureClassArray(20) As String
+    Public ServiceLifeTimeArray(20) As String
     Public ClassNr As Integer
 
     Public Sub New()
 
-        ExposurClassArray(0) = "X0"
-        ExposurClassArray(1) = "XC1"
-        ExposurClassArray(2) = "XC2"
-        ExposurClassArray(3) = "XC3"
-        ExposurClassArray(4) = "XC4"
-        ExposurClassArray(5) = "XS1"
-        ExposurClassArray(6) = "XS2"
-        ExposurClassArray(7) = "XS3"
-        ExposurClassArray(8) = "XD1"
-        ExposurClassArray(9) = "XD2"
-        ExposurClassArray(10) = "XD3"
-        ' ClassNr is the last filled index of ExposurClassArray, which is 10 of the 21 slots.
+        ExposureClassArray(0) = "X0"
+        ExposureClassArray(1) = "XC1"
+        ExposureClassArray(2) = "XC2"
+        ExposureClassArray(3) = "XC3"
+        ExposureClassArray(4) = "XC4"
+        ExposureClassArray(5) = "XS1"
+        ExposureClassArray(6) = "XS2"
+        ExposureClassArray(7) = "XS3"
+        ExposureClassArray(8) = "XD1"
+        ExposureClassArray(9) = "XD2"
+        ExposureClassArray(10) = "XD3"
+        ' ClassNr is the last filled index of ExposureClassArray, which is 10 of the 21 slots.
         ClassNr = 10
 
         ' This goes through the property setter, so a new instance always starts as X0 and never
         ' holds an empty class.
-        ExposureClass() = ExposurClassArray(0)
+        ExposureClass() = ExposureClassArray(0)
     End Sub
 
     Private m_ExposureClass As Object
@@ -97,10 +97,10 @@ Public Class SBCConcreteEnvironmentExposureClass
     ''' converted implicitly under Option Strict Off. A non-numeric remainder throws on the
     ''' conversion.
     ''' </summary>
-    Public Function GetMinReinforcementCover(ByVal vct As Double, ByVal ExposurClass As String, ByVal LifeTime As String) As Double
+    Public Function GetMinReinforcementCover(ByVal vct As Double, ByVal ExposureClass As String, ByVal LifeTime As String) As Double
         LifeTime = LifeTime.Replace("L", "")
         Dim lt As Integer = LifeTime
-        GetMinReinforcementCover = GetMinReinforcementCover(vct, ExposurClass, lt)
+        GetMinReinforcementCover = GetMinReinforcementCover(vct, ExposureClass, lt)
     End Function
 
     Private didWarnForvct As Boolean = False
@@ -109,11 +109,11 @@ Public Class SBCConcreteEnvironmentExposureClass
     ''' class, the water–cement ratio band and the service-life band. The vct bands are the same
     ''' boundaries that GetvctLimits returns for the class.
     ''' </summary>
-    Public Function GetMinReinforcementCover(ByVal vct As Double, ByVal ExposurClass As String, ByVal LifeTime As Integer) As Double
+    Public Function GetMinReinforcementCover(ByVal vct As Double, ByVal ExposureClass As String, ByVal LifeTime As Integer) As Double
 
         ' This lookup runs before the Select, so an unknown class throws ArgumentException here
         ' first. The XF classes pass here but have no case below, so they reach ArgumentError.
-        Dim vctMax As Double = GetvctMax(ExposurClass)
+        Dim vctMax As Double = GetvctMax(ExposureClass)
         ' A ratio above the class maximum is not rejected. It is lowered to that maximum and the
         ' cover for it is returned. For example, XC2 with vct 0.7 and LifeTime 50 is treated as
         ' vct 0.6 and gives 0.03.
@@ -121,7 +121,7 @@ Public Class SBCConcreteEnvironmentExposureClass
             ' The message box appears only once per instance, because didWarnForvct is never set
             ' back to False. Later calls above the maximum are clamped without telling the user.
             If Not didWarnForvct Then
-                MsgBox("vct,max = " & vctMax.ToString & " i " & ExposurClass & ", vct= " & vct.ToString & " är inte tillåtet.  Täckskikt väljs för vct,max")
+                MsgBox("vct,max = " & vctMax.ToString & " i " & ExposureClass & ", vct= " & vct.ToString & " är inte tillåtet.  Täckskikt väljs för vct,max")
                 didWarnForvct = True
             End If
             vct = vctMax
@@ -130,7 +130,7 @@ Public Class SBCConcreteEnvironmentExposureClass
         ' In every class the last vct band equals that class's GetvctMax value, so after clamping
         ' a numeric vct always lands in a band. If no band matches, as with NaN, the jump to Also
         ' returns 0.
-        Select Case ExposurClass
+        Select Case ExposureClass
             Case "X0"
                 ' X0 needs no cover for any vct or service life.
                 GetMinReinforcementCover = 0
@@ -530,7 +530,7 @@ ArgumentError:
     ''' </summary>
     Public Function ReadData(ByRef sr As System.IO.StreamReader, ByRef Row As Integer) As Integer
         Dim tempString As String
-        Dim xmlComment As Integer
+        Dim commentStart As Integer
 
         tempString = sr.ReadLine
         Row = Row + 1
@@ -539,8 +539,8 @@ ArgumentError:
         'This line can now contain comments that must be removed.
         If tempString.Contains("//") = True Then
             ' Everything from the first "//" onward is dropped, including any later "//".
-            xmlComment = tempString.IndexOf("//")
-            tempString = tempString.Remove(xmlComment)
+            commentStart = tempString.IndexOf("//")
+            tempString = tempString.Remove(commentStart)
         End If
 
         'Store the name

@@ -126,7 +126,7 @@ Public Class SBCConcreteMaterial
     End Property
 
     Public CrackCriteria As Integer
-    Public CalculateMinReinforcmentForCrackWidthLimitation As Boolean
+    Public CalculateMinReinforcementForCrackWidthLimitation As Boolean
 
     Property userCover_c1() As Double
         Get
