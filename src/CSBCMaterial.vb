@@ -56,16 +56,16 @@ Public Class SBCReinforcementMaterial
         End Set
     End Property
 
-    Private m_BeamArea As String
-    Public Property BeamArea() As String
+    Private m_BarArea As String
+    Public Property BarArea() As String
         Get
             ' Area of one round bar, pi times d squared over 4, worked out from Diameter on every
             ' read. With Diameter 0.016 m this gives about 2.01e-4 m2. The String diameter is
             ' converted to a number using the current culture.
-            BeamArea = (m_Diameter * m_Diameter * Math.PI / 4)
+            BarArea = (m_Diameter * m_Diameter * Math.PI / 4)
         End Get
         Set(ByVal Value As String)
-            m_BeamArea = Value
+            m_BarArea = Value
         End Set
     End Property
 

@@ -109,9 +109,9 @@ Public Class ConcreteMaterial_dlg
         If ConcreteSectionType = "Platta" Then
             Dim s As Double = Utility.strToDouble(Spacing.Text)
             If s <= 0 Then Throw New Exception("s-avstånd > 0")
-            Return 1000 / s * Reinforcement.BeamArea
+            Return 1000 / s * Reinforcement.BarArea
         End If
-        Return (Bars.SelectedIndex + 1) * Reinforcement.BeamArea
+        Return (Bars.SelectedIndex + 1) * Reinforcement.BarArea
     End Function
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click

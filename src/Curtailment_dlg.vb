@@ -51,8 +51,8 @@ Public Class Curtailment_dlg
         If Beam.Material = "Concrete" Then
             ' The bars carry their number times the area of one bar times fyd.
             Dim c As SBCConcreteElement = Beam.ElementArray(i).GetConcreteElement()
-            Me.Bottom_Label.Text += "   armering " & Math.Round(c.nBottomReinforcementBars * c.GetBottomReinforcementMaterial().BeamArea * c.GetBottomReinforcementMaterial().fyd / 1000, 1).ToString & " kN"
-            Me.Top_Label.Text += "   armering " & Math.Round(c.nTopReinforcementBars * c.GetTopReinforcementMaterial().BeamArea * c.GetTopReinforcementMaterial().fyd / 1000, 1).ToString & " kN"
+            Me.Bottom_Label.Text += "   armering " & Math.Round(c.nBottomReinforcementBars * c.GetBottomReinforcementMaterial().BarArea * c.GetBottomReinforcementMaterial().fyd / 1000, 1).ToString & " kN"
+            Me.Top_Label.Text += "   armering " & Math.Round(c.nTopReinforcementBars * c.GetTopReinforcementMaterial().BarArea * c.GetTopReinforcementMaterial().fyd / 1000, 1).ToString & " kN"
         End If
         OwnerForm.CurtailmentLeader = x
         OwnerForm.reDraw()

@@ -13,7 +13,7 @@ Public Class SBCConcreteElement
     Public coverIsCalculated As Boolean
     Public c2top As Double, c2bottom As Double, c2side As Double 'from center point of armeringen to the edge of the beam. c2side is used to in the sidled for placing ytterlig armering
     Public c1top As Double, c1bottom As Double   'distance to stirrups
-    Public maxBeamsPerLayer_top As Integer, maxBeamsPerLayer_bottom As Integer 'maximalt antal armeringsjärn som får plats på en rad
+    Public maxBarsPerLayer_top As Integer, maxBarsPerLayer_bottom As Integer 'maximalt antal armeringsjärn som får plats på en rad
     Public ccLayers_top As Double 'center distance between layers
     Public ccLayers_bottom As Double 'center distance between layers
     Public nLayers_top As Integer, nLayers_bottom As Integer ' antalet lager av järn
@@ -225,8 +225,8 @@ Public Class SBCConcreteElement
             I_reinf_bottom = 0.0
             I_reinf_top = 0.0
 
-            I_reinf_bottom = nBottomReinforcementBars * BottomReinforcement.BeamArea * (d - Getytp_top()) ^ 2
-            I_reinf_top = nTopReinforcementBars * TopReinforcement.BeamArea * (ConcreteSection.Height - d - Getytp_top()) ^ 2
+            I_reinf_bottom = nBottomReinforcementBars * BottomReinforcement.BarArea * (d - Getytp_top()) ^ 2
+            I_reinf_top = nTopReinforcementBars * TopReinforcement.BarArea * (ConcreteSection.Height - d - Getytp_top()) ^ 2
 
             SRet = I1 + I2 + GetalfaEffective() * (I3 + I_reinf_bottom + I_reinf_top) 'The reinforcement part should not be adjusted with space factor
         ElseIf stype = ConcreteSection.TypeArray(5) Then 'platta
@@ -238,8 +238,8 @@ Public Class SBCConcreteElement
             I_reinf_bottom = 0.0
             I_reinf_top = 0.0
 
-            I_reinf_bottom = nBottomReinforcementBars * BottomReinforcement.BeamArea * (d - Getytp_top()) ^ 2
-            I_reinf_top = nTopReinforcementBars * TopReinforcement.BeamArea * (ConcreteSection.Height - d - Getytp_top()) ^ 2
+            I_reinf_bottom = nBottomReinforcementBars * BottomReinforcement.BarArea * (d - Getytp_top()) ^ 2
+            I_reinf_top = nTopReinforcementBars * TopReinforcement.BarArea * (ConcreteSection.Height - d - Getytp_top()) ^ 2
 
             SRet = I1 + I2 + I3 + (I_reinf_bottom + I_reinf_top)
         Else
@@ -281,7 +281,7 @@ Public Class SBCConcreteElement
             Return alfa * [AS] * (d - x) * (d - x / 3)
         ElseIf stype = ConcreteSection.TypeArray(5) Then 'platta
             If nBottomReinforcementBars >= nTopReinforcementBars Then
-                [AS] = nBottomReinforcementBars * BottomReinforcement.BeamArea
+                [AS] = nBottomReinforcementBars * BottomReinforcement.BarArea
                 x = BottomReinforcement.fyd * BottomReinforcementArea / ConcreteMaterial.fcd / ConcreteMaterial.alfa_compressionblock
                 B = ConcreteSection.B
                 A = GetalfaEffective() * 2.0 * [AS] / B
@@ -290,7 +290,7 @@ Public Class SBCConcreteElement
                 x = -A / 2 + Math.Sqrt((A / 2) ^ 2 - C)
                 Return alfa * [AS] * (d - x) * (d - x / 3)
             Else
-                [AS] = nTopReinforcementBars * TopReinforcement.BeamArea
+                [AS] = nTopReinforcementBars * TopReinforcement.BarArea
                 alfa = GetalfaEffective()
                 B = ConcreteSection.B
                 A = GetalfaEffective() * 2.0 * [AS] / B
@@ -348,19 +348,19 @@ Public Class SBCConcreteElement
         stype = ConcreteSection.SectionType
         If stype = ConcreteSection.TypeArray(0) Then 'rektangulär balk
             S0 = ConcreteSection.Height * ConcreteSection.B * ConcreteSection.Height / 2 'The moment of area of the concrete with respect to the bottom
-            S1 = GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BeamArea * d  'The moment of area of the bottom reinforcement
-            S2 = GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BeamArea * (ConcreteSection.Height - d)  'The moment of area of the top reinforcement
+            S1 = GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BarArea * d  'The moment of area of the bottom reinforcement
+            S2 = GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BarArea * (ConcreteSection.Height - d)  'The moment of area of the top reinforcement
             Anom = ConcreteSection.Height * ConcreteSection.B 'The area of the concrete
-            Anom += GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BeamArea
-            Anom += GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BeamArea
+            Anom += GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BarArea
+            Anom += GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BarArea
             SRet = (S0 + S1 + S2) / Anom
         ElseIf stype = ConcreteSection.TypeArray(5) Then 'platta
             S0 = ConcreteSection.Height * ConcreteSection.B * ConcreteSection.Height / 2 'The moment of area of the concrete with respect to the bottom
-            S1 = GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BeamArea * d  'The moment of area of the bottom reinforcement
-            S2 = GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BeamArea * (ConcreteSection.Height - d)  'The moment of area of the top reinforcement
+            S1 = GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BarArea * d  'The moment of area of the bottom reinforcement
+            S2 = GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BarArea * (ConcreteSection.Height - d)  'The moment of area of the top reinforcement
             Anom = ConcreteSection.Height * ConcreteSection.B 'The area of the concrete
-            Anom += GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BeamArea
-            Anom += GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BeamArea
+            Anom += GetalfaEffective() * nBottomReinforcementBars * BottomReinforcement.BarArea
+            Anom += GetalfaEffective() * nTopReinforcementBars * TopReinforcement.BarArea
             SRet = (S0 + S1 + S2) / Anom
         Else
             Dim E As New Exception("Getytp_top() Undefined section type")
@@ -377,14 +377,14 @@ Public Class SBCConcreteElement
         ' gives the spacing: 1.131e-4 / 5.65e-4 = 0.2. A section type not handled here shows a
         ' message and the function returns its default 0.
         If ConcreteSection.SectionType = "Platta" Then
-            Return TopReinforcement.BeamArea / TopReinforcementArea
+            Return TopReinforcement.BarArea / TopReinforcementArea
         ElseIf ConcreteSection.SectionType = "Rektangulär balk" Then
             ' nLayers_top is written both by GetReinforcementTop and by
             ' CalculateMomentReinforcement, so the spacing depends on which of them ran last.
             If nLayers_top = 1 Then
                 Return (GetConcreteSection().B - 2 * c2side - TopReinforcement.Diameter) / (nTopReinforcementBars - 1)
             Else
-                Return (GetConcreteSection().B - 2 * c2side - TopReinforcement.Diameter) / (maxBeamsPerLayer_top - 1)
+                Return (GetConcreteSection().B - 2 * c2side - TopReinforcement.Diameter) / (maxBarsPerLayer_top - 1)
             End If
         Else
             MsgBox("Sektionstypen är inte implementerad")
@@ -393,12 +393,12 @@ Public Class SBCConcreteElement
 
     Public Function getBarSpacingBottom() As Double
         If ConcreteSection.SectionType = "Platta" Then
-            Return BottomReinforcement.BeamArea / BottomReinforcementArea
+            Return BottomReinforcement.BarArea / BottomReinforcementArea
         ElseIf ConcreteSection.SectionType = "Rektangulär balk" Then
             If nLayers_bottom = 1 Then
                 Return (GetConcreteSection().B - 2 * c2side - BottomReinforcement.Diameter) / (nBottomReinforcementBars - 1)
             Else
-                Return (GetConcreteSection().B - 2 * c2side - BottomReinforcement.Diameter) / (maxBeamsPerLayer_bottom - 1)
+                Return (GetConcreteSection().B - 2 * c2side - BottomReinforcement.Diameter) / (maxBarsPerLayer_bottom - 1)
             End If
         Else
             MsgBox("Sektionstypen är inte implementerad")
@@ -417,21 +417,21 @@ Public Class SBCConcreteElement
             SRet = "Ø"
             SRet = SRet & (TopReinforcement.Diameter * 1000).ToString
             SRet = SRet & "s"
-            SRet = SRet & Math.Round((TopReinforcement.BeamArea / TopReinforcementArea) * 1000, 0).ToString
+            SRet = SRet & Math.Round((TopReinforcement.BarArea / TopReinforcementArea) * 1000, 0).ToString
         Else
             ' Adding 0.5 - 0.009 before CInt rounds the layer count up unless the fraction is
             ' 0.009 or less. Example: 7 bars with 4 per layer give 1.75 + 0.491 = 2.241, so 2
             ' layers written as "4 + 3". This call also overwrites nLayers_top.
-            nLayers_top = CInt(nTopReinforcementBars / maxBeamsPerLayer_top + 0.5 - 0.009)
+            nLayers_top = CInt(nTopReinforcementBars / maxBarsPerLayer_top + 0.5 - 0.009)
             If nLayers_top = 1 Then
                 SRet = "  (" & nTopReinforcementBars.ToString
             Else
                 SRet = SRet & "  ("
                 For i = 0 To nLayers_top - 2
-                    SRet = SRet & maxBeamsPerLayer_top.ToString
+                    SRet = SRet & maxBarsPerLayer_top.ToString
                     SRet = SRet & " + "
                 Next
-                SRet = SRet & (nTopReinforcementBars - (nLayers_top - 1) * maxBeamsPerLayer_top).ToString
+                SRet = SRet & (nTopReinforcementBars - (nLayers_top - 1) * maxBarsPerLayer_top).ToString
             End If
             SRet = SRet & "Ø"
             SRet = SRet & (TopReinforcement.Diameter * 1000).ToString
@@ -451,20 +451,20 @@ Public Class SBCConcreteElement
             SRet = "Ø"
             SRet = SRet & (BottomReinforcement.Diameter * 1000).ToString
             SRet = SRet & "s"
-            SRet = SRet & Math.Round((BottomReinforcement.BeamArea / BottomReinforcementArea) * 1000, 0).ToString
+            SRet = SRet & Math.Round((BottomReinforcement.BarArea / BottomReinforcementArea) * 1000, 0).ToString
         Else
             ' Same layer rule as the top: 5 bars with 4 per layer give 1.25 + 0.491, which rounds
             ' to 2 layers written "4 + 1".
-            nLayers_bottom = CInt(nBottomReinforcementBars / maxBeamsPerLayer_bottom + 0.5 - 0.009)
+            nLayers_bottom = CInt(nBottomReinforcementBars / maxBarsPerLayer_bottom + 0.5 - 0.009)
             If nLayers_bottom = 1 Then
                 SRet = "  (" & nBottomReinforcementBars.ToString
             Else
                 SRet = SRet & "  ("
                 For i = 0 To nLayers_bottom - 2
-                    SRet = SRet & maxBeamsPerLayer_bottom.ToString
+                    SRet = SRet & maxBarsPerLayer_bottom.ToString
                     SRet = SRet & " + "
                 Next
-                SRet = SRet & (nBottomReinforcementBars - (nLayers_bottom - 1) * maxBeamsPerLayer_bottom).ToString
+                SRet = SRet & (nBottomReinforcementBars - (nLayers_bottom - 1) * maxBarsPerLayer_bottom).ToString
             End If
             SRet = SRet & "Ø"
             SRet = SRet & (BottomReinforcement.Diameter * 1000).ToString
@@ -594,7 +594,7 @@ Public Class SBCConcreteElement
             d_bars = BottomReinforcement.Diameter
             [AS] = BottomReinforcementArea
             nbars = nBottomReinforcementBars
-            alfae = BottomReinforcement.BeamArea
+            alfae = BottomReinforcement.BarArea
             l_barspacing = getBarSpacingBottom()
             If GetConcreteSection().SectionType = "Rektangulär balk" Then
                 [AS] = nbars * alfae
@@ -607,7 +607,7 @@ Public Class SBCConcreteElement
             d_bars = TopReinforcement.Diameter
             [AS] = TopReinforcementArea
             nbars = nTopReinforcementBars
-            alfae = TopReinforcement.BeamArea
+            alfae = TopReinforcement.BarArea
             l_barspacing = getBarSpacingTop()
             If GetConcreteSection().SectionType = "Rektangulär balk" Then
                 [AS] = nbars * alfae
@@ -783,7 +783,7 @@ Public Class SBCConcreteElement
                     'TEST IF STRESSES ARE CORRECT
                     Dim test1 As Double = ConcreteMaterial.alfa_compressionblock
 
-                    Dim test4 As Double = Int(TopReinforcementArea / TopReinforcement.BeamArea + 1 - 0.009) * TopReinforcement.BeamArea
+                    Dim test4 As Double = Int(TopReinforcementArea / TopReinforcement.BarArea + 1 - 0.009) * TopReinforcement.BarArea
 
                     ' This local x shadows the field x, so the neutral line stored by GetI_2 is
                     ' left as it is.
@@ -824,7 +824,7 @@ Public Class SBCConcreteElement
                     asL = M_st / (d_ök - ds) / fyd
                     ' This bar count for the opposite side is applied only after both loops, so
                     ' neither loop's convergence test sees it.
-                    n_minLayer_bottom = CInt(asL / BottomReinforcement.BeamArea + 0.5 - 0.009)
+                    n_minLayer_bottom = CInt(asL / BottomReinforcement.BarArea + 0.5 - 0.009)
                     TopReinforcementArea = TopReinforcementArea + asL
 
                     If as_min > TopReinforcementArea Then
@@ -839,22 +839,22 @@ Public Class SBCConcreteElement
                 REKAS_top = nTopReinforcementBars
                 ' Adding 0.5 - 0.009 before CInt rounds up unless the fraction is 0.009 or less:
                 ' 3.2 bars become 4, while 3.005 bars stay 3.
-                nTopReinforcementBars = CInt((TopReinforcementArea / TopReinforcement.BeamArea) + 0.5 - 0.009)
+                nTopReinforcementBars = CInt((TopReinforcementArea / TopReinforcement.BarArea) + 0.5 - 0.009)
                 If nTopReinforcementBars = 0 Then
                     Exit While
                 End If
                 If nTopReinforcementBars = REKAS_top Then
                     ARM_WIDTH = True
                 Else
-                    nLayers_top = CInt(nTopReinforcementBars / maxBeamsPerLayer_top + 0.5)
+                    nLayers_top = CInt(nTopReinforcementBars / maxBarsPerLayer_top + 0.5)
                     Dim means_of_all_sums As Double = 0 'summan av ytterkant av alla rader
                     ' Full layers sit at c2 + diameter/2 + j*cc and the last layer holds the rest,
                     ' so d is the height less the mean bar distance. Example: 6 bars, 4 per layer,
                     ' c2 0.045, diameter 0.02 and cc 0.04 give (4*0.055 + 2*0.095)/6 = 0.068.
                     For j = 0 To nLayers_top - 2
-                        means_of_all_sums = means_of_all_sums + maxBeamsPerLayer_top * (c2top + TopReinforcement.Diameter / 2 + j * ccLayers_top)
+                        means_of_all_sums = means_of_all_sums + maxBarsPerLayer_top * (c2top + TopReinforcement.Diameter / 2 + j * ccLayers_top)
                     Next
-                    Dim last_layer As Integer = nTopReinforcementBars - (nLayers_top - 1) * maxBeamsPerLayer_top
+                    Dim last_layer As Integer = nTopReinforcementBars - (nLayers_top - 1) * maxBarsPerLayer_top
                     Dim position_of_last_layer As Double = c2top + TopReinforcement.Diameter / 2 + (nLayers_top - 1) * ccLayers_top
                     means_of_all_sums = means_of_all_sums + last_layer * position_of_last_layer
 
@@ -869,7 +869,7 @@ Public Class SBCConcreteElement
 
 
                     'Om As>AS,max
-                    If nTopReinforcementBars * TopReinforcement.BeamArea > as_max Then
+                    If nTopReinforcementBars * TopReinforcement.BarArea > as_max Then
                         MsgBox("As > As,max. Increase height")
                         OutOfBoundsForReinforcement = True
                         Return
@@ -950,7 +950,7 @@ Public Class SBCConcreteElement
                     'TEST IF STRESSES ARE CORRECT
                     Dim test1 As Double = ConcreteMaterial.alfa_compressionblock
 
-                    Dim test4 As Double = Int(BottomReinforcementArea / BottomReinforcement.BeamArea + 1 - 0.009) * BottomReinforcement.BeamArea
+                    Dim test4 As Double = Int(BottomReinforcementArea / BottomReinforcement.BarArea + 1 - 0.009) * BottomReinforcement.BarArea
 
                     Dim x As Double = fyd * test4 / fcd / b / test1
                     If ConcreteMaterial.MaterialType = "C12/15" _
@@ -977,7 +977,7 @@ Public Class SBCConcreteElement
                         Return
                     End If
                     asL = M_st / (d_uk - ds) / fyd
-                    n_minLayer_top = CInt(asL / TopReinforcement.BeamArea + 0.5 - 0.009)
+                    n_minLayer_top = CInt(asL / TopReinforcement.BarArea + 0.5 - 0.009)
                     BottomReinforcementArea = BottomReinforcementArea + asL
 
                     If as_min > BottomReinforcementArea Then
@@ -988,7 +988,7 @@ Public Class SBCConcreteElement
                     BottomReinforcementArea = Math.Max(as_min, BottomReinforcementArea)
                 End If
                 REKAS_bottom = nBottomReinforcementBars
-                nBottomReinforcementBars = CInt((BottomReinforcementArea / BottomReinforcement.BeamArea) + 0.5 - 0.009)
+                nBottomReinforcementBars = CInt((BottomReinforcementArea / BottomReinforcement.BarArea) + 0.5 - 0.009)
                 If nBottomReinforcementBars = 0 Then
                     Exit While
                 End If
@@ -996,12 +996,12 @@ Public Class SBCConcreteElement
                 If nBottomReinforcementBars = REKAS_bottom Then
                     ARM_WIDTH = True
                 Else
-                    nLayers_bottom = CInt(nBottomReinforcementBars / maxBeamsPerLayer_bottom + 0.5)
+                    nLayers_bottom = CInt(nBottomReinforcementBars / maxBarsPerLayer_bottom + 0.5)
                     Dim means_of_all_sums As Double = 0 'summan av ytterkant av alla rader
                     For j = 0 To nLayers_bottom - 2
-                        means_of_all_sums = means_of_all_sums + maxBeamsPerLayer_bottom * (c2bottom + BottomReinforcement.Diameter / 2 + j * ccLayers_bottom)
+                        means_of_all_sums = means_of_all_sums + maxBarsPerLayer_bottom * (c2bottom + BottomReinforcement.Diameter / 2 + j * ccLayers_bottom)
                     Next
-                    Dim last_layer As Integer = nBottomReinforcementBars - (nLayers_bottom - 1) * maxBeamsPerLayer_bottom
+                    Dim last_layer As Integer = nBottomReinforcementBars - (nLayers_bottom - 1) * maxBarsPerLayer_bottom
                     Dim position_of_last_layer As Double = c2bottom + BottomReinforcement.Diameter / 2 + (nLayers_bottom - 1) * ccLayers_bottom
                     means_of_all_sums = means_of_all_sums + last_layer * position_of_last_layer
 
@@ -1012,7 +1012,7 @@ Public Class SBCConcreteElement
                     End If
 
                     'Om As>AS,max
-                    If nBottomReinforcementBars * BottomReinforcement.BeamArea > as_max Then
+                    If nBottomReinforcementBars * BottomReinforcement.BarArea > as_max Then
                         MsgBox("As > As,max. Increase height")
                         OutOfBoundsForReinforcement = True
                         Return
@@ -1033,8 +1033,8 @@ Public Class SBCConcreteElement
 
         ' A Double divided by a zero area gives +Infinity rather than an exception, and the setter
         ' accepts it because it is not negative.
-        sSlabReinforcement_bottom = (BottomReinforcement.BeamArea / BottomReinforcementArea)
-        sSlabReinforcement_top = (TopReinforcement.BeamArea / TopReinforcementArea)
+        sSlabReinforcement_bottom = (BottomReinforcement.BarArea / BottomReinforcementArea)
+        sSlabReinforcement_top = (TopReinforcement.BarArea / TopReinforcementArea)
         ' Stiffness and cracking are updated only when both sides finish without an early return.
         Calculate_I()
     End Sub
@@ -1078,9 +1078,9 @@ Public Class SBCConcreteElement
         kfac = Math.Min(2, kfac)
         Dim A_long As Double = 0.0 'The variable A_long corresponds to the reinforcement of the opposit side. Known as "Längsarmering i draget tvärsnitt för att kontrollera förankringen" Hand Böjd Armering SBEF 1991 p. 97
         If maxMoment > Math.Abs(minMoment) Then
-            A_long = nBottomReinforcementBars * BottomReinforcement.BeamArea
+            A_long = nBottomReinforcementBars * BottomReinforcement.BarArea
         Else
-            A_long = nTopReinforcementBars * TopReinforcement.BeamArea
+            A_long = nTopReinforcementBars * TopReinforcement.BarArea
         End If
         Dim sigma_a As Double = 0.0 'The variable should only be used if NED is known
         ' Tension reinforcement ratio, capped at 0.02.
@@ -1103,7 +1103,7 @@ Public Class SBCConcreteElement
         End If
 
         ' Two stirrup legs are counted per stirrup.
-        Dim AS_stirrup As Double = StirrupReinforcement.BeamArea * 2.0
+        Dim AS_stirrup As Double = StirrupReinforcement.BarArea * 2.0
         Dim sTemp1 As Double = StirrupReinforcement.fyd * AS_stirrup * 0.9 * d * ny / reducedShearForce
         'Nedan är 2 stickor. 850/1.15=740 enligt Betongkonstruktoner p. 693
         Dim sTemp2max As Double = Math.Min(0.75 * d * k, AS_stirrup * StirrupReinforcement.fyk / 1000000 / b / 0.08 / Math.Sqrt(ConcreteMaterial.fck / 1000000))
@@ -1197,8 +1197,8 @@ Public Class SBCConcreteElement
         ' The bars per layer n satisfy n*diameter + (n - 1)*gap <= B - 2*c2side, and Int
         ' truncates. Example: B 0.3, c2side 0.035, diameter 0.016 and gap 0.021 give 0.251/0.037 =
         ' 6.78, so 6 bars.
-        maxBeamsPerLayer_top = Int((ConcreteSection.B - 2 * c2side + hTop_k) / (TopReinforcement.Diameter + hTop_k))
-        maxBeamsPerLayer_bottom = Int((ConcreteSection.B - 2 * c2side + hBottom_k) / (BottomReinforcement.Diameter + hBottom_k))
+        maxBarsPerLayer_top = Int((ConcreteSection.B - 2 * c2side + hTop_k) / (TopReinforcement.Diameter + hTop_k))
+        maxBarsPerLayer_bottom = Int((ConcreteSection.B - 2 * c2side + hBottom_k) / (BottomReinforcement.Diameter + hBottom_k))
         ccLayers_top = TopReinforcement.Diameter + hTop_k
         ccLayers_bottom = BottomReinforcement.Diameter + hBottom_k
 

@@ -1123,14 +1123,14 @@ Public Class ValviVan_mainform
                     ' The number of bars is the area divided by one bar's area, rounded half up
                     ' with Int(x + 0.5). Combo index 0 means one bar. For example, 603e-6 / 201e-6
                     ' = 3.0 gives 3 bars and index 2.
-                    Dim noOfBars_Top As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementTop / ConcreteMaterial_dlg.TopReinforcementMaterial.BeamArea + 0.5)
+                    Dim noOfBars_Top As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementTop / ConcreteMaterial_dlg.TopReinforcementMaterial.BarArea + 0.5)
                     ConcreteMaterial_dlg.noOfMinReinfBars_Top_ComboBox.SelectedIndex = noOfBars_Top - 1
 
                 End If
                 If ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom > 0 Then
                     ConcreteMaterial_dlg.UserDefMinReinf_Bottom_CheckBox.Checked = True
 
-                    Dim noOfBars_Bottom As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom / ConcreteMaterial_dlg.BottomReinforcementMaterial.BeamArea + 0.5)
+                    Dim noOfBars_Bottom As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom / ConcreteMaterial_dlg.BottomReinforcementMaterial.BarArea + 0.5)
                     ConcreteMaterial_dlg.noOfMinReinfBars_Bottom_ComboBox.SelectedIndex = noOfBars_Bottom - 1
                 End If
 
@@ -1149,14 +1149,14 @@ Public Class ValviVan_mainform
                     ' For a slab, the area is per metre, and the spacing in mm is 1000 divided by
                     ' the number of bars, truncated. For example, 1005e-6 / 201e-6 = 5 bars gives
                     ' s = 200 mm.
-                    Dim s_betong_Top As Integer = Int(1000 / (ConcreteMaterial_dlg.UserDefinedMinReinforcementTop / ConcreteMaterial_dlg.TopReinforcementMaterial.BeamArea))
+                    Dim s_betong_Top As Integer = Int(1000 / (ConcreteMaterial_dlg.UserDefinedMinReinforcementTop / ConcreteMaterial_dlg.TopReinforcementMaterial.BarArea))
                     ConcreteMaterial_dlg.Spacing_top_txtbox.Text = s_betong_Top.ToString
 
                 End If
                 If ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom > 0 Then
 
                     ConcreteMaterial_dlg.UserDefMinReinf_Bottom_CheckBox.Checked = True
-                    Dim s_betong_Bottom As Integer = Int(1000 / (ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom / ConcreteMaterial_dlg.BottomReinforcementMaterial.BeamArea))
+                    Dim s_betong_Bottom As Integer = Int(1000 / (ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom / ConcreteMaterial_dlg.BottomReinforcementMaterial.BarArea))
                     ConcreteMaterial_dlg.Spacing_bottom_txtbox.Text = s_betong_Bottom.ToString
                 End If
             Else
@@ -1171,14 +1171,14 @@ Public Class ValviVan_mainform
                 If ConcreteMaterial_dlg.UserDefinedMinReinforcementTop > 0 Then
                     ConcreteMaterial_dlg.UserDefMinReinf_Top_CheckBox.Checked = True
 
-                    Dim noOfBars_Top As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementTop / ConcreteMaterial_dlg.TopReinforcementMaterial.BeamArea + 0.5)
+                    Dim noOfBars_Top As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementTop / ConcreteMaterial_dlg.TopReinforcementMaterial.BarArea + 0.5)
                     ConcreteMaterial_dlg.noOfMinReinfBars_Top_ComboBox.SelectedIndex = noOfBars_Top - 1
 
                 End If
                 If ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom > 0 Then
                     ConcreteMaterial_dlg.UserDefMinReinf_Bottom_CheckBox.Checked = True
 
-                    Dim noOfBars_Bottom As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom / ConcreteMaterial_dlg.BottomReinforcementMaterial.BeamArea + 0.5)
+                    Dim noOfBars_Bottom As Integer = Int(ConcreteMaterial_dlg.UserDefinedMinReinforcementBottom / ConcreteMaterial_dlg.BottomReinforcementMaterial.BarArea + 0.5)
                     ConcreteMaterial_dlg.noOfMinReinfBars_Bottom_ComboBox.SelectedIndex = noOfBars_Bottom - 1
                 End If
 
