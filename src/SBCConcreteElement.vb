@@ -583,7 +583,7 @@ Public Class SBCConcreteElement
         Dim k2 As Double = 0.5      'Default value
         Dim k3 As Double = 3.4
         Dim k4 As Double = 0.425
-        Dim c2, d_bars, [AS], alfae, l_barspacing As Double
+        Dim c2, d_bars, [AS], barArea, l_barspacing As Double
         Dim nbars As Integer
 
         ' Called first for its side effect: it sets the field x, which heff and Srm use below.
@@ -594,12 +594,12 @@ Public Class SBCConcreteElement
             d_bars = BottomReinforcement.Diameter
             [AS] = BottomReinforcementArea
             nbars = nBottomReinforcementBars
-            alfae = BottomReinforcement.BarArea
+            barArea = BottomReinforcement.BarArea
             l_barspacing = getBarSpacingBottom()
             If GetConcreteSection().SectionType = "Rektangulär balk" Then
-                [AS] = nbars * alfae
+                [AS] = nbars * barArea
             ElseIf GetConcreteSection().GetSectionType() = "Platta" Then
-                [AS] = alfae / l_barspacing
+                [AS] = barArea / l_barspacing
             End If
         Else
             k1 = k1top
@@ -607,21 +607,21 @@ Public Class SBCConcreteElement
             d_bars = TopReinforcement.Diameter
             [AS] = TopReinforcementArea
             nbars = nTopReinforcementBars
-            alfae = TopReinforcement.BarArea
+            barArea = TopReinforcement.BarArea
             l_barspacing = getBarSpacingTop()
             If GetConcreteSection().SectionType = "Rektangulär balk" Then
-                [AS] = nbars * alfae
+                [AS] = nbars * barArea
             ElseIf GetConcreteSection().GetSectionType() = "Platta" Then
-                [AS] = alfae / l_barspacing
+                [AS] = barArea / l_barspacing
             End If
         End If
-        Dim heff, Acteff, roeteff, AS_ As Double
+        Dim heff, Acteff, roeteff, heff1 As Double
         ' heff = min(2.5*(h - d), (h - x)/3, h/2). Example: h 0.5, d 0.45 and x 0.15 give
         ' min(0.125, 0.117, 0.25) = 0.117.
-        AS_ = 2.5 * (GetConcreteSection().Height - d)
+        heff1 = 2.5 * (GetConcreteSection().Height - d)
         heff = (GetConcreteSection().Height - x) / 3 'In Realcodes they also use Min(Hcc-d;5*(Hcc-x)/3;Hcc/2). (Hcc-d) does not seem to Be correct. The correct value would be Hcc-(d+Fi/2).
         Dim h2_ As Double = GetConcreteSection().Height / 2
-        heff = Math.Min(AS_, heff)
+        heff = Math.Min(heff1, heff)
         heff = Math.Min(heff, h2_)
         Acteff = heff * GetConcreteSection().B ' Chapter 6.3.3.2 Ekvation 4.
         roeteff = [AS] / Acteff
