@@ -18,10 +18,8 @@ Public Class SBCConcreteElement
     Public ccLayers_bottom As Double 'center distance between layers
     Public nLayers_top As Integer, nLayers_bottom As Integer ' antalet lager av järn
     Public nBeamsArray_top(100), nBeamsArray_bottom(100) As Integer
-    Private gammaM0 As Double = 1.0 'Från Nad 2008
     Private m_I1 As Double 'before cracking
     Private m_I2 As Double 'after cracking
-    Private m_Wuk As Double, m_Wök As Double 'Uppböjningsmotstånd och överböjningsmotstånd
     Public isCracked As Boolean 'True if the cross section has cracked
     Public wk As Double, Srm As Double
     Private x As Double  'neutral line
@@ -169,8 +167,6 @@ Public Class SBCConcreteElement
     Public Sub Calculate_I()
         m_I1 = GetI_1()
         m_I2 = GetI_2()
-        m_Wuk = GetW(0)
-        m_Wök = GetW(1)
         Dim stress As Double = 0.0
         ' A positive moment puts the GetW(0) edge in tension and a negative one the GetW(1) edge.
         ' A stress equal to the flexural tensile strength already counts as cracked.

@@ -27,9 +27,8 @@ Partial Public Class SBCSteelSection
     Private XSectionClass As Integer
 
 
-    'Geometri (vissa av dessa används i RM, men allt används inte här)
+    'Geometri (vissa av dessa används i RM)
     Private g As Double 'viktning per m
-    Private F As Double 'bredd mellan rälhuvudena
     Private A As Double 'Arean
     Private Aliv As Double 'Arean av liv
     Private h As Double 'höjden
@@ -37,8 +36,6 @@ Partial Public Class SBCSteelSection
     Private t As Double 'tjockleken (inre)
     Private d As Double 'tjockleken (liv)
     Private R As Double 'radien
-    Private lr As Double 'längd på radie
-    Private lc As Double 'längd på cirkel
     Private e As Double 'Avståndsparameter
 
     'Tröghet styvhet böjning och tvärsnitt
@@ -54,24 +51,8 @@ Partial Public Class SBCSteelSection
     'Tröghet styvhet böjning och tvärsnitt, svag axel
     Private Iy As Double 'Tröghet m m4
     Private Wy As Double 'Rakt böjmotstånd m m3
-    Private Wy1 As Double 'Böjmotstånd m m3 (lägre fläns)
-    Private Wy2 As Double 'Böjmotstånd m m3 (övre fläns)
-    Private Zy As Double 'Vinkel böjmotstånd  m m3
     Private m_ry As Double 'Tröghetsrad m m
-    Private Kv As Double 'Tröghet styvhet vridning Kv m m4 (vanlig torsionskonst J)
-    Private Wv As Double 'sektorsmotstånd m m3
-    Private Zv As Double 'sekundärt sektorsmotstånd
     Private C As Double 'svep-böjstyvhet =E*Iw
-    Private Kw As Double 'Vanliga vridskjuvstyvhet=G*K (Nmm^2)
-    Private Ww As Double 'sektorsmotstånd (norm-spänning)
-    Private Ww1 As Double 'sektorsmotstånd i inre kant fläns
-    Private Ww2 As Double 'sektorsmotstånd i ytterkant fläns
-    Private Zw As Double
-    Private Cw As Double
-    Private k As Double
-    Private Ip As Double ' kvadratiska polära tröghetsmomentet vid vridning
-    Private tx As Double
-    Private Wpleff As Double 'Plastiskt effektivt böjmotstånd
 
     ''' <summary>
     ''' Fills the section fields for an HSQ section from plate sizes: two webs h by tl, a bottom

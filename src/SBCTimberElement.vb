@@ -64,7 +64,6 @@ Public Class SBCTimberElement
 
 
 #Region "Dimensioning"
-    Dim gammaM0 As Double = 1
     Overrides Sub StartCalculationProcess()
         'Do nothing
     End Sub
