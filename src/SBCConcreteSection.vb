@@ -6,9 +6,6 @@ Public Class SBCConcreteSection
     Inherits SBCSection
 
 
-    Dim SectionDim As String ' Typ av balk för vidare uppdelning av tvärsnitt
-    ' T balk SBCTbeam
-    ' Rektangulär, I och Cirkulärbalk SBCSection
     Public TypeArray(100) As String
     Public TypeNr As Integer 'number in selection box
 

@@ -19,9 +19,8 @@ Partial Public Class SBCTimberSection
         Set(ByVal Value As Double)
             ' The setter takes millimetres but the getter returns metres, so setting b = 120 reads
             ' back as 0.12.
-            Const _0_001 As Double = 1 / 1000
             'Measure in meters. Set value have unit millimeters
-            m_b = Value * (_0_001)
+            m_b = Value * 0.001
         End Set
     End Property
     Private m_b As Double
@@ -30,9 +29,8 @@ Partial Public Class SBCTimberSection
             Return m_h
         End Get
         Set(ByVal Value As Double)
-            Const _0_001 As Double = 1 / 1000
             'Measure in meters. Set value have unit millimeters
-            m_h = Value * (_0_001)
+            m_h = Value * 0.001
         End Set
     End Property
     Private m_h As Double
@@ -41,9 +39,8 @@ Partial Public Class SBCTimberSection
             Return m_d
         End Get
         Set(ByVal Value As Double)
-            Const _0_001 As Double = 1 / 1000
             'Measure in meters. Set value have unit millimeters
-            m_d = Value * (_0_001)
+            m_d = Value * 0.001
         End Set
     End Property
     Private m_d As Double
@@ -179,7 +176,6 @@ Partial Public Class SBCTimberSection
             Dim i As Integer = tempstring.IndexOf("//")
             tempstring = tempstring.Remove(i)
         End If
-        temparray = New String(3) {}
         ' The line is split on single spaces. For "b=120 h=360", Remove(0, 2) strips "b=" and "h="
         ' from the two tokens. A circular line such as "d= 200" carries the number in the second
         ' token.
