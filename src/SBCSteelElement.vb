@@ -153,7 +153,7 @@ Public Class SBCSteelElement : Inherits SBCElement
 
         Dim fi As Double
         Dim lambda1 As Double
-        Dim Lamdak As Double
+        Dim Lambdak As Double
         Dim XsectionClass As Integer 'trieda norezneho prierezu
 
         XsectionClass = SteelSection.CalcXSectionClass(SteelMaterial.fy)
@@ -164,20 +164,20 @@ Public Class SBCSteelElement : Inherits SBCElement
                 ' E and fy must be in the same units. For E = 210000 and fy = 235 this gives about
                 ' 93.9.
                 lambda1 = Math.PI * Math.Sqrt(SteelMaterial.GetE / SteelMaterial.fy)
-                ' Lcr and rx must share a length unit so that Lamdak is dimensionless.
-                Lamdak = Lcr / SteelSection.rx * 1 / lambda1
-                ' At Lamdak = 0.2 the alfa term vanishes, fi = 0.52 and CHI = 1.0, so there is no
+                ' Lcr and rx must share a length unit so that Lambdak is dimensionless.
+                Lambdak = Lcr / SteelSection.rx * 1 / lambda1
+                ' At Lambdak = 0.2 the alfa term vanishes, fi = 0.52 and CHI = 1.0, so there is no
                 ' buckling reduction.
-                fi = 0.5 * (1 + SteelSection.alfa(bz, SteelMaterial.fy) * (Lamdak - 0.2) + Lamdak * Lamdak)
-                CHI = 1 / (fi + Math.Sqrt(fi * fi - Lamdak * Lamdak))
+                fi = 0.5 * (1 + SteelSection.alfa(bz, SteelMaterial.fy) * (Lambdak - 0.2) + Lambdak * Lambdak)
+                CHI = 1 / (fi + Math.Sqrt(fi * fi - Lambdak * Lambdak))
             Else 'rozmer triedy 4
             End If
         Else
             If XsectionClass < 4 Then 'rozmer triedy 1 2 alebo 3
                 lambda1 = Math.PI * Math.Sqrt(SteelMaterial.GetE / SteelMaterial.fy)
-                Lamdak = Lcr / SteelSection.ry * 1 / lambda1
-                fi = 0.5 * (1 + SteelSection.alfa(bz, SteelMaterial.fy) * (Lamdak - 0.2) + Lamdak * Lamdak)
-                CHI = 1 / (fi + Math.Sqrt(fi * fi - Lamdak * Lamdak))
+                Lambdak = Lcr / SteelSection.ry * 1 / lambda1
+                fi = 0.5 * (1 + SteelSection.alfa(bz, SteelMaterial.fy) * (Lambdak - 0.2) + Lambdak * Lambdak)
+                CHI = 1 / (fi + Math.Sqrt(fi * fi - Lambdak * Lambdak))
             Else 'rozmer triedy 4
             End If
 
@@ -189,7 +189,7 @@ Public Class SBCSteelElement : Inherits SBCElement
         Dim lambdaw As Double
         Dim tauw As Double
 
-        lambdaw = Me.SteelSection.LamdaW(Me.SteelMaterial.fy)
+        lambdaw = Me.SteelSection.LambdaW(Me.SteelMaterial.fy)
 
         ' The three tiers meet at their limits. At 0.8 the factor is 1.0, and at 1.2 both 1 -
         ' 0.625 * 0.4 and 0.9 / 1.2 give 0.75.
@@ -233,14 +233,14 @@ Public Class SBCSteelElement : Inherits SBCElement
 
     Private Function kyy(ByVal NEd As Double, ByVal bz As Boolean, ByVal Lcr As Double) As Double
         Dim NCR As Double 'kriticka sila
-        Dim lamdam As Double
+        Dim lambdam As Double
         Dim mcm As Double
         Dim mLT As Double
 
         ' This Euler load always uses GetI(True), whatever bz is, and Lcr must be nonzero.
         NCR = Me.SteelMaterial.GetE * Me.SteelSection.GetI(True) * Math.PI * Math.PI / Lcr / Lcr
 
-        lamdam = 1 + 0.03 * NEd / NCR
+        lambdam = 1 + 0.03 * NEd / NCR
         mcm = SteelSection.Wel / SteelSection.Wpl
         mLT = 1
 
@@ -248,9 +248,9 @@ Public Class SBCSteelElement : Inherits SBCElement
         ' divisions below.
         kyy = (1 - NEd / NCR) / (1 - CHI(bz, Lcr) * NEd / NCR)
         System.Diagnostics.Debug.Write("kyy = ")
-        System.Diagnostics.Debug.WriteLine(lamdam * mLT * kyy / (1 - NEd / NCR) / mcm)
+        System.Diagnostics.Debug.WriteLine(lambdam * mLT * kyy / (1 - NEd / NCR) / mcm)
 
-        Return (lamdam * mLT * kyy / (1 - NEd / NCR) / mcm)
+        Return (lambdam * mLT * kyy / (1 - NEd / NCR) / mcm)
 
 
     End Function

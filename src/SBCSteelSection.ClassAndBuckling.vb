@@ -280,10 +280,10 @@ Partial Public Class SBCSteelSection
 
             cDist = (bo - 2 * tl)
             Dim boClass As Double
-            Dim minFlangeTickness As Double
-            minFlangeTickness = Math.Min(t_o, tu)
+            Dim minFlangeThickness As Double
+            minFlangeThickness = Math.Min(t_o, tu)
             Dim c_t_lower_flange As Double
-            c_t_lower_flange = (cDist / minFlangeTickness)
+            c_t_lower_flange = (cDist / minFlangeThickness)
 
             If c_t_lower_flange <= 33 * dRef Then
                 boClass = 1

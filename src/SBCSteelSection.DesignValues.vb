@@ -299,7 +299,7 @@ Partial Public Class SBCSteelSection
         End Select
 
     End Function
-    Public Function LamdaW(ByVal fy As Double) As Double
+    Public Function LambdaW(ByVal fy As Double) As Double
         ' fy is in Pa, so eps is 1 at 235e6 and about 0.814 at 355e6. An fy of zero makes eps
         ' infinite and every result 0, and a negative fy gives NaN.
         Dim eps As Double = Math.Sqrt(2.35E+8 / fy)
