@@ -777,14 +777,14 @@ Public Class SBCConcreteElement
                     TopReinforcementArea = Math.Max(as_min, TopReinforcementArea)
                     'Avsluta
                     'TEST IF STRESSES ARE CORRECT
-                    Dim test1 As Double = ConcreteMaterial.alfa_compressionblock
+                    Dim alfa_block As Double = ConcreteMaterial.alfa_compressionblock
 
-                    Dim test4 As Double = Int(TopReinforcementArea / TopReinforcement.BarArea + 1 - 0.009) * TopReinforcement.BarArea
+                    Dim as_prov As Double = Int(TopReinforcementArea / TopReinforcement.BarArea + 1 - 0.009) * TopReinforcement.BarArea
 
                     ' This local x shadows the field x, so the neutral line stored by GetI_2 is
                     ' left as it is.
-                    Dim x As Double = fyd * test4 / fcd / b / test1
-                    x = fyd * TopReinforcementArea / fcd / b / test1 'Only to allow GrasshOppa to read the correct value
+                    Dim x As Double = fyd * as_prov / fcd / b / alfa_block
+                    x = fyd * TopReinforcementArea / fcd / b / alfa_block 'Only to allow GrasshOppa to read the correct value
                     ' Only the grade strings listed get the 0.45 limit on x/d; every other string
                     ' gets 0.35. Exceeding the limit scales ytter_i down: x 0.25 and d 0.45 give
                     ' 0.2025/0.25 = 0.81.
@@ -944,11 +944,11 @@ Public Class SBCConcreteElement
                     BottomReinforcementArea = Math.Max(as_min, BottomReinforcementArea)
                     'Avsluta
                     'TEST IF STRESSES ARE CORRECT
-                    Dim test1 As Double = ConcreteMaterial.alfa_compressionblock
+                    Dim alfa_block As Double = ConcreteMaterial.alfa_compressionblock
 
-                    Dim test4 As Double = Int(BottomReinforcementArea / BottomReinforcement.BarArea + 1 - 0.009) * BottomReinforcement.BarArea
+                    Dim as_prov As Double = Int(BottomReinforcementArea / BottomReinforcement.BarArea + 1 - 0.009) * BottomReinforcement.BarArea
 
-                    Dim x As Double = fyd * test4 / fcd / b / test1
+                    Dim x As Double = fyd * as_prov / fcd / b / alfa_block
                     If ConcreteMaterial.MaterialType = "C12/15" _
                     Or ConcreteMaterial.MaterialType = "C16/20" _
                     Or ConcreteMaterial.MaterialType = "C20/25" _
