@@ -17,7 +17,7 @@ Public Class SBCConcreteElement
     Public ccLayers_top As Double 'center distance between layers
     Public ccLayers_bottom As Double 'center distance between layers
     Public nLayers_top As Integer, nLayers_bottom As Integer ' antalet lager av järn
-    Public nBeamsArray_top(100), nBeamsArray_bottom(100) As Integer
+    Public nBarsArray_top(100), nBarsArray_bottom(100) As Integer
     Private m_I1 As Double 'before cracking
     Private m_I2 As Double 'after cracking
     Public isCracked As Boolean 'True if the cross section has cracked
