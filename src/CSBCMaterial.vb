@@ -56,16 +56,16 @@ Public Class SBCReinforcementMaterial
         End Set
     End Property
 
-    Private m_BeamArea As String
-    Public Property BeamArea() As String
+    Private m_BarArea As String
+    Public Property BarArea() As String
         Get
             ' Area of one round bar, pi times d squared over 4, worked out from Diameter on every
             ' read. With Diameter 0.016 m this gives about 2.01e-4 m2. The String diameter is
             ' converted to a number using the current culture.
-            BeamArea = (m_Diameter * m_Diameter * Math.PI / 4)
+            BarArea = (m_Diameter * m_Diameter * Math.PI / 4)
         End Get
         Set(ByVal Value As String)
-            m_BeamArea = Value
+            m_BarArea = Value
         End Set
     End Property
 
@@ -116,7 +116,6 @@ Public Class SBCReinforcementMaterial
         End Set
     End Property
 
-    Private m_fyd As Double
     Public Property fyd() As Double
         Get
             ' Design strength in Pa. With fyk 500 MPa and gamma_s 1.15 this gives about 4.348E+8.
@@ -313,20 +312,20 @@ Public Class SBCSection
 
     Protected I As Double = 1 'I is the momemnt of inertia
 
-    Protected m_Load_Parrallel_to_Height As Boolean
-    Public Property Load_Parrallel_to_Height() As Boolean
+    Protected m_Load_Parallel_to_Height As Boolean
+    Public Property Load_Parallel_to_Height() As Boolean
         Get
-            Load_Parrallel_to_Height = m_Load_Parrallel_to_Height
+            Load_Parallel_to_Height = m_Load_Parallel_to_Height
         End Get
         Set(ByVal Value As Boolean)
-            m_Load_Parrallel_to_Height = Value
-            Debug.Write("Load_Parrallel_to_Height= ")
-            Debug.WriteLine(m_Load_Parrallel_to_Height)
+            m_Load_Parallel_to_Height = Value
+            Debug.Write("Load_Parallel_to_Height= ")
+            Debug.WriteLine(m_Load_Parallel_to_Height)
         End Set
     End Property
 
     Public Sub New()
-        Load_Parrallel_to_Height = True
+        Load_Parallel_to_Height = True
     End Sub
 
     Public Overridable Function GetXSection() As String

@@ -35,7 +35,7 @@ Public Class ConcreteMaterial_dlg
             ConcreteGrade_ComboBox.Items.Add(ConcreteMaterial.GradeArray(i))
         Next
         For i = 0 To ConcreteMaterial.ExposureClass.ClassNr
-            ExposureClass_ComboBox.Items.Add(ConcreteMaterial.ExposureClass.ExposurClassArray(i))
+            ExposureClass_ComboBox.Items.Add(ConcreteMaterial.ExposureClass.ExposureClassArray(i))
         Next
         For i = 0 To TopReinforcementMaterial.GradeNr
             TopGrade_ComboBox.Items.Add(TopReinforcementMaterial.GradeArray(i))
@@ -109,9 +109,9 @@ Public Class ConcreteMaterial_dlg
         If ConcreteSectionType = "Platta" Then
             Dim s As Double = Utility.strToDouble(Spacing.Text)
             If s <= 0 Then Throw New Exception("s-avstånd > 0")
-            Return 1000 / s * Reinforcement.BeamArea
+            Return 1000 / s * Reinforcement.BarArea
         End If
-        Return (Bars.SelectedIndex + 1) * Reinforcement.BeamArea
+        Return (Bars.SelectedIndex + 1) * Reinforcement.BarArea
     End Function
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click

@@ -19,9 +19,8 @@ Partial Public Class SBCTimberSection
         Set(ByVal Value As Double)
             ' The setter takes millimetres but the getter returns metres, so setting b = 120 reads
             ' back as 0.12.
-            Const _0_001 As Double = 1 / 1000
             'Measure in meters. Set value have unit millimeters
-            m_b = Value * (_0_001)
+            m_b = Value * 0.001
         End Set
     End Property
     Private m_b As Double
@@ -30,9 +29,8 @@ Partial Public Class SBCTimberSection
             Return m_h
         End Get
         Set(ByVal Value As Double)
-            Const _0_001 As Double = 1 / 1000
             'Measure in meters. Set value have unit millimeters
-            m_h = Value * (_0_001)
+            m_h = Value * 0.001
         End Set
     End Property
     Private m_h As Double
@@ -41,9 +39,8 @@ Partial Public Class SBCTimberSection
             Return m_d
         End Get
         Set(ByVal Value As Double)
-            Const _0_001 As Double = 1 / 1000
             'Measure in meters. Set value have unit millimeters
-            m_d = Value * (_0_001)
+            m_d = Value * 0.001
         End Set
     End Property
     Private m_d As Double
@@ -80,12 +77,12 @@ Partial Public Class SBCTimberSection
         End If
     End Function
     ''' <summary>
-    ''' Load_Parrallel_to_Height decides which side is the depth. For 120 × 360 mm with it true, the
+    ''' Load_Parallel_to_Height decides which side is the depth. For 120 × 360 mm with it true, the
     ''' result is 0.12 × 0.36² / 6 ≈ 2.59e-3 m³.
     ''' </summary>
     Public Function W() As Double
         If rectangular Then
-            If Load_Parrallel_to_Height = True Then
+            If Load_Parallel_to_Height = True Then
                 Return b * h * h / 6
             Else
                 Return b * b * h / 6
@@ -179,7 +176,6 @@ Partial Public Class SBCTimberSection
             Dim i As Integer = tempstring.IndexOf("//")
             tempstring = tempstring.Remove(i)
         End If
-        temparray = New String(3) {}
         ' The line is split on single spaces. For "b=120 h=360", Remove(0, 2) strips "b=" and "h="
         ' from the two tokens. A circular line such as "d= 200" carries the number in the second
         ' token.
@@ -205,7 +201,7 @@ Partial Public Class SBCTimberSection
         End If
         ' The second line must be text CBool accepts, such as "True" or "False"; anything else
         ' makes CBool throw.
-        Load_Parrallel_to_Height = CBool(tempstring)
+        Load_Parallel_to_Height = CBool(tempstring)
     End Function
 
 End Class
