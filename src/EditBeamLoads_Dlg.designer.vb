@@ -24,14 +24,14 @@ Partial Class EditBeamLoads_Dlg
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ListBox1 = New System.Windows.Forms.ListBox()
-        Me.ListboxHeader_Lable = New System.Windows.Forms.Label()
+        Me.ListboxHeader_Label = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Cancel_Button = New System.Windows.Forms.Button()
-        Me.NewLoadButtom = New System.Windows.Forms.Button()
+        Me.NewLoadButton = New System.Windows.Forms.Button()
         Me.ShowAllLoadCombCheckBox = New System.Windows.Forms.CheckBox()
-        Me.SelfeWeightCheckBox = New System.Windows.Forms.CheckBox()
+        Me.SelfWeightCheckBox = New System.Windows.Forms.CheckBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Irreversible_RadioButton = New System.Windows.Forms.RadioButton()
         Me.Reversible_RadioButton = New System.Windows.Forms.RadioButton()
@@ -54,16 +54,16 @@ Partial Class EditBeamLoads_Dlg
         Me.ListBox1.Size = New System.Drawing.Size(801, 191)
         Me.ListBox1.TabIndex = 1
         '
-        'ListboxHeader_Lable
+        'ListboxHeader_Label
         '
-        Me.ListboxHeader_Lable.AutoSize = True
-        Me.ListboxHeader_Lable.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ListboxHeader_Lable.Location = New System.Drawing.Point(16, 137)
-        Me.ListboxHeader_Lable.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.ListboxHeader_Lable.Name = "ListboxHeader_Lable"
-        Me.ListboxHeader_Lable.Size = New System.Drawing.Size(680, 17)
-        Me.ListboxHeader_Lable.TabIndex = 2
-        Me.ListboxHeader_Lable.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd  " & _
+        Me.ListboxHeader_Label.AutoSize = True
+        Me.ListboxHeader_Label.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ListboxHeader_Label.Location = New System.Drawing.Point(16, 137)
+        Me.ListboxHeader_Label.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.ListboxHeader_Label.Name = "ListboxHeader_Label"
+        Me.ListboxHeader_Label.Size = New System.Drawing.Size(680, 17)
+        Me.ListboxHeader_Label.TabIndex = 2
+        Me.ListboxHeader_Label.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd  " & _
             "  Slutbredd"
         '
         'Label2
@@ -97,15 +97,15 @@ Partial Class EditBeamLoads_Dlg
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Close"
         '
-        'NewLoadButtom
+        'NewLoadButton
         '
-        Me.NewLoadButtom.Location = New System.Drawing.Point(4, 481)
-        Me.NewLoadButtom.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
-        Me.NewLoadButtom.Name = "NewLoadButtom"
-        Me.NewLoadButtom.Size = New System.Drawing.Size(100, 28)
-        Me.NewLoadButtom.TabIndex = 5
-        Me.NewLoadButtom.Text = "Ny last"
-        Me.NewLoadButtom.UseVisualStyleBackColor = True
+        Me.NewLoadButton.Location = New System.Drawing.Point(4, 481)
+        Me.NewLoadButton.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.NewLoadButton.Name = "NewLoadButton"
+        Me.NewLoadButton.Size = New System.Drawing.Size(100, 28)
+        Me.NewLoadButton.TabIndex = 5
+        Me.NewLoadButton.Text = "Ny last"
+        Me.NewLoadButton.UseVisualStyleBackColor = True
         '
         'ShowAllLoadCombCheckBox
         '
@@ -118,18 +118,18 @@ Partial Class EditBeamLoads_Dlg
         Me.ShowAllLoadCombCheckBox.Text = "Visa alla lastkombinationer vid beräkning"
         Me.ShowAllLoadCombCheckBox.UseVisualStyleBackColor = True
         '
-        'SelfeWeightCheckBox
+        'SelfWeightCheckBox
         '
-        Me.SelfeWeightCheckBox.AutoSize = True
-        Me.SelfeWeightCheckBox.Checked = True
-        Me.SelfeWeightCheckBox.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.SelfeWeightCheckBox.Location = New System.Drawing.Point(20, 16)
-        Me.SelfeWeightCheckBox.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
-        Me.SelfeWeightCheckBox.Name = "SelfeWeightCheckBox"
-        Me.SelfeWeightCheckBox.Size = New System.Drawing.Size(210, 21)
-        Me.SelfeWeightCheckBox.TabIndex = 7
-        Me.SelfeWeightCheckBox.Text = "Tag med balkens egentyngd"
-        Me.SelfeWeightCheckBox.UseVisualStyleBackColor = True
+        Me.SelfWeightCheckBox.AutoSize = True
+        Me.SelfWeightCheckBox.Checked = True
+        Me.SelfWeightCheckBox.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.SelfWeightCheckBox.Location = New System.Drawing.Point(20, 16)
+        Me.SelfWeightCheckBox.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.SelfWeightCheckBox.Name = "SelfWeightCheckBox"
+        Me.SelfWeightCheckBox.Size = New System.Drawing.Size(210, 21)
+        Me.SelfWeightCheckBox.TabIndex = 7
+        Me.SelfWeightCheckBox.Text = "Tag med balkens egentyngd"
+        Me.SelfWeightCheckBox.UseVisualStyleBackColor = True
         '
         'GroupBox1
         '
@@ -226,13 +226,13 @@ Partial Class EditBeamLoads_Dlg
         Me.ClientSize = New System.Drawing.Size(843, 596)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.SelfeWeightCheckBox)
+        Me.Controls.Add(Me.SelfWeightCheckBox)
         Me.Controls.Add(Me.ShowAllLoadCombCheckBox)
-        Me.Controls.Add(Me.NewLoadButtom)
+        Me.Controls.Add(Me.NewLoadButton)
         Me.Controls.Add(Me.Cancel_Button)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.ListboxHeader_Lable)
+        Me.Controls.Add(Me.ListboxHeader_Label)
         Me.Controls.Add(Me.ListBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
@@ -251,14 +251,14 @@ Partial Class EditBeamLoads_Dlg
 
     End Sub
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
-    Friend WithEvents ListboxHeader_Lable As System.Windows.Forms.Label
+    Friend WithEvents ListboxHeader_Label As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
-    Friend WithEvents NewLoadButtom As System.Windows.Forms.Button
+    Friend WithEvents NewLoadButton As System.Windows.Forms.Button
     Friend WithEvents ShowAllLoadCombCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents SelfeWeightCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents SelfWeightCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Irreversible_RadioButton As System.Windows.Forms.RadioButton
     Friend WithEvents Reversible_RadioButton As System.Windows.Forms.RadioButton

@@ -32,7 +32,7 @@ Public Class EditBeamLoads_Dlg
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Beam.LastLoadWidth = LastWidth
         ShowAllLoadComb = ShowAllLoadCombCheckBox.Checked
-        Beam.eurocodeLoad.BeamSelfWeight = SelfeWeightCheckBox.Checked
+        Beam.eurocodeLoad.BeamSelfWeight = SelfWeightCheckBox.Checked
         Me.Close()
     End Sub
 
@@ -70,19 +70,19 @@ Public Class EditBeamLoads_Dlg
         If Beam.nLoads > 0 Then
             BeamHasECLoad = False
             Beam.hasEuroCodeLoad = False
-            ListboxHeader_Lable.Text = "Lasttyp       Fri/Bunden            Startläge    Slutläge    Startlast     Slutlast"
+            ListboxHeader_Label.Text = "Lasttyp       Fri/Bunden            Startläge    Slutläge    Startlast     Slutlast"
             GroupBox2.Visible = False
             GroupBox1.Visible = False
             ShowAllLoadCombCheckBox.Visible = False
         ElseIf Beam.eurocodeLoad.nLoadCategories > 0 Then 'There exists a Eurocode load
             ' Setting Checked raises the CheckedChanged handlers below when the state changes;
             ' they write to Beam and clear Beam.isSaved.
-            SelfeWeightCheckBox.Checked = Beam.eurocodeLoad.BeamSelfWeight
+            SelfWeightCheckBox.Checked = Beam.eurocodeLoad.BeamSelfWeight
             SetReversible_RadioButton(Beam.eurocodeLoad.ReversibleLimitState)
             SetSKRadioButtons(Beam.SafetyClass)
             BeamHasECLoad = True
             Beam.hasEuroCodeLoad = True
-            ListboxHeader_Lable.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
+            ListboxHeader_Label.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
         Else 'New beam or beam without neither Eurocode or any other load. Create new Eurocode load?
             ' The beam has no loads of either kind, so the Eurocode dialog opens at once. If it is
             ' cancelled, nothing is added and the list stays empty.
@@ -97,7 +97,7 @@ Public Class EditBeamLoads_Dlg
                 LastWidth = Diag.LastWidth
                 BeamHasECLoad = True
                 Beam.hasEuroCodeLoad = True
-                ListboxHeader_Lable.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
+                ListboxHeader_Label.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
             End If
         End If
 
@@ -383,7 +383,7 @@ Public Class EditBeamLoads_Dlg
     End Sub
 
     'Make a new load
-    Private Sub NewLoadButtom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewLoadButtom.Click
+    Private Sub NewLoadButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewLoadButton.Click
 
         ' Eurocode loads cannot be added while old user-defined loads exist; those must be deleted
         ' first.
@@ -405,7 +405,7 @@ Public Class EditBeamLoads_Dlg
         ' This runs even when the dialog is cancelled, so the list switches to the Eurocode layout
         ' from here on.
         BeamHasECLoad = True 'the array is added upon return if ok
-        ListboxHeader_Lable.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
+        ListboxHeader_Label.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
         ReloadListBox()
         Beam.isSaved = False
 

@@ -1769,7 +1769,7 @@ Public Class ValviVan_mainform
 
             Dim dlg As New EditBeamLoads_Dlg
             dlg.Beam = Beam
-            dlg.NewLoadButtom.Visible = False
+            dlg.NewLoadButton.Visible = False
             dlg.ShowDialog()
             CalculateBeam()
 
