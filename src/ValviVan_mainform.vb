@@ -25,7 +25,7 @@ Public Class ValviVan_mainform
     ''' <summary>
     ''' memoryImage is filled by CaptureScreen and drawn by the PrintPage handler.
     ''' </summary>
-    Dim myGrahpic As Graphics
+    Dim myGraphic As Graphics
     Private WithEvents printDocument1 As New System.Drawing.Printing.PrintDocument
     Dim memoryImage As Bitmap
     Private WithEvents docToPrint As New System.Drawing.Printing.PrintDocument
@@ -2007,15 +2007,15 @@ Public Class ValviVan_mainform
         If ClientSize.Width < 1 Or ClientSize.Height < 1 Then Exit Sub
         PictureBox.SetBounds(0, 0, ClientSize.Width, ClientSize.Height)
         myBitmap = New Bitmap(ClientSize.Width, ClientSize.Height)
-        myGrahpic = Graphics.FromImage(myBitmap)
-        If bkgndColor.IsEmpty Then myGrahpic.Clear(BackColor) Else myGrahpic.Clear(bkgndColor)
+        myGraphic = Graphics.FromImage(myBitmap)
+        If bkgndColor.IsEmpty Then myGraphic.Clear(BackColor) Else myGraphic.Clear(bkgndColor)
         Dim f As Font = If(userFont, Font)
-        DrawBeam(myGrahpic, f)
+        DrawBeam(myGraphic, f)
         If Beam IsNot Nothing Then
-            If Beam.nSupports > 1 Then myGrahpic.DrawString(ResultText(), f, Brushes.Black, sideMargin, ClientSize.Height - 2 * f.GetHeight(myGrahpic) - 2)
+            If Beam.nSupports > 1 Then myGraphic.DrawString(ResultText(), f, Brushes.Black, sideMargin, ClientSize.Height - 2 * f.GetHeight(myGraphic) - 2)
             Me.EnableDisableToolstripMenus()
         End If
-        myGrahpic.Dispose()
+        myGraphic.Dispose()
         If PictureBox.Image IsNot Nothing Then PictureBox.Image.Dispose()
         PictureBox.Image = myBitmap
     End Sub
