@@ -16,7 +16,6 @@ Public Class EditBeamLoads_Dlg
     ''' Read by the caller after the dialog closes; it is only set in Cancel_Button_Click.
     ''' </summary>
     Public ShowAllLoadComb As Boolean 'Show all loadcombinations in beam calculations report
-    Private Utility As New SBCUtilities 'Generell utilities
 
 
     'Close with OK

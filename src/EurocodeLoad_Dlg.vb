@@ -76,7 +76,6 @@ Public Class EurocodeLoad_Dlg
             EuroCodeLoadCat.shapeCoefficient = Utility.strToDouble(shapeCoefficient_TextBox.Text)
         End If
 
-        Dim TmpQTot As Double = Utility.strToDouble(q_kar_TextBox.Text) * Utility.strToDouble(LoadWidth_TextBox.Text)
         ' For a new load this comes from the hidden box, which the Load handler sets to 1.0.
         EuroCodeLoadCat.LoadWidth = Utility.strToDouble(LoadWidth_TextBox.Text)
 

@@ -9,10 +9,6 @@ Public Class SteelSection_dlg
     Private FoundType As Boolean
     Private FoundDim As Boolean
     Private HSQInputTextBox_sLastAcceptedInput As String
-    Private i As Integer
-
-    'Boolean som visar om en icke godkänd tangent har tryckts ner
-    Private nonValidKeyEntered As Boolean = False
 
     'Object of the utility class
     Private Utility As New SBCUtilities

@@ -77,15 +77,8 @@ Public Class ValviVan_mainform
     Private SupportBeingEdited As Integer
     Private IsChangingSpanLength As Boolean
     Private IsMovingSupport As Boolean
-    Private IsRemovingSupport As Boolean
     Private IsAddingSupport As Boolean
-    Dim maxMoment(100) As Double
-    Dim maxMomentPos(100) As Double
 
-    Dim plotFlagShearforce As Boolean = False
-    Dim plotFlagMoment As Boolean = False
-    Dim iSupport As Short = 0
-    Dim CalculatingLoadcombinations As Boolean = False
     Private m_Material As String
 
     Private SteelMaterial As SBCSteelMaterial
@@ -169,8 +162,6 @@ Public Class ValviVan_mainform
 
         Me.EnableDisableToolstripMenus()
 
-        Dim surcharges As Integer
-        surcharges = 2
         ' The en-US culture fixes "." as the decimal separator for ToString, CDbl and IsNumeric,
         ' which the span input box, the lead texts and the EI input all rely on.
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-us")
@@ -327,8 +318,6 @@ Public Class ValviVan_mainform
             ' user-load branch and skip the Eurocode combinations entirely.
             Beam.nLoads = 0 ' Do not convert a an eurocodeload to beam loads for calculations. Eurcode loads cannot be edited
             Beam.PutDimValFromLoadCombinationCalculationsToBeamForPlotting()
-
-            CalculatingLoadcombinations = True
 
             Beam.eurocodeLoad.nLoadCategories = nLoadCategories ' Sätta tillbaka eurocodelast.
             reDraw() 'Måste ritas om en gång så att dimensioner (stress och deflection plottas i I-stället för de första lastkalkyleringarna)
@@ -548,7 +537,6 @@ Public Class ValviVan_mainform
 
                                     IsChangingSpanLength = False
                                     IsMovingSupport = True
-                                    IsRemovingSupport = False
                                     IsAddingSupport = False
                                 End If
                             Next
@@ -575,7 +563,6 @@ Public Class ValviVan_mainform
 
                             IsChangingSpanLength = True
                             IsMovingSupport = False
-                            IsRemovingSupport = False
                             IsAddingSupport = False
                         End If
                     Next
@@ -758,7 +745,6 @@ Public Class ValviVan_mainform
                     ' -----------------------------------------------
                     ' Error of some kind. The file may not exist.
                     ' -----------------------------------------------
-                    Dim msg As String = "The file could not be read:" + ex.Message
 
                 End Try
             End If
@@ -1885,15 +1871,12 @@ Public Class ValviVan_mainform
 
 
     Private Sub ValviVan_mainform_Validated(sender As Object, e As EventArgs) Handles MyBase.Validated
-        Dim dummy As Short = 1
     End Sub
 
     Private Sub ValviVan_mainform_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Dim dummy As Short = 1
     End Sub
 
     Private Sub ValviVan_mainform_Leave(sender As Object, e As EventArgs) Handles MyBase.Leave
-        Dim dummy As Short = 1
     End Sub
 
     Private Sub ProjektinfoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProjektinfoToolStripMenuItem.Click
