@@ -115,9 +115,7 @@ Public Class EditBeamLoads_Dlg
         If BeamHasECLoad Then 'create EurocodeLoad_Dlg
             Dim Diag As New EurocodeLoad_Dlg
             Diag.LastWidth = LastWidth
-            Dim temp As String
-            temp = Beam.eurocodeLoad.loadCategoriesArray(n).CategoryName
-            Diag.LoadCategory_Combo.SelectedItem = temp
+            Diag.LoadCategory_Combo.SelectedItem = Beam.eurocodeLoad.loadCategoriesArray(n).CategoryName
             Diag.LoadStartCoordinate_TextBox.Text = CStr(Beam.eurocodeLoad.loadCategoriesArray(n).LoadStartCoordinate)
             Diag.LoadEndCoordinate_TextBox.Text = CStr(Beam.eurocodeLoad.loadCategoriesArray(n).LoadEndCoordinate)
             Diag.LoadWidthAtStart_TextBox.Text = CStr(Beam.eurocodeLoad.loadCategoriesArray(n).LoadWidthAtStart)

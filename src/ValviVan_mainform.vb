@@ -437,7 +437,7 @@ Public Class ValviVan_mainform
 
                 Dim utils As New SBCUtilities
                 utils.CleanUpStringForReading(ScreenInputTextBox.Text)
-                Dim newSpanLength = CDbl(utils.strToDouble(ScreenInputTextBox.Text))
+                Dim newSpanLength = utils.strToDouble(ScreenInputTextBox.Text)
                 ' SupportBeingEdited is at least 1 whenever the box is open, because the span is
                 ' measured from the previous support.
                 Dim oldSpanLength = Beam.supportArray(SupportBeingEdited).position - Beam.supportArray(SupportBeingEdited - 1).position
@@ -1673,15 +1673,11 @@ Public Class ValviVan_mainform
 
 
     Private Sub DragkraftskapacitetToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        Dim result
-
-
         Dim dlg As New Curtailment_dlg
 
         dlg.setBeam(Beam)
         dlg.setOwnerForm(Me)
-        result = dlg.ShowDialog(Me)
-        If (result = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
+        If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
             Debug.WriteLine("kalle")
 
         End If
@@ -1691,15 +1687,11 @@ Public Class ValviVan_mainform
 
 
     Private Sub DragkraftsbehovToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DragkraftsbehovToolStripMenuItem.Click
-        Dim result
-
-
         Dim dlg As New Curtailment_dlg
 
         dlg.setBeam(Beam)
         dlg.setOwnerForm(Me)
-        result = dlg.ShowDialog(Me)
-        If (result = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
+        If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
             Debug.WriteLine("kalle")
 
         End If
