@@ -280,7 +280,7 @@ Public Class SteelSection_dlg
             End If
 
             '48-57 = Key 0-9 above the letters
-        ElseIf (e.KeyCode >= 48 And e.KeyCode <= 57) Then
+        ElseIf (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Then
             HSQInputTextBox_sLastAcceptedInput = sender.Text
             '96 - 105 = Number pad 0 - 9
         ElseIf (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Then
