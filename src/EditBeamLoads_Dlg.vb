@@ -319,11 +319,11 @@ Public Class EditBeamLoads_Dlg
             Next n
         Else
             For n = 0 To Beam.nLoads - 1
-                If Beam.loadArray(n).LoadType = 2 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.POINT_LOAD Then
                     s = "Punktlast"
-                ElseIf Beam.loadArray(n).LoadType = 1 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     s = "Utbredd last"
-                ElseIf Beam.loadArray(n).LoadType = 3 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.MOMENT_LOAD Then
                     s = "Moment"
                 End If
 
@@ -348,7 +348,7 @@ Public Class EditBeamLoads_Dlg
                 Loop
                 ' Only LoadType 1, the distributed load, has an end position and an end load;
                 ' other types show dashes.
-                If Beam.loadArray(n).LoadType = 1 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     s = s + (Beam.loadArray(n).EndPosition - Beam.ConsoleLeft).ToString + " m   "
                 Else
                     s = s + " ---    "
@@ -356,19 +356,19 @@ Public Class EditBeamLoads_Dlg
                 Do Until s.Length >= 61
                     s = s + " "
                 Loop
-                If Beam.loadArray(n).LoadType = 1 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     ' Loads are stored at 1000 times the displayed kN value and rounded to 2
                     ' decimals, for example 2500 shows as 2.5.
                     s = s + Math.Round(Beam.loadArray(n).StartLoad / 1000, 2).ToString + " kN/m   "
-                ElseIf Beam.loadArray(n).LoadType = 2 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.POINT_LOAD Then
                     s = s + Math.Round(Beam.loadArray(n).StartLoad / 1000, 2).ToString + " kN     "
-                ElseIf Beam.loadArray(n).LoadType = 3 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.MOMENT_LOAD Then
                     s = s + Math.Round(Beam.loadArray(n).StartLoad / 1000, 2).ToString + " kNm    "
                 End If
                 Do Until s.Length >= 75
                     s = s + " "
                 Loop
-                If Beam.loadArray(n).LoadType = 1 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     s = s + Math.Round(Beam.loadArray(n).EndLoad / 1000, 2).ToString + " kN/m   "
                 Else
                     s = s + " ----    "

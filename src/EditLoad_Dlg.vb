@@ -45,7 +45,7 @@ Public Class EditLoad_Dlg
         Dim lSimplePointLoad As New Point
 
         'hide EndLoad-texbox if moment or simplified point load
-        If Me.myLoad.LoadType = 2 Or Me.myLoad.LoadType = 3 Then
+        If Me.myLoad.LoadType = SBCDefinitions.POINT_LOAD Or Me.myLoad.LoadType = SBCDefinitions.MOMENT_LOAD Then
             ' Layout is set once from the loaded type; changing the combo later does not show or
             ' hide fields. Hidden end fields are still read on OK.
             Me.EndLoad_TextBox.Visible = False
@@ -59,9 +59,9 @@ Public Class EditLoad_Dlg
 
         End If
 
-        If Me.myLoad.LoadType = 2 Then
+        If Me.myLoad.LoadType = SBCDefinitions.POINT_LOAD Then
             Me.LoadSuffix_Label.Text = "kN"
-        ElseIf Me.myLoad.LoadType = 3 Then
+        ElseIf Me.myLoad.LoadType = SBCDefinitions.MOMENT_LOAD Then
             Me.LoadSuffix_Label.Text = "kNm"
         End If
     End Sub

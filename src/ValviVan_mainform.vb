@@ -2076,7 +2076,7 @@ Public Class ValviVan_mainform
         Dim room As Single = topPosBeam - MenuStrip1.Bottom - lineH - 8
         Dim maxQ As Double = 0
         For i = 0 To Beam.nLoads - 1
-            If Beam.loadArray(i).LoadType = 1 Then maxQ = Math.Max(maxQ, Math.Max(Math.Abs(Beam.loadArray(i).StartLoad), Math.Abs(Beam.loadArray(i).EndLoad)))
+            If Beam.loadArray(i).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then maxQ = Math.Max(maxQ, Math.Max(Math.Abs(Beam.loadArray(i).StartLoad), Math.Abs(Beam.loadArray(i).EndLoad)))
         Next
         loadScale = room / Math.Max(maxQ, 1)
         Dim arrow As New Pen(Color.Black, 2) With {.CustomEndCap = New Drawing2D.AdjustableArrowCap(4, 4)}
@@ -2085,15 +2085,15 @@ Public Class ValviVan_mainform
             Dim x1 As Single = sx(ld.StartPosition), x2 As Single = sx(ld.EndPosition)
             Dim y1 As Single = topPosBeam - 2 - ld.StartLoad * loadScale, y2 As Single = topPosBeam - 2 - ld.EndLoad * loadScale
             Select Case ld.LoadType
-                Case 1
+                Case SBCDefinitions.DISTRIBUTED_LOAD
                     Dim c As Color = If(ld.isaFreeLoad, Color.Orange, Color.SteelBlue)
                     g.FillPolygon(New SolidBrush(Color.FromArgb(90, c)), New PointF() {New PointF(x1, topPosBeam - 2), New PointF(x1, y1), New PointF(x2, y2), New PointF(x2, topPosBeam - 2)})
                     g.DrawLine(New Pen(c), x1, y1, x2, y2)
                     g.DrawString(LoadText(ld), f, Brushes.Black, x1, Math.Min(y1, y2) - lineH)
-                Case 2
+                Case SBCDefinitions.POINT_LOAD
                     g.DrawLine(arrow, x1, topPosBeam - 40, x1, topPosBeam - 3)
                     g.DrawString(LoadText(ld), f, Brushes.Black, x1 + 2, topPosBeam - 40)
-                Case 3
+                Case SBCDefinitions.MOMENT_LOAD
                     g.DrawArc(arrow, x1 - 12, topPosBeam - 12, 24, 24, 200, 280)
                     g.DrawString(LoadText(ld), f, Brushes.Black, x1 + 12, topPosBeam - 12 - lineH)
             End Select
@@ -2218,7 +2218,7 @@ Public Class ValviVan_mainform
         If Beam.eurocodeLoad.nLoadCategories > 0 Then text &= System.Text.RegularExpressions.Regex.Replace(Beam.PrintECLoads(), "(\t)\t*|(-{100})-+", "$1$2") & vbCrLf
         For i = 0 To Beam.nLoads - 1
             Dim ld As SBCLoad = Beam.loadArray(i)
-            text &= Choose(ld.LoadType, "Linjelast", "Punktlast", "Punktmoment") & If(ld.isaFreeLoad, " (fri)", " (bunden)") & vbTab & LoadText(ld) & vbTab & "x = " & ld.StartPosition - Beam.ConsoleLeft & If(ld.LoadType = 1, " - " & ld.EndPosition - Beam.ConsoleLeft, "") & " m" & vbCrLf
+            text &= Choose(ld.LoadType, "Linjelast", "Punktlast", "Punktmoment") & If(ld.isaFreeLoad, " (fri)", " (bunden)") & vbTab & LoadText(ld) & vbTab & "x = " & ld.StartPosition - Beam.ConsoleLeft & If(ld.LoadType = SBCDefinitions.DISTRIBUTED_LOAD, " - " & ld.EndPosition - Beam.ConsoleLeft, "") & " m" & vbCrLf
         Next
         ' Each column is as wide as its widest cell, an em apart, and the rule as wide as the
         ' table. A table wider than the page prints in a smaller size of the chosen font, so that a
