@@ -484,7 +484,7 @@ Public Class EurocodeLoad_Dlg
     ''' The zone argument must equal one item text exactly, e.g. "2.5". Otherwise no zone is
     ''' selected and q_kar and the psi factors are not updated.
     ''' </summary>
-    Public Sub LoadForm_Snowload(ByVal SubCategoryVal As String, ByVal ShapeCategoryVal As String)
+    Public Sub LoadForm_Snowload(ByVal SubCategoryVal As String, ByVal ShapeCoefficientVal As String)
         SubCategory_ComboBox.Items.Clear()
         SubCategory_ComboBox.Items.Add("1")
         SubCategory_ComboBox.Items.Add("1.5")
@@ -507,7 +507,7 @@ Public Class EurocodeLoad_Dlg
         shapeCoefficient_TextBox.Visible = True
         shapeCoefficient_TextBox.ReadOnly = False
         ' Setting this text runs shapeCoefficient_TextBox_TextChanged, which recomputes Q_tot.
-        shapeCoefficient_TextBox.Text = ShapeCategoryVal
+        shapeCoefficient_TextBox.Text = ShapeCoefficientVal
         Qk_tot_Label.Text = "S_tot"
 
 
