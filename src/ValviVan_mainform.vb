@@ -54,7 +54,7 @@ Public Class ValviVan_mainform
     ''' <summary>
     ''' VB array bounds give indices 0 to 100.
     ''' </summary>
-    Public autoSavedFilePathsArray(100) As String
+    Public autoSavedFilePathsArray(SBCDefinitions.MAX_NUMBER_OF_AUTOSAVED_FILES) As String
     Public FileCounter As Integer = -1
 
     Public Beam As SBCBeam
@@ -716,7 +716,7 @@ Public Class ValviVan_mainform
                 End If
 
             End If
-            Dim filePathForTextWriting As String
+            Dim autoSavedFilePath As String
 
             ' The counter file is read only on the first Enter. Later presses keep stepping from
             ' the current FileCounter.
@@ -766,7 +766,7 @@ Public Class ValviVan_mainform
 
 
 
-            filePathForTextWriting = "Autosaved" + FileCounter.ToString + ".sbb"
+            autoSavedFilePath = "Autosaved" + FileCounter.ToString + ".sbb"
             ' The old beam is replaced before reading, so nothing from it survives into the loaded
             ' one.
             Beam = New SBCBeam
@@ -774,7 +774,7 @@ Public Class ValviVan_mainform
             reDraw()
 
             ' Read mode 1 matches the mode AutoSave uses when it writes these files.
-            Beam.ReadData(filePathForTextWriting, 1)
+            Beam.ReadData(autoSavedFilePath, 1)
             Beam.isSaved = True
 
             Material = Beam.Material
@@ -804,7 +804,7 @@ Public Class ValviVan_mainform
 
             If Beam Is Nothing Then
             Else
-                Me.Text = Me.sValviVan_Version + "-" + Me.CompileDate + "  -" + filePathForTextWriting
+                Me.Text = Me.sValviVan_Version + "-" + Me.CompileDate + "  -" + autoSavedFilePath
             End If
 
 
