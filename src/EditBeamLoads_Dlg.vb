@@ -16,7 +16,6 @@ Public Class EditBeamLoads_Dlg
     ''' Read by the caller after the dialog closes; it is only set in Cancel_Button_Click.
     ''' </summary>
     Public ShowAllLoadComb As Boolean 'Show all loadcombinations in beam calculations report
-    Private Utility As New SBCUtilities 'Generell utilities
 
 
     'Close with OK
@@ -32,7 +31,7 @@ Public Class EditBeamLoads_Dlg
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Beam.LastLoadWidth = LastWidth
         ShowAllLoadComb = ShowAllLoadCombCheckBox.Checked
-        Beam.eurocodeLoad.BeamSelfWeight = SelfeWeightCheckBox.Checked
+        Beam.eurocodeLoad.BeamSelfWeight = SelfWeightCheckBox.Checked
         Me.Close()
     End Sub
 
@@ -70,19 +69,19 @@ Public Class EditBeamLoads_Dlg
         If Beam.nLoads > 0 Then
             BeamHasECLoad = False
             Beam.hasEuroCodeLoad = False
-            ListboxHeader_Lable.Text = "Lasttyp       Fri/Bunden            Startläge    Slutläge    Startlast     Slutlast"
+            ListboxHeader_Label.Text = "Lasttyp       Fri/Bunden            Startläge    Slutläge    Startlast     Slutlast"
             GroupBox2.Visible = False
             GroupBox1.Visible = False
             ShowAllLoadCombCheckBox.Visible = False
         ElseIf Beam.eurocodeLoad.nLoadCategories > 0 Then 'There exists a Eurocode load
             ' Setting Checked raises the CheckedChanged handlers below when the state changes;
             ' they write to Beam and clear Beam.isSaved.
-            SelfeWeightCheckBox.Checked = Beam.eurocodeLoad.BeamSelfWeight
+            SelfWeightCheckBox.Checked = Beam.eurocodeLoad.BeamSelfWeight
             SetReversible_RadioButton(Beam.eurocodeLoad.ReversibleLimitState)
             SetSKRadioButtons(Beam.SafetyClass)
             BeamHasECLoad = True
             Beam.hasEuroCodeLoad = True
-            ListboxHeader_Lable.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
+            ListboxHeader_Label.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
         Else 'New beam or beam without neither Eurocode or any other load. Create new Eurocode load?
             ' The beam has no loads of either kind, so the Eurocode dialog opens at once. If it is
             ' cancelled, nothing is added and the list stays empty.
@@ -97,7 +96,7 @@ Public Class EditBeamLoads_Dlg
                 LastWidth = Diag.LastWidth
                 BeamHasECLoad = True
                 Beam.hasEuroCodeLoad = True
-                ListboxHeader_Lable.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
+                ListboxHeader_Label.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
             End If
         End If
 
@@ -116,9 +115,7 @@ Public Class EditBeamLoads_Dlg
         If BeamHasECLoad Then 'create EurocodeLoad_Dlg
             Dim Diag As New EurocodeLoad_Dlg
             Diag.LastWidth = LastWidth
-            Dim temp As String
-            temp = Beam.eurocodeLoad.loadCategoriesArray(n).CategoryName
-            Diag.LoadCategory_Combo.SelectedItem = temp
+            Diag.LoadCategory_Combo.SelectedItem = Beam.eurocodeLoad.loadCategoriesArray(n).CategoryName
             Diag.LoadStartCoordinate_TextBox.Text = CStr(Beam.eurocodeLoad.loadCategoriesArray(n).LoadStartCoordinate)
             Diag.LoadEndCoordinate_TextBox.Text = CStr(Beam.eurocodeLoad.loadCategoriesArray(n).LoadEndCoordinate)
             Diag.LoadWidthAtStart_TextBox.Text = CStr(Beam.eurocodeLoad.loadCategoriesArray(n).LoadWidthAtStart)
@@ -322,11 +319,11 @@ Public Class EditBeamLoads_Dlg
             Next n
         Else
             For n = 0 To Beam.nLoads - 1
-                If Beam.loadArray(n).LoadType = 2 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.POINT_LOAD Then
                     s = "Punktlast"
-                ElseIf Beam.loadArray(n).LoadType = 1 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     s = "Utbredd last"
-                ElseIf Beam.loadArray(n).LoadType = 3 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.MOMENT_LOAD Then
                     s = "Moment"
                 End If
 
@@ -351,7 +348,7 @@ Public Class EditBeamLoads_Dlg
                 Loop
                 ' Only LoadType 1, the distributed load, has an end position and an end load;
                 ' other types show dashes.
-                If Beam.loadArray(n).LoadType = 1 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     s = s + (Beam.loadArray(n).EndPosition - Beam.ConsoleLeft).ToString + " m   "
                 Else
                     s = s + " ---    "
@@ -359,19 +356,19 @@ Public Class EditBeamLoads_Dlg
                 Do Until s.Length >= 61
                     s = s + " "
                 Loop
-                If Beam.loadArray(n).LoadType = 1 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     ' Loads are stored at 1000 times the displayed kN value and rounded to 2
                     ' decimals, for example 2500 shows as 2.5.
                     s = s + Math.Round(Beam.loadArray(n).StartLoad / 1000, 2).ToString + " kN/m   "
-                ElseIf Beam.loadArray(n).LoadType = 2 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.POINT_LOAD Then
                     s = s + Math.Round(Beam.loadArray(n).StartLoad / 1000, 2).ToString + " kN     "
-                ElseIf Beam.loadArray(n).LoadType = 3 Then
+                ElseIf Beam.loadArray(n).LoadType = SBCDefinitions.MOMENT_LOAD Then
                     s = s + Math.Round(Beam.loadArray(n).StartLoad / 1000, 2).ToString + " kNm    "
                 End If
                 Do Until s.Length >= 75
                     s = s + " "
                 Loop
-                If Beam.loadArray(n).LoadType = 1 Then
+                If Beam.loadArray(n).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
                     s = s + Math.Round(Beam.loadArray(n).EndLoad / 1000, 2).ToString + " kN/m   "
                 Else
                     s = s + " ----    "
@@ -383,7 +380,7 @@ Public Class EditBeamLoads_Dlg
     End Sub
 
     'Make a new load
-    Private Sub NewLoadButtom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewLoadButtom.Click
+    Private Sub NewLoadButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewLoadButton.Click
 
         ' Eurocode loads cannot be added while old user-defined loads exist; those must be deleted
         ' first.
@@ -405,7 +402,7 @@ Public Class EditBeamLoads_Dlg
         ' This runs even when the dialog is cancelled, so the list switches to the Eurocode layout
         ' from here on.
         BeamHasECLoad = True 'the array is added upon return if ok
-        ListboxHeader_Lable.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
+        ListboxHeader_Label.Text = "Lasttyp                 Qdkar       Startläge    Slutläge    Startbredd    Slutbredd"
         ReloadListBox()
         Beam.isSaved = False
 

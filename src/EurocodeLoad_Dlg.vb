@@ -76,7 +76,6 @@ Public Class EurocodeLoad_Dlg
             EuroCodeLoadCat.shapeCoefficient = Utility.strToDouble(shapeCoefficient_TextBox.Text)
         End If
 
-        Dim TmpQTot As Double = Utility.strToDouble(q_kar_TextBox.Text) * Utility.strToDouble(LoadWidth_TextBox.Text)
         ' For a new load this comes from the hidden box, which the Load handler sets to 1.0.
         EuroCodeLoadCat.LoadWidth = Utility.strToDouble(LoadWidth_TextBox.Text)
 
@@ -485,7 +484,7 @@ Public Class EurocodeLoad_Dlg
     ''' The zone argument must equal one item text exactly, e.g. "2.5". Otherwise no zone is
     ''' selected and q_kar and the psi factors are not updated.
     ''' </summary>
-    Public Sub LoadForm_Snowload(ByVal SubCategoryVal As String, ByVal ShapeCategoryVal As String)
+    Public Sub LoadForm_Snowload(ByVal SubCategoryVal As String, ByVal ShapeCoefficientVal As String)
         SubCategory_ComboBox.Items.Clear()
         SubCategory_ComboBox.Items.Add("1")
         SubCategory_ComboBox.Items.Add("1.5")
@@ -508,7 +507,7 @@ Public Class EurocodeLoad_Dlg
         shapeCoefficient_TextBox.Visible = True
         shapeCoefficient_TextBox.ReadOnly = False
         ' Setting this text runs shapeCoefficient_TextBox_TextChanged, which recomputes Q_tot.
-        shapeCoefficient_TextBox.Text = ShapeCategoryVal
+        shapeCoefficient_TextBox.Text = ShapeCoefficientVal
         Qk_tot_Label.Text = "S_tot"
 
 

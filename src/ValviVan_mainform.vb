@@ -25,7 +25,7 @@ Public Class ValviVan_mainform
     ''' <summary>
     ''' memoryImage is filled by CaptureScreen and drawn by the PrintPage handler.
     ''' </summary>
-    Dim myGrahpic As Graphics
+    Dim myGraphic As Graphics
     Private WithEvents printDocument1 As New System.Drawing.Printing.PrintDocument
     Dim memoryImage As Bitmap
     Private WithEvents docToPrint As New System.Drawing.Printing.PrintDocument
@@ -54,7 +54,7 @@ Public Class ValviVan_mainform
     ''' <summary>
     ''' VB array bounds give indices 0 to 100.
     ''' </summary>
-    Public autoSavedFilePathsArray(100) As String
+    Public autoSavedFilePathsArray(SBCDefinitions.MAX_NUMBER_OF_AUTOSAVED_FILES) As String
     Public FileCounter As Integer = -1
 
     Public Beam As SBCBeam
@@ -77,15 +77,8 @@ Public Class ValviVan_mainform
     Private SupportBeingEdited As Integer
     Private IsChangingSpanLength As Boolean
     Private IsMovingSupport As Boolean
-    Private IsRemovingSupport As Boolean
     Private IsAddingSupport As Boolean
-    Dim maxMoment(100) As Double
-    Dim maxMomentPos(100) As Double
 
-    Dim plotFlagShearforce As Boolean = False
-    Dim plotFlagMoment As Boolean = False
-    Dim iSupport As Short = 0
-    Dim CalculatingLoadcombinations As Boolean = False
     Private m_Material As String
 
     Private SteelMaterial As SBCSteelMaterial
@@ -169,8 +162,6 @@ Public Class ValviVan_mainform
 
         Me.EnableDisableToolstripMenus()
 
-        Dim surcharges As Integer
-        surcharges = 2
         ' The en-US culture fixes "." as the decimal separator for ToString, CDbl and IsNumeric,
         ' which the span input box, the lead texts and the EI input all rely on.
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-us")
@@ -328,8 +319,6 @@ Public Class ValviVan_mainform
             Beam.nLoads = 0 ' Do not convert a an eurocodeload to beam loads for calculations. Eurcode loads cannot be edited
             Beam.PutDimValFromLoadCombinationCalculationsToBeamForPlotting()
 
-            CalculatingLoadcombinations = True
-
             Beam.eurocodeLoad.nLoadCategories = nLoadCategories ' Sätta tillbaka eurocodelast.
             reDraw() 'Måste ritas om en gång så att dimensioner (stress och deflection plottas i I-stället för de första lastkalkyleringarna)
 
@@ -448,7 +437,7 @@ Public Class ValviVan_mainform
 
                 Dim utils As New SBCUtilities
                 utils.CleanUpStringForReading(ScreenInputTextBox.Text)
-                Dim newSpanLength = CDbl(utils.strToDouble(ScreenInputTextBox.Text))
+                Dim newSpanLength = utils.strToDouble(ScreenInputTextBox.Text)
                 ' SupportBeingEdited is at least 1 whenever the box is open, because the span is
                 ' measured from the previous support.
                 Dim oldSpanLength = Beam.supportArray(SupportBeingEdited).position - Beam.supportArray(SupportBeingEdited - 1).position
@@ -548,7 +537,6 @@ Public Class ValviVan_mainform
 
                                     IsChangingSpanLength = False
                                     IsMovingSupport = True
-                                    IsRemovingSupport = False
                                     IsAddingSupport = False
                                 End If
                             Next
@@ -575,7 +563,6 @@ Public Class ValviVan_mainform
 
                             IsChangingSpanLength = True
                             IsMovingSupport = False
-                            IsRemovingSupport = False
                             IsAddingSupport = False
                         End If
                     Next
@@ -729,7 +716,7 @@ Public Class ValviVan_mainform
                 End If
 
             End If
-            Dim filePathForTextWriting As String
+            Dim autoSavedFilePath As String
 
             ' The counter file is read only on the first Enter. Later presses keep stepping from
             ' the current FileCounter.
@@ -758,7 +745,6 @@ Public Class ValviVan_mainform
                     ' -----------------------------------------------
                     ' Error of some kind. The file may not exist.
                     ' -----------------------------------------------
-                    Dim msg As String = "The file could not be read:" + ex.Message
 
                 End Try
             End If
@@ -780,7 +766,7 @@ Public Class ValviVan_mainform
 
 
 
-            filePathForTextWriting = "Autosaved" + FileCounter.ToString + ".sbb"
+            autoSavedFilePath = "Autosaved" + FileCounter.ToString + ".sbb"
             ' The old beam is replaced before reading, so nothing from it survives into the loaded
             ' one.
             Beam = New SBCBeam
@@ -788,7 +774,7 @@ Public Class ValviVan_mainform
             reDraw()
 
             ' Read mode 1 matches the mode AutoSave uses when it writes these files.
-            Beam.ReadData(filePathForTextWriting, 1)
+            Beam.ReadData(autoSavedFilePath, 1)
             Beam.isSaved = True
 
             Material = Beam.Material
@@ -818,7 +804,7 @@ Public Class ValviVan_mainform
 
             If Beam Is Nothing Then
             Else
-                Me.Text = Me.sValviVan_Version + "-" + Me.CompileDate + "  -" + filePathForTextWriting
+                Me.Text = Me.sValviVan_Version + "-" + Me.CompileDate + "  -" + autoSavedFilePath
             End If
 
 
@@ -1687,15 +1673,11 @@ Public Class ValviVan_mainform
 
 
     Private Sub DragkraftskapacitetToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        Dim result
-
-
         Dim dlg As New Curtailment_dlg
 
         dlg.setBeam(Beam)
         dlg.setOwnerForm(Me)
-        result = dlg.ShowDialog(Me)
-        If (result = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
+        If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
             Debug.WriteLine("kalle")
 
         End If
@@ -1705,15 +1687,11 @@ Public Class ValviVan_mainform
 
 
     Private Sub DragkraftsbehovToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DragkraftsbehovToolStripMenuItem.Click
-        Dim result
-
-
         Dim dlg As New Curtailment_dlg
 
         dlg.setBeam(Beam)
         dlg.setOwnerForm(Me)
-        result = dlg.ShowDialog(Me)
-        If (result = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
+        If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
             Debug.WriteLine("kalle")
 
         End If
@@ -1769,7 +1747,7 @@ Public Class ValviVan_mainform
 
             Dim dlg As New EditBeamLoads_Dlg
             dlg.Beam = Beam
-            dlg.NewLoadButtom.Visible = False
+            dlg.NewLoadButton.Visible = False
             dlg.ShowDialog()
             CalculateBeam()
 
@@ -1885,15 +1863,12 @@ Public Class ValviVan_mainform
 
 
     Private Sub ValviVan_mainform_Validated(sender As Object, e As EventArgs) Handles MyBase.Validated
-        Dim dummy As Short = 1
     End Sub
 
     Private Sub ValviVan_mainform_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Dim dummy As Short = 1
     End Sub
 
     Private Sub ValviVan_mainform_Leave(sender As Object, e As EventArgs) Handles MyBase.Leave
-        Dim dummy As Short = 1
     End Sub
 
     Private Sub ProjektinfoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProjektinfoToolStripMenuItem.Click
@@ -2007,15 +1982,15 @@ Public Class ValviVan_mainform
         If ClientSize.Width < 1 Or ClientSize.Height < 1 Then Exit Sub
         PictureBox.SetBounds(0, 0, ClientSize.Width, ClientSize.Height)
         myBitmap = New Bitmap(ClientSize.Width, ClientSize.Height)
-        myGrahpic = Graphics.FromImage(myBitmap)
-        If bkgndColor.IsEmpty Then myGrahpic.Clear(BackColor) Else myGrahpic.Clear(bkgndColor)
+        myGraphic = Graphics.FromImage(myBitmap)
+        If bkgndColor.IsEmpty Then myGraphic.Clear(BackColor) Else myGraphic.Clear(bkgndColor)
         Dim f As Font = If(userFont, Font)
-        DrawBeam(myGrahpic, f)
+        DrawBeam(myGraphic, f)
         If Beam IsNot Nothing Then
-            If Beam.nSupports > 1 Then myGrahpic.DrawString(ResultText(), f, Brushes.Black, sideMargin, ClientSize.Height - 2 * f.GetHeight(myGrahpic) - 2)
+            If Beam.nSupports > 1 Then myGraphic.DrawString(ResultText(), f, Brushes.Black, sideMargin, ClientSize.Height - 2 * f.GetHeight(myGraphic) - 2)
             Me.EnableDisableToolstripMenus()
         End If
-        myGrahpic.Dispose()
+        myGraphic.Dispose()
         If PictureBox.Image IsNot Nothing Then PictureBox.Image.Dispose()
         PictureBox.Image = myBitmap
     End Sub
@@ -2101,7 +2076,7 @@ Public Class ValviVan_mainform
         Dim room As Single = topPosBeam - MenuStrip1.Bottom - lineH - 8
         Dim maxQ As Double = 0
         For i = 0 To Beam.nLoads - 1
-            If Beam.loadArray(i).LoadType = 1 Then maxQ = Math.Max(maxQ, Math.Max(Math.Abs(Beam.loadArray(i).StartLoad), Math.Abs(Beam.loadArray(i).EndLoad)))
+            If Beam.loadArray(i).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then maxQ = Math.Max(maxQ, Math.Max(Math.Abs(Beam.loadArray(i).StartLoad), Math.Abs(Beam.loadArray(i).EndLoad)))
         Next
         loadScale = room / Math.Max(maxQ, 1)
         Dim arrow As New Pen(Color.Black, 2) With {.CustomEndCap = New Drawing2D.AdjustableArrowCap(4, 4)}
@@ -2110,15 +2085,15 @@ Public Class ValviVan_mainform
             Dim x1 As Single = sx(ld.StartPosition), x2 As Single = sx(ld.EndPosition)
             Dim y1 As Single = topPosBeam - 2 - ld.StartLoad * loadScale, y2 As Single = topPosBeam - 2 - ld.EndLoad * loadScale
             Select Case ld.LoadType
-                Case 1
+                Case SBCDefinitions.DISTRIBUTED_LOAD
                     Dim c As Color = If(ld.isaFreeLoad, Color.Orange, Color.SteelBlue)
                     g.FillPolygon(New SolidBrush(Color.FromArgb(90, c)), New PointF() {New PointF(x1, topPosBeam - 2), New PointF(x1, y1), New PointF(x2, y2), New PointF(x2, topPosBeam - 2)})
                     g.DrawLine(New Pen(c), x1, y1, x2, y2)
                     g.DrawString(LoadText(ld), f, Brushes.Black, x1, Math.Min(y1, y2) - lineH)
-                Case 2
+                Case SBCDefinitions.POINT_LOAD
                     g.DrawLine(arrow, x1, topPosBeam - 40, x1, topPosBeam - 3)
                     g.DrawString(LoadText(ld), f, Brushes.Black, x1 + 2, topPosBeam - 40)
-                Case 3
+                Case SBCDefinitions.MOMENT_LOAD
                     g.DrawArc(arrow, x1 - 12, topPosBeam - 12, 24, 24, 200, 280)
                     g.DrawString(LoadText(ld), f, Brushes.Black, x1 + 12, topPosBeam - 12 - lineH)
             End Select
@@ -2243,7 +2218,7 @@ Public Class ValviVan_mainform
         If Beam.eurocodeLoad.nLoadCategories > 0 Then text &= System.Text.RegularExpressions.Regex.Replace(Beam.PrintECLoads(), "(\t)\t*|(-{100})-+", "$1$2") & vbCrLf
         For i = 0 To Beam.nLoads - 1
             Dim ld As SBCLoad = Beam.loadArray(i)
-            text &= Choose(ld.LoadType, "Linjelast", "Punktlast", "Punktmoment") & If(ld.isaFreeLoad, " (fri)", " (bunden)") & vbTab & LoadText(ld) & vbTab & "x = " & ld.StartPosition - Beam.ConsoleLeft & If(ld.LoadType = 1, " - " & ld.EndPosition - Beam.ConsoleLeft, "") & " m" & vbCrLf
+            text &= Choose(ld.LoadType, "Linjelast", "Punktlast", "Punktmoment") & If(ld.isaFreeLoad, " (fri)", " (bunden)") & vbTab & LoadText(ld) & vbTab & "x = " & ld.StartPosition - Beam.ConsoleLeft & If(ld.LoadType = SBCDefinitions.DISTRIBUTED_LOAD, " - " & ld.EndPosition - Beam.ConsoleLeft, "") & " m" & vbCrLf
         Next
         ' Each column is as wide as its widest cell, an em apart, and the rule as wide as the
         ' table. A table wider than the page prints in a smaller size of the chosen font, so that a
