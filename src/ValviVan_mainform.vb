@@ -22,11 +22,11 @@ Public Class ValviVan_mainform
     Dim validThrough_Month As Integer = 3
     Dim validThrough_Day As Integer = 1
 
+    Dim myGraphic As Graphics
+    Private WithEvents printDocument1 As New System.Drawing.Printing.PrintDocument
     ''' <summary>
     ''' memoryImage is filled by CaptureScreen and drawn by the PrintPage handler.
     ''' </summary>
-    Dim myGraphic As Graphics
-    Private WithEvents printDocument1 As New System.Drawing.Printing.PrintDocument
     Dim memoryImage As Bitmap
     Private WithEvents docToPrint As New System.Drawing.Printing.PrintDocument
 
