@@ -467,12 +467,13 @@ Public Class ValviVan_mainform
 
                 End If
 
-                ' The end conditions that were checked are re-applied to the edited geometry.
+                ' The end conditions that were checked are re-applied to the edited geometry, a console
+                ' through its Konsol item, which refuses one that gives a mechanism.
                 If KonsolHögerToolStripMenuItem.Checked Then
-                    Beam.SetConsoleRight(KonsolHögerToolStripMenuItem.Checked)
+                    KonsolHögerToolStripMenuItem_Click(sender, e)
                 End If
                 If KonsolVänsterToolStripMenuItem.Checked Then
-                    Beam.SetConsoleLeft(KonsolVänsterToolStripMenuItem.Checked)
+                    KonsolVänsterToolStripMenuItem_Click(sender, e)
                 End If
                 If FastInspHögerToolStripMenuItem.Checked Then
                     Beam.SetFixedSupportRight(FastInspHögerToolStripMenuItem.Checked)
@@ -654,13 +655,14 @@ Public Class ValviVan_mainform
 
         If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then ' Viewing the Dialog modally
             ' As in the span edit, the checked ends are switched off for the new spans and on again.
+            ' A console goes on through its Konsol item, which refuses one that gives a mechanism.
             If KonsolHögerToolStripMenuItem.Checked Then Beam.SetConsoleRight(False)
             If KonsolVänsterToolStripMenuItem.Checked Then Beam.SetConsoleLeft(False)
             If FastInspHögerToolStripMenuItem.Checked Then Beam.SetFixedSupportRight(False)
             If FastInspVänsterToolStripMenuItem.Checked Then Beam.SetFixedSupportLeft(False)
             Beam.setNewSupports(dlg.Input_Textbox.Text, False)
-            If KonsolHögerToolStripMenuItem.Checked Then Beam.SetConsoleRight(True)
-            If KonsolVänsterToolStripMenuItem.Checked Then Beam.SetConsoleLeft(True)
+            If KonsolHögerToolStripMenuItem.Checked Then KonsolHögerToolStripMenuItem_Click(sender, e)
+            If KonsolVänsterToolStripMenuItem.Checked Then KonsolVänsterToolStripMenuItem_Click(sender, e)
             If FastInspHögerToolStripMenuItem.Checked Then Beam.SetFixedSupportRight(True)
             If FastInspVänsterToolStripMenuItem.Checked Then Beam.SetFixedSupportLeft(True)
             Beam.isSaved = False
@@ -1467,6 +1469,7 @@ Public Class ValviVan_mainform
         ' replaces. For example, two supports and no joints are refused.
         If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleRight, 1, 0) - If(Beam.hasFixedSupportLeft, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
+            KonsolVänsterToolStripMenuItem.Checked = Beam.hasConsoleLeft
             Me.Cursor = Cursors.Default
             Exit Sub
 
@@ -1487,6 +1490,7 @@ Public Class ValviVan_mainform
         Me.Cursor = Cursors.WaitCursor
         If Beam.nSupports - Beam.nJoints - If(Beam.hasConsoleLeft, 1, 0) - If(Beam.hasFixedSupportRight, 1, 0) < 3 Then
             MsgBox("Konsol ger mekanism!")
+            KonsolHögerToolStripMenuItem.Checked = Beam.hasConsoleRight
             Me.Cursor = Cursors.Default
             Exit Sub
         End If

@@ -251,19 +251,36 @@ Public Class MainWindowTests
         Assert.AreEqual({False, False, True}, {f.SK1ToolStripMenuItem.Checked, f.SK2ToolStripMenuItem.Checked, f.SK3ToolStripMenuItem.Checked})
     End Sub
 
-    <Test>
-    Public Sub NewSpansKeepTheConsole()
-        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam("2 6"))
-        Handle(f, "KonsolVänsterToolStripMenuItem_Click", EventArgs.Empty)
+    ''' <summary>
+    ''' New spans keep a ticked console that they can carry. One that they cannot is refused with
+    ''' the Konsol item's message and its tick cleared, and the new spans are calculated without it.
+    ''' </summary>
+    <TestCase("2 6", "KonsolVänster", "6 6", 180000, False)>
+    <TestCase("4 3 3", "KonsolHöger", "5", 31250, True)>
+    Public Sub NewSpansKeepTheConsole(ByVal spans As String, ByVal console As String, ByVal newSpans As String, ByVal moment As Double, ByVal refused As Boolean)
+        Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam(spans))
         f.Beam.AddDistributedLoad("10", False)
+        Handle(f, console & "ToolStripMenuItem_Click", EventArgs.Empty)
         MainWindowDialogTests.WhenShown(Of GenericInput_dlg)(Sub(d)
-                                                                 d.Input_Textbox.Text = "6 6"
+                                                                 d.Input_Textbox.Text = newSpans
                                                                  d.OK_Button.PerformClick()
                                                              End Sub)
+        Dim shown As Boolean = False
+        Dim closeMessage As EventHandler = Sub()
+                                               Dim m As Form = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(o) o.Visible AndAlso TypeOf o IsNot GenericInput_dlg)
+                                               If m Is Nothing Then Exit Sub
+                                               shown = True
+                                               m.Close()
+                                           End Sub
+        AddHandler Application.Idle, closeMessage
         f.NyaSpännvidderToolStripMenuItem.PerformClick()
-        ' The 6 m console carries 10 kN/m: -10 · 6² / 2 kNm over its support.
+        RemoveHandler Application.Idle, closeMessage
         Dim b As SBCBeam = f.Beam
-        Assert.AreEqual(-180000, Enumerable.Range(b.startElementIndex, b.endElementIndex - b.startElementIndex).Min(Function(i) b.ElementArray(i).minMoment), 200)
+        Assert.AreEqual(refused, shown)
+        Assert.AreEqual(Not refused, f.KonsolVänsterToolStripMenuItem.Checked Or f.KonsolHögerToolStripMenuItem.Checked)
+        Assert.AreEqual(Not refused, b.hasConsoleLeft Or b.hasConsoleRight)
+        ' The 6 m console carries 10 kN/m: -10 · 6² / 2 kNm over its support; the single 5 m span 10 · 5² / 8 kNm.
+        Assert.AreEqual(moment, Enumerable.Range(b.startElementIndex, b.endElementIndex - b.startElementIndex).Max(Function(i) Math.Max(-b.ElementArray(i).minMoment, b.ElementArray(i).maxMoment)), 200)
     End Sub
 
     ''' <summary>
