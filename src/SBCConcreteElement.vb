@@ -168,15 +168,11 @@ Public Class SBCConcreteElement
         m_I1 = GetI_1()
         m_I2 = GetI_2()
         Dim stress As Double = 0.0
-        ' A positive moment puts the GetW(0) edge in tension and a negative one the GetW(1) edge.
-        ' A stress equal to the flexural tensile strength already counts as cracked.
-        If Moment > 0.0 Then
-            stress = Moment / GetW(0)
-        ElseIf Moment < 0.0 Then
-            stress = Math.Abs(Moment) / GetW(1)
-        Else
-            stress = 0.0
-        End If
+        ' The element's maxMoment puts the GetW(0) edge in tension and its minMoment the GetW(1)
+        ' edge; the greater stress decides. A stress equal to the flexural tensile strength
+        ' already counts as cracked.
+        If maxMoment > 0.0 Then stress = maxMoment / GetW(0)
+        If minMoment < 0.0 Then stress = Math.Max(stress, Math.Abs(minMoment) / GetW(1))
         If stress < Getfcbt() Then
             'System is not cracked
         Else
