@@ -1668,11 +1668,11 @@ Public Class SBCBeam
         For i = 0 To nLoads - 1
 
             If loadArray(i).LoadType = SBCDefinitions.DISTRIBUTED_LOAD Then
-                ' A distributed load covers elements Int(start/dx) to Int(end/dx) - 1, each
-                ' carrying its intensity times dx. Example: 5000 N/m with dx 0.0025 m puts 12.5 on
-                ' each element.
+                ' A distributed load covers elements Int(start/dx) to Int(end/dx) - 1, up to the
+                ' beam's end, each carrying its intensity times dx. Example: 5000 N/m with dx
+                ' 0.0025 m puts 12.5 on each element.
                 startstep = Math.Max(0, Int(loadArray(i).StartPosition / dx))
-                endstep = Math.Min(nElements, Int(loadArray(i).EndPosition / dx)) - 1
+                endstep = Math.Min(endElementIndex, Int(loadArray(i).EndPosition / dx)) - 1
 
                 For j1 = startstep To endstep
                     If (startstep - endstep) = 0 Then

@@ -257,6 +257,7 @@ Public Class MainWindowTests
     ''' </summary>
     <TestCase("2 6", "KonsolVänster", "6 6", 180000, False)>
     <TestCase("4 3 3", "KonsolHöger", "5", 31250, True)>
+    <TestCase("4 3 3", "KonsolHöger", "4 4", 80000, False)>
     Public Sub NewSpansKeepTheConsole(ByVal spans As String, ByVal console As String, ByVal newSpans As String, ByVal moment As Double, ByVal refused As Boolean)
         Dim f As ValviVan_mainform = MainWindow(BeamTests.EIBeam(spans))
         f.Beam.AddDistributedLoad("10", False)
@@ -279,7 +280,8 @@ Public Class MainWindowTests
         Assert.AreEqual(refused, shown)
         Assert.AreEqual(Not refused, f.KonsolVänsterToolStripMenuItem.Checked Or f.KonsolHögerToolStripMenuItem.Checked)
         Assert.AreEqual(Not refused, b.hasConsoleLeft Or b.hasConsoleRight)
-        ' The 6 m console carries 10 kN/m: -10 · 6² / 2 kNm over its support; the single 5 m span 10 · 5² / 8 kNm.
+        ' The 6 m console carries 10 kN/m: -10 · 6² / 2 kNm over its support; the single 5 m span 10 · 5² / 8 kNm;
+        ' "4 4" carries the load to its 8 m end only: -10 · 4² / 2 kNm.
         Assert.AreEqual(moment, Enumerable.Range(b.startElementIndex, b.endElementIndex - b.startElementIndex).Max(Function(i) Math.Max(-b.ElementArray(i).minMoment, b.ElementArray(i).maxMoment)), 200)
     End Sub
 
